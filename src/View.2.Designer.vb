@@ -1,0 +1,56 @@
+Partial Class View
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnuWindow As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuWinowOpenClose As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuWindowView1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuWindowView2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuWindowView3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuWindowView4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CascadeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents AlphanumericPointIDsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AlphanumericChainIDsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TileVerticalToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents imgCogoChains As System.Windows.Forms.ImageList
+    Public WithEvents ProjMan As System.Windows.Forms.ToolStripButton
+    Public WithEvents _tbrTool_Button2 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents EFBP As System.Windows.Forms.ToolStripButton
+    Public WithEvents _tbrTool_Button4 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents SelectPtCh As System.Windows.Forms.ToolStripButton
+    Public WithEvents SelectPtChWin As System.Windows.Forms.ToolStripButton
+    Public WithEvents GotoPt As System.Windows.Forms.ToolStripButton
+    Public WithEvents _tbrTool_Button8 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents Zoom As System.Windows.Forms.ToolStripButton
+    Public WithEvents ZoomWin As System.Windows.Forms.ToolStripButton
+    Public WithEvents ZoomIn As System.Windows.Forms.ToolStripButton
+    Public WithEvents ZoomOut As System.Windows.Forms.ToolStripButton
+    Public WithEvents ZoomExt As System.Windows.Forms.ToolStripButton
+    Public WithEvents ZoomPrev As System.Windows.Forms.ToolStripButton
+    Public WithEvents _tbrTool_Button15 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents view1 As System.Windows.Forms.ToolStripButton
+    Public WithEvents view2 As System.Windows.Forms.ToolStripButton
+    Public WithEvents view3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents view4 As System.Windows.Forms.ToolStripButton
+    Public WithEvents cls As System.Windows.Forms.ToolStripButton
+    Public WithEvents _tbrTool_Button20 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents Control As System.Windows.Forms.ToolStripButton
+    Public WithEvents Lsa As System.Windows.Forms.ToolStripButton
+    Public WithEvents All As System.Windows.Forms.ToolStripButton
+    Public WithEvents Pointids As System.Windows.Forms.ToolStripButton
+    Public WithEvents obs As System.Windows.Forms.ToolStripButton
+    Public WithEvents _tbrTool_Button26 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents SelDisplay As System.Windows.Forms.ToolStripButton
+    Public WithEvents SelErase As System.Windows.Forms.ToolStripButton
+    Public WithEvents _tbrTool_Button29 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents SelDispHA As System.Windows.Forms.ToolStripButton
+    Public WithEvents SelErsHA As System.Windows.Forms.ToolStripButton
+    Public WithEvents _tbrTool_Button32 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents CogoPoints As System.Windows.Forms.ToolStripButton
+    Public WithEvents CogoChains As System.Windows.Forms.ToolStripButton
+    Public WithEvents CogoCalcs As System.Windows.Forms.ToolStripButton
+    Public WithEvents EditUndo As System.Windows.Forms.ToolStripButton
+    Public WithEvents _tbrTool_Button37 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents CurrentSettings As System.Windows.Forms.ToolStripButton
+End Class

@@ -1,0 +1,66 @@
+Partial Class frmSettings
+    Inherits System.Windows.Forms.Form
+#Region "Windows Form Designer generated code "
+    Public WithEvents Label9 As System.Windows.Forms.Label
+	Public WithEvents Label8 As System.Windows.Forms.Label
+	Public WithEvents Label7 As System.Windows.Forms.Label
+	Public WithEvents Label6 As System.Windows.Forms.Label
+	Public WithEvents Label4 As System.Windows.Forms.Label
+	Public WithEvents Label3 As System.Windows.Forms.Label
+	Public WithEvents Label2 As System.Windows.Forms.Label
+	Public WithEvents Label1 As System.Windows.Forms.Label
+    Public WithEvents fraOptionsGraphicSettings As System.Windows.Forms.GroupBox
+    Public WithEvents _tabOptions_TabPage0 As System.Windows.Forms.TabPage
+    Public WithEvents cmdOptionsLineColorBrowse As System.Windows.Forms.Button
+    Public WithEvents lblOptionsLineThickness As System.Windows.Forms.Label
+    Public WithEvents lblOptionsLineColor As System.Windows.Forms.Label
+    Public WithEvents lblOptionsLineType As System.Windows.Forms.Label
+    Public WithEvents fraOptionsLines As System.Windows.Forms.GroupBox
+    Public WithEvents cmbOptionsPointSymbol As System.Windows.Forms.ComboBox
+    Public WithEvents cmdOptionsPointColorBrowse As System.Windows.Forms.Button
+    Public WithEvents cmbOptionsPointSize As System.Windows.Forms.ComboBox
+    Public WithEvents lblOptionsPointSymbol As System.Windows.Forms.Label
+    Public WithEvents lblOptionsPointColor As System.Windows.Forms.Label
+    Public WithEvents lblOptionsPointSize As System.Windows.Forms.Label
+    Public WithEvents fraOptionsPoints As System.Windows.Forms.GroupBox
+    Public WithEvents _tabOptions_TabPage1 As System.Windows.Forms.TabPage
+    Public WithEvents cmbOptionsTextFont As System.Windows.Forms.ComboBox
+    Public WithEvents txtOptionsTextSize As System.Windows.Forms.TextBox
+    Public WithEvents cmdOptionsTextColorBrowse As System.Windows.Forms.Button
+    Public WithEvents lblOptionsTextFont As System.Windows.Forms.Label
+    Public WithEvents lblOptionsTextSize As System.Windows.Forms.Label
+    Public WithEvents lblOptionsTextColor As System.Windows.Forms.Label
+    Public WithEvents fraOptionPCTTextSettings As System.Windows.Forms.GroupBox
+    Public WithEvents chkOptionsPCTCurrentSettings As System.Windows.Forms.CheckBox
+    Public WithEvents cmbOptionsGeomPointSymbol As System.Windows.Forms.ComboBox
+    Public WithEvents txtOptionsGeomPointSize As System.Windows.Forms.TextBox
+    Public WithEvents cmdOptionsGeomPointColorBrowse As System.Windows.Forms.Button
+    Public WithEvents lblOptionsGeomPointSymbol As System.Windows.Forms.Label
+    Public WithEvents lblOptionsGeomPointSize As System.Windows.Forms.Label
+    Public WithEvents lblOptionsGeomPointColor As System.Windows.Forms.Label
+    Public WithEvents fraOptionsPCTPointSettings As System.Windows.Forms.GroupBox
+    Public WithEvents Combo2 As System.Windows.Forms.ComboBox
+    Public WithEvents cmdOptionsChainColorBrowse As System.Windows.Forms.Button
+    Public WithEvents lblOptionsChainType As System.Windows.Forms.Label
+    Public WithEvents lblOptionsChainThickness As System.Windows.Forms.Label
+    Public WithEvents Label5 As System.Windows.Forms.Label
+    Public WithEvents lblOptionsChainColor As System.Windows.Forms.Label
+    Public WithEvents fraOptionsPCTChainSettings As System.Windows.Forms.GroupBox
+    Public WithEvents _tabOptions_TabPage2 As System.Windows.Forms.TabPage
+    Public WithEvents cmbOptionsHAPCPTSymbol As System.Windows.Forms.ComboBox
+    Public WithEvents cmbOptionsHAPISymbol As System.Windows.Forms.ComboBox
+    Public WithEvents txtOptionsHASymbolScale As System.Windows.Forms.TextBox
+    Public WithEvents chkOptionsHASymbolScale As System.Windows.Forms.CheckBox
+    Public WithEvents chkOptionsHAAnnotationScale As System.Windows.Forms.CheckBox
+    Public WithEvents chkOptionsHAAnnotationFont As System.Windows.Forms.CheckBox
+    Public WithEvents chkOptionsHALineWeight As System.Windows.Forms.CheckBox
+    Public WithEvents chkOptionsHALineStyle As System.Windows.Forms.CheckBox
+    Public WithEvents chkOptionsHAColor As System.Windows.Forms.CheckBox
+    Public WithEvents txtOptionsHAAnnotationScale As System.Windows.Forms.TextBox
+    Public WithEvents cmbOptionsHAAnnotationFont As System.Windows.Forms.ComboBox
+    Public WithEvents cmdOptionsHAColorBrowse As System.Windows.Forms.Button
+    Public WithEvents lblOptionsHACurrentSettings As System.Windows.Forms.Label
+    Public WithEvents lblOptionsHAAnnotationScale As System.Windows.Forms.Label
+    Public WithEvents lblOptionsHAAnnotationFont As System.Windows.Forms.Label
+#End Region
+End Class
