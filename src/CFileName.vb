@@ -21,26 +21,31 @@ Friend Class CFileName
                 Err.Raise(C_FileName_ERRORS.invalidFileSpec, "C_FileName::SetFileSpec", "The FileSpec is invalid")
             End If
 
-            'a dirve letter must be included....
-            A = Mid(Value_Renamed, 1, 1)
-            ' Compares character codes: only A-Z or a-z pass, and codes between Z and a fail
-            ' the lowercase test.
-            If Asc(A) > Asc("Z") Then
-                'could be lower case
-                If Asc(A) < Asc("a") Or Asc(A) > Asc("z") Then
-                    'its not valid
-                    Err.Raise(C_FileName_ERRORS.invalidFileSpec, "C_FileName::SetFileSpec", "The FileSpec is invalid")
+            ' Where the file system has no drives, "/" is its separator. It is kept as "\", which the
+            ' members below read and file I/O under MONO_IOMAP=all takes back, and no drive is asked for.
+            If IO.Path.VolumeSeparatorChar <> ":"c Then Value_Renamed = Replace(Value_Renamed, "/", "\")
+            If IO.Path.VolumeSeparatorChar = ":"c Then
+                'a dirve letter must be included....
+                A = Mid(Value_Renamed, 1, 1)
+                ' Compares character codes: only A-Z or a-z pass, and codes between Z and a fail
+                ' the lowercase test.
+                If Asc(A) > Asc("Z") Then
+                    'could be lower case
+                    If Asc(A) < Asc("a") Or Asc(A) > Asc("z") Then
+                        'its not valid
+                        Err.Raise(C_FileName_ERRORS.invalidFileSpec, "C_FileName::SetFileSpec", "The FileSpec is invalid")
+                    End If
+                Else
+                    'could be Uppercase
+                    If Asc(A) < Asc("A") Or Asc(A) > Asc("Z") Then
+                        Err.Raise(C_FileName_ERRORS.invalidFileSpec, "C_FileName::SetFileSpec", "The FileSpec is invalid")
+                    End If
                 End If
-            Else
-                'could be Uppercase
-                If Asc(A) < Asc("A") Or Asc(A) > Asc("Z") Then
-                    Err.Raise(C_FileName_ERRORS.invalidFileSpec, "C_FileName::SetFileSpec", "The FileSpec is invalid")
-                End If
-            End If
 
-            'a : must follow the drive letter
-            If Not (Mid(Value_Renamed, 2, 1) = ":") Then
-                Err.Raise(C_FileName_ERRORS.invalidFileSpec, "C_FileName::SetFileSpec", "The FileSpec is invalid")
+                'a : must follow the drive letter
+                If Not (Mid(Value_Renamed, 2, 1) = ":") Then
+                    Err.Raise(C_FileName_ERRORS.invalidFileSpec, "C_FileName::SetFileSpec", "The FileSpec is invalid")
+                End If
             End If
 
             'no 2 slashes or 2 dots together - look from pos 1 to Len-1

@@ -3,56 +3,16 @@ Option Explicit On
 
 Module CWBUtil
 
-    ''' <summary>
-    ''' Every SDMSGeom.dll entry takes each string together with its length. Reply text comes back
-    ''' in the message buffer, which must be pre-filled to the needed size.
-    ''' </summary>
-    Private Declare Function ptatproject Lib "SDMSGeom.dll" Alias "_ptatproject@56" (ByRef dX As Double, _
-        ByRef dY As Double, ByRef dZ As Double, ByRef dX1 As Double, ByRef dY1 As Double, _
-        ByRef dZ1 As Double, ByRef iType1 As Integer, ByRef iElemNum1 As Integer, ByRef dOff1 As Double, _
-        ByRef iPntNum As Integer, ByRef iLenFil As Short, ByVal szFileName As String, _
-        ByRef iLenMsg As Short, ByVal sRetMsg As String) As Integer
-
-    Private Declare Function ChainParallel Lib "SDMSGeom.dll" Alias "_chainparallel@36" (ByRef dOffset As Double, _
-        ByRef iRefPt As Short, ByRef iNewPt As Short, ByRef iLenInFil As Short, ByVal szInFileName As String, _
-        ByRef iLenOutFil As Short, ByVal szOutFileName As String, ByRef iLenMsg As Short, ByVal sRetMsg As String) As Integer
 
 
-    Private Declare Function FindStationAtXY Lib "SDMSGeom.dll" _
-        Alias "_findstationatxy@32" (ByRef dX As Double, _
-        ByRef dY As Double, ByRef iLenHA As Integer, ByVal szAliFileName As String, _
-            ByRef dStation As Double, ByRef dOffset As Double, ByRef iLenMsg As Integer, _
-            ByVal sRetMsg As String) As Integer
-
-    Private Declare Function ptatStationOffset Lib "SDMSGeom.dll" Alias "_ptatstationoffset@48" (ByRef dX As Double, _
-            ByRef dY As Double, ByRef dZ As Double, ByRef nID As Short, ByRef dSta As Double, ByRef dOff As Double, _
-            ByRef lLenFil As Short, ByVal szFilename As String, ByRef lLenAliFil As Short, ByVal szAliFilename As String, _
-            ByRef lLenMsg As Short, ByVal sRetMsg As String) As Integer
 
 
-    Private Declare Function ptatintersect Lib "SDMSGeom.dll" Alias "_ptatintersect@72" _
-    (ByRef dX As Double, ByRef dY As Double, ByRef dZ As Double, ByRef dX1 As Double, _
-     ByRef dY1 As Double, ByRef dZ1 As Double, ByRef iType1 As Integer, ByRef iElemNum1 As Integer, _
-     ByRef dOff1 As Double, ByRef iType2 As Integer, ByRef iElemNum2 As Integer, ByRef dOff2 As Double, _
-     ByRef iPntNum As Integer, ByVal nShow As Integer, ByRef lLenFea As Short, ByVal szFeature As String, _
-     ByRef lLenMsg As Short, ByVal sRetMsg As String) As Integer
 
 
-    '/* CHAINRPT_SHAPEAREA
-    ' *  Call the ChainRpt_ShapeArea and
-    ' *  produce the report for an object.
-    ' */
-    Private Declare Function ChainRpt_ShapeArea Lib "SDMSGeom.dll" Alias "_chainrpt_shapearea@48" _
-    (ByRef iID1 As Short, ByRef iOpt As Short, ByRef iFlag As Short, ByRef iUnit As Short, _
-     ByRef iLenChNam As Short, ByVal szChainName As String, ByRef iLenInFil As Short, ByVal szInFileName As String, _
-     ByRef iLenOutFil As Short, ByVal szOutFileName As String, ByRef iLenMsg As Short, ByVal sRetMsg As String) As Integer
 
 
-    Private Declare Function ptbeardist Lib "SDMSGeom.dll" Alias "_ptbeardist@68" _
-    (ByRef dX As Double, ByRef dY As Double, ByRef dZ As Double, ByRef dX1 As Double, ByRef dY1 As Double, ByRef dZ1 As Double, _
-    ByRef dOff1 As Double, ByRef dVAngle As Double, ByRef dDist As Double, ByRef iPntNum As Integer, _
-    ByRef iFlag As Integer, ByRef iLenAng As Integer, ByVal szAngle As String, ByRef iLenFea As Integer, ByVal szFeature As String, _
-    ByRef iLenMsg As Integer, ByVal sRetMsg As String) As Integer
+
+
     ''' <summary>
     ''' These literals are slightly shorter than Math.PI, so values mixed with Math.PI can differ in
     ''' the last digits.
@@ -62,20 +22,7 @@ Module CWBUtil
     Public Const DPI2C = 1.5707963267949  '/* PI/2 */
 
 
-    ''' <summary>
-    ''' These are the ANSI entries, so strings pass as single-byte text in the system code page.
-    ''' </summary>
-    Private Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" (ByVal lpApplicationName As String, _
-                    ByVal lpKeyName As String, _
-                    ByVal lpDefault As String, _
-                    ByVal lpReturnedString As String, _
-                    ByVal nSize As Integer, _
-                    ByVal lpFileName As String) As Integer
 
-    Private Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" (ByVal AppName As String, _
-                    ByVal KeyName As String, _
-                    ByVal keydefault As String, _
-                    ByVal FileName As String) As Integer
 
 
     ''' <summary>
@@ -92,7 +39,8 @@ Module CWBUtil
         Dim myFile As String = ""
         bError = False
         n1 = -1
-        ' ChDrive uses only the first character, so gsJobPath must begin with a drive letter. The
+        ' ChDrive uses only the first character, so on a file system with drives gsJobPath must begin
+        ' with a drive letter (without drives ChDrive does nothing). The
         ' current directory stays changed after this routine.
         ChDrive(Mid(gsJobPath, 1, 1))
         ChDir(gsJobPath)

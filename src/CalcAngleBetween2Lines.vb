@@ -173,12 +173,6 @@ Public Class CalcAngleBetween2Lines
 
     End Sub
 
-    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" ( _
-         ByVal hwnd As IntPtr, _
-         ByVal wMsg As Int32, _
-         ByVal wParam As Int32, _
-         ByRef lParam As Int32 _
-     ) As Int32
 
 	Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
 
@@ -191,9 +185,9 @@ Public Class CalcAngleBetween2Lines
 
 			Case 1025
 
-				' A selection from the view arrives as a SelectedElement structure marshalled from
+				' A selection from the view arrives as a SelectedElement structure carried by
 				' lParam.
-				myRecord = CType(m.GetLParam(GetType(SelectedElement)), SelectedElement)
+				myRecord = CType(SelectedElementOf(m), SelectedElement)
 
 				' Each record goes into whichever selector is active. With several records, later
 				' ones overwrite earlier ones unless the active flag changes in between.

@@ -7,7 +7,6 @@ Option Explicit On
 ''' at the second (vertex) point and its conjugate.
 ''' </summary>
 Public Class CalcAngleBetween3Pts
-    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
 
     ''' <summary>
     ''' Slots 0 to 2 hold the first, vertex and third point controls' starting values; Load fills
@@ -236,7 +235,7 @@ Public Class CalcAngleBetween3Pts
         ' unpacked from lParam as a SelectedElement.
         Select Case m.Msg
             Case CInt(1026)
-                Dim b As SelectedElement = m.GetLParam(GetType(SelectedElement))
+                Dim b As SelectedElement = SelectedElementOf(m)
 
                 For i = 0 To (b.Count - 1)
                     ' Only the first control in order 1, 2, 3 with digitizing checked is filled;
@@ -256,7 +255,7 @@ Public Class CalcAngleBetween3Pts
             ' After a point ID is picked, focus moves to the next control so picks fill first,
             ' vertex and third in turn.
             Case CInt(1025)
-                Dim b As SelectedElement = m.GetLParam(GetType(SelectedElement))
+                Dim b As SelectedElement = SelectedElementOf(m)
 
                 For i = 0 To (b.Count - 1)
                     If UsrctlRefPointXY1.UsrctlSelectPointID1.chkEnterActive.Checked Then

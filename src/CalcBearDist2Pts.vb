@@ -40,11 +40,6 @@ Public Class CalcBearDist2Pts
     End Sub
 
 #Region "Declares"
-    ''' <summary>
-    ''' lParam is declared ByRef, so the receiver gets a pointer to the integer rather than its
-    ''' value.
-    ''' </summary>
-    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
 #End Region
 
     ''' <summary>
@@ -252,7 +247,7 @@ Public Class CalcBearDist2Pts
         ' Message 1026 carries digitized coordinates and 1025 carries selected point names. With
         ' several elements, the last one wins. Every message still reaches the base handler.
         If m.Msg = 1026 Then
-            ps = m.GetLParam(GetType(SelectedElement))
+            ps = SelectedElementOf(m)
             For i = 0 To ps.Count - 1
                 If UsrctlRefPointXYZ1.chkDigitizeActive.Checked Then
                     '    Point
@@ -270,7 +265,7 @@ Public Class CalcBearDist2Pts
                 End If
             Next i
         ElseIf m.Msg = 1025 Then
-            ps = m.GetLParam(GetType(SelectedElement))
+            ps = SelectedElementOf(m)
             For i = 0 To ps.Count - 1
                 If UsrctlRefPointXYZ1.UsrctlSelectPointID1.chkEnterActive.Checked Then
                     UsrctlRefPointXYZ1.UsrctlSelectPointID1.txtPointID.Text = ps.Name(i)

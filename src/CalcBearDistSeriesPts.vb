@@ -12,8 +12,6 @@ Public Class CalcBearDistSeriesPts
 
     Inherits System.Windows.Forms.Form
 
-    'Reference Send Message function
-    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
 
     ''' <summary>
     ''' Values captured on Load, which Reset puts back.
@@ -574,7 +572,7 @@ Public Class CalcBearDistSeriesPts
 
         If m.Msg = 1026 Then
             'Received information from Digitize Form
-            SElem = m.GetLParam(GetType(SelectedElement))
+            SElem = SelectedElementOf(m)
 
             For i = 0 To SElem.Count - 1
 
@@ -583,7 +581,7 @@ Public Class CalcBearDistSeriesPts
 
         ElseIf m.Msg = 1025 Then
             'Move Digitized information to screen
-            SElem = m.GetLParam(GetType(SelectedElement))
+            SElem = SelectedElementOf(m)
             ' Each pick goes to the first target whose Enter check box is ticked, in this order:
             ' reference point, radial points, radial chains, chain-method points, chain-method
             ' chains. Several picks into the reference point leave only the last one.

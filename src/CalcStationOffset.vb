@@ -3,8 +3,6 @@ Imports System.Runtime.InteropServices
 
 Public Class CalcStationOffset
 
-    Private Declare Function FindStationAtXY Lib "SDMSGeom.dll" Alias "_findstationatxy@32" (ByRef dX As Double, ByRef dY As Double, ByRef iLenHA As Int32, ByVal szAliFileName As String, ByRef dStation As Double, ByRef dOffset As Double, ByRef iLenMsg As Int32, ByVal sRetMsg As String) As Int32
-    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Int32, ByVal wParam As Int32, ByRef lParam As Int32) As Int32
     Private AlNdx As Int32
     Private ElvNdx As Int32
     Private sPntID As String
@@ -153,12 +151,12 @@ Public Class CalcStationOffset
 
             If dElev = 0.0R Then
                 'Display station and offset.
-                Me.txtOutput.Text = "Station: " + SYDATRAUtil.EliminateSpaces(szMsg, "LeadTrailing") + ", Offset: " + szOffset
+                Me.txtOutput.Text = "Station: " + CWBUtil.EliminateSpaces(szMsg, "LeadTrailing") + ", Offset: " + szOffset
             Else
                 szElev = Format$(dElev, "0.00")
 
                 'Display station, offset and elevation.
-                Me.txtOutput.Text = "Station: " + SYDATRAUtil.EliminateSpaces(szMsg, "LeadTrailing") + ", Offset: " + szOffset + ", Elevation: " + szElev
+                Me.txtOutput.Text = "Station: " + CWBUtil.EliminateSpaces(szMsg, "LeadTrailing") + ", Offset: " + szOffset + ", Elevation: " + szElev
             End If
 
             Me.txtOutput.Show()
@@ -181,7 +179,7 @@ Public Class CalcStationOffset
         Select Case m.Msg
             Case 1027
                 'Get the return value from the map control.
-                structSelected = CType(m.GetLParam(GetType(SelectedElement)), SelectedElement)
+                structSelected = CType(SelectedElementOf(m), SelectedElement)
 
                 'Process every element selected in the AutoCAD map.
                 For i = 0 To structSelected.Count - 1
@@ -202,7 +200,7 @@ Public Class CalcStationOffset
 
             Case 1026
                 'Get the return value from the map control.
-                structSelected = CType(m.GetLParam(GetType(SelectedElement)), SelectedElement)
+                structSelected = CType(SelectedElementOf(m), SelectedElement)
 
                 'Process every element selected in the AutoCAD map.
                 For i = 0 To structSelected.Count - 1
@@ -218,7 +216,7 @@ Public Class CalcStationOffset
 
             Case 1025
                 'Get the return value from the map control.
-                structSelected = CType(m.GetLParam(GetType(SelectedElement)), SelectedElement)
+                structSelected = CType(SelectedElementOf(m), SelectedElement)
 
                 'Process every element selected in the AutoCAD map.
                 For i = 0 To structSelected.Count - 1

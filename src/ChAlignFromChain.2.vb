@@ -69,12 +69,12 @@ Partial Public Class ChAlignFromChain
         ' mode follows cboPntSelect: 0 selects single points, 1 picks end points for the moveable
         ' fence.
         For ctr2 = 1 To View.MaxDrawWin
-            If View.winView(ctr2) Is Nothing Then
+            If View.Item(ctr2) Is Nothing Then
             Else
                 If cboPntSelect.SelectedIndex = 0 Then
-                    View.winView(ctr2).CWBActivateSelect(1, 1, Me.FindForm, False)
+                    View.Item(ctr2).CWBActivateSelect(1, 1, Me.FindForm, False)
                 ElseIf cboPntSelect.SelectedIndex = 1 Then
-                    View.winView(ctr2).CWBActivateSelectEndPoints(Me)
+                    View.Item(ctr2).CWBActivateSelectEndPoints(Me)
                 End If
             End If
         Next ctr2
@@ -234,9 +234,9 @@ Partial Public Class ChAlignFromChain
         Dim ctr As Int32
 
         For ctr = 1 To View.MaxDrawWin
-            If View.winView(ctr) Is Nothing Then
+            If View.Item(ctr) Is Nothing Then
             Else
-                View.winView(ctr).CWBUnhighlightAll()
+                View.Item(ctr).CWBUnhighlightAll()
             End If
         Next ctr
 

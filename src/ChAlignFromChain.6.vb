@@ -153,9 +153,9 @@ Partial Public Class ChAlignFromChain
                 ' each other. Case and surrounding spaces are ignored, and blank names never
                 ' match.
                 Pnt1 = UCase(sPntNameL(i))
-                Pnt1 = SYDATRAUtil.EliminateSpaces(Pnt1, "LeadTrailing")
+                Pnt1 = CWBUtil.EliminateSpaces(Pnt1, "LeadTrailing")
                 Pnt2 = UCase(sPntNames(k))
-                Pnt2 = SYDATRAUtil.EliminateSpaces(Pnt2, "LeadTrailing")
+                Pnt2 = CWBUtil.EliminateSpaces(Pnt2, "LeadTrailing")
                 If Pnt1 = Pnt2 And Pnt1.Length > 0 Then
                     Answer = "Point " & sPntNames(k) & " is already defined on line " & Format(i + 1, "") & ".  Do you still want to append this point?    "
                     j = MsgBox(Answer, MsgBoxStyle.YesNo, "Duplicate Point")
@@ -187,7 +187,7 @@ Partial Public Class ChAlignFromChain
         End If
         CheckForDuplicatePoints(aPointList, UBound(aPointList) + 1)
         For i = 0 To UBound(aPointList)
-            aPointList(i) = SYDATRAUtil.EliminateSpaces(aPointList(i), "LeadTrailing")
+            aPointList(i) = CWBUtil.EliminateSpaces(aPointList(i), "LeadTrailing")
             ndx = FindPointIndex(aPointList(i))
             If ndx > 0 Then
                 ' Without chain context the type comes only from the point's own GM code, so it is
@@ -230,8 +230,8 @@ Partial Public Class ChAlignFromChain
             ' highlighting, so only this point stays lit.
             For i = 1 To View.MaxDrawWin
                 If View(i) Is Nothing = False Then
-                    View(i).SYDATRAUnhighlightAll()
-                    View(i).SYDATRAHighlightByName(sPointid)
+                    View(i).CWBUnhighlightAll()
+                    View(i).CWBHighlightByName(sPointid, 1, False)
                 End If
             Next i
         End If
@@ -258,7 +258,7 @@ Partial Public Class ChAlignFromChain
         Const WM_NOCOMMAND = &H404
 
         If m.Msg = WM_SELECTED Then
-            se = CType(m.GetLParam(GetType(SelectedElement)), SelectedElement)
+            se = CType(SelectedElementOf(m), SelectedElement)
             ' In moveable-window mode, the first element's X1 and Y1 are read as the origin, X2 as
             ' the radius and Y2 as t, before se is reset for CreateMovableFence.
             If cboPntSelect.SelectedIndex = 1 Then 'Note that the element has to be selected already
@@ -294,7 +294,7 @@ Partial Public Class ChAlignFromChain
                         View.StatusBar1.Items(2).Text = "Feature =" & OBStag(nChainNdx, 0)
                         For i = 1 To View.MaxDrawWin
                             If View(i) Is Nothing = False Then
-                                View(i).SYDATRAHighlightAllChain(OBStag(nChainNdx, 1))
+                                View(i).CWBHighlightAllChain(OBStag(nChainNdx, 1))
                             End If
                         Next i
                     Else
@@ -326,7 +326,7 @@ Partial Public Class ChAlignFromChain
                 View.UnhighlightAll()
                 DeleteMoveableFence()
             Else
-                se = CType(m.GetLParam(GetType(SelectedElement)), SelectedElement)
+                se = CType(SelectedElementOf(m), SelectedElement)
                 For j = 0 To (se.Count - 1)
                     If UsrctlSelectChainID1.chkEnterActive.Checked Then
                         'FindChain

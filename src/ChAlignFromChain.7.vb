@@ -220,8 +220,8 @@ Done:
         Dim j0 As Integer
 
         For j0 = 1 To View.MaxDrawWin
-            If View.Drawwin(j0) Is Nothing Then Continue For
-            AnnotateGeometry(View.Drawwin(j0), j0, fencefile, False, 0)
+            If View.Item(j0) Is Nothing Then Continue For
+            AnnotateGeometry(View.Item(j0), j0, fencefile, False, 0)
         Next j0
         Call ReDraw(0)
 
@@ -248,8 +248,8 @@ Done:
                     ReDim Preserve se.Name(cnt - 1)
                     se.Name(cnt - 1) = gsXYZName(i)
                     For j = 1 To View.MaxDrawWin
-                        If View.Drawwin(j) Is Nothing Then Continue For
-                        View.Drawwin(j).CWBHighlightByName(se.Name(cnt - 1), 1, False)
+                        If View.Item(j) Is Nothing Then Continue For
+                        View.Item(j).CWBHighlightByName(se.Name(cnt - 1), 1, False)
                     Next j
                 End If
             End If

@@ -7,10 +7,6 @@ Imports VB = Microsoft.VisualBasic
 Partial Public Class ChAlignFromChain
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' lParam is ByRef, so the callee gets the address of the Integer, not its value.
-    ''' </summary>
-    Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
     Dim madechanges As Boolean 'Has there been any change to the form?
     Dim theEditFile As String 'What file was passed to open.
     Dim nTbNdx As Integer 'What table were we called from

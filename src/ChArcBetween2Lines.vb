@@ -1,7 +1,5 @@
 Public Class ChArcBetween2Lines
 
-    Private Declare Function ArcBetween2Chns Lib "SDMSGeom.dll" Alias "_arcbetween2chns@80" (ByRef dX As Double, ByRef dY As Double, ByRef dZ As Double, ByRef dX1 As Double, ByRef dY1 As Double, ByRef dZ1 As Double, ByRef dX2 As Double, ByRef dY2 As Double, ByRef dZ2 As Double, ByRef dX3 As Double, ByRef dY3 As Double, ByRef dRadius As Double, ByRef iChn1 As Short, ByRef iChn2 As Short, ByRef dOff1 As Double, ByRef dOff2 As Double, ByRef iLenFil As Short, ByVal strInFile As String, ByRef iLenMsg As Short, ByVal sRetMsg As String) As Integer
-    Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
 
     ''' <summary>
     ''' Pending chain tags from Edit Tags. They are cleared by Load, Reset and a completed Apply.
@@ -727,14 +725,14 @@ Public Class ChArcBetween2Lines
 
     End Sub
     ''' <summary>
-    ''' Message 1025 carries selected elements and 1026 carries digitized coordinates. GetLParam
-    ''' copies the SelectedElement structure from lParam.
+    ''' Message 1025 carries selected elements and 1026 carries digitized coordinates.
+    ''' SelectedElementOf reads the SelectedElement that lParam carries.
     ''' </summary>
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         Dim nEnt As Int32
         Dim SelPtr As SelectedElement = Nothing ' Pointer to selected element structure
         If m.Msg = 1025 Then
-            SelPtr = CType(m.GetLParam(GetType(SelectedElement)), SelectedElement)
+            SelPtr = CType(SelectedElementOf(m), SelectedElement)
             With SelPtr
                 For nEnt = 0 To .Count - 1
                     ' An element is rejected when both ends match in X and Y to four decimals,
@@ -777,7 +775,7 @@ Public Class ChArcBetween2Lines
         ElseIf m.Msg = 1026 Then ' Get data returned from point digitizing
 
             'X,Y,Z returned here
-            SelPtr = CType(m.GetLParam(GetType(SelectedElement)), SelectedElement)
+            SelPtr = CType(SelectedElementOf(m), SelectedElement)
 
             With SelPtr
 

@@ -20,17 +20,7 @@ Public Class ChArcByRadiusAndEndpts
     Dim lSPElNdx As Integer
     Dim lEPElNdx As Integer
 
-    '** Integer return value from call to "_arcbyrad2pts@48"
-    Private Declare Function ArcByRad2Pts Lib "SDMSGeom.dll" Alias "_arcbyrad2pts@48" _
-                   (ByRef dX As Double, ByRef dY As Double, ByRef dZ As Double, _
-                    ByRef dX1 As Double, ByRef dY1 As Double, ByRef dZ1 As Double, _
-                    ByRef dX2 As Double, ByRef dY2 As Double, ByRef dZ2 As Double, _
-                    ByRef dRadius As Double, ByRef iLenMsg As Short, _
-                    ByVal sRetMsg As String) As Integer
 
-    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" _
-                   (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, _
-                    ByRef lParam As Integer) As Integer
 
     Dim frmMyCaller As System.Windows.Forms.Form        ' Pointer to form that called this one.
     Public Property myCaller() As System.Windows.Forms.Form
@@ -416,7 +406,7 @@ Public Class ChArcByRadiusAndEndpts
         ' Enter box is checked, else to the end point's, so with several elements the last name
         ' stays.
         If m.Msg = 1025 Then
-            lPointer = m.GetLParam(GetType(SelectedElement))
+            lPointer = SelectedElementOf(m)
             structElement = CType(lPointer, SelectedElement)
             For iCt = 0 To structElement.Count - 1
 
@@ -428,7 +418,7 @@ Public Class ChArcByRadiusAndEndpts
             Next
 
         ElseIf m.Msg = 1026 Then
-            lPointer = m.GetLParam(GetType(SelectedElement))
+            lPointer = SelectedElementOf(m)
             structElement = CType(lPointer, SelectedElement)
 
             For iCt = 0 To structElement.Count - 1

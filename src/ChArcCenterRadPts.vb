@@ -28,9 +28,6 @@ Public Class ChArcCenterRadPts
     End Property
 #End Region
 
-#Region " User32 "
-    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
-#End Region
 
 #Region " Form Functions and Procedures "
     Private strTagValue As String
@@ -484,7 +481,7 @@ Public Class ChArcCenterRadPts
 
         ' Picked elements supply point names, or a chain ID with its end coordinates.
         If m.Msg = 1025 Then
-            sele = CType(m.GetLParam(GetType(SelectedElement)), SelectedElement)
+            sele = CType(SelectedElementOf(m), SelectedElement)
             For pChain = 0 To sele.Count - 1
                 'Check in Radius Options
                 If UsrctlRefPointXY1.chkEnterActive.Checked Then
@@ -509,7 +506,7 @@ Public Class ChArcCenterRadPts
             Next
         ElseIf m.Msg = 1026 Then
             ' Digitized elements supply coordinates only. Y goes to northing and X to easting.
-            sele = CType(m.GetLParam(GetType(SelectedElement)), SelectedElement)
+            sele = CType(SelectedElementOf(m), SelectedElement)
             For pNdx = 0 To sele.Count - 1
                 If UsrctlRefPointXY1.chkDigitizeActive.Checked Then
                     UsrctlRefPointXY1.txtNorthing.Text = Format(Val(sele.Y1(pNdx)), "0.0000")

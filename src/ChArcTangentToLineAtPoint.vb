@@ -11,7 +11,6 @@ Public Class ChArcTangentToLineAtPoint
     Private sAng() As String = New String(3) {}
     Private bEnterRefPoint, bChk1, bChk2, bLen As Boolean
     Private bTempGraphics As Boolean
-    Private Declare Function ArcTan2LineAtPt Lib "SDMSGeom.dll" Alias "_arctan2lineatpt@76" (ByRef dX As Double, ByRef dY As Double, ByRef dZ As Double, ByRef dX1 As Double, ByRef dY1 As Double, ByRef dZ1 As Double, ByRef dX2 As Double, ByRef dY2 As Double, ByRef dZ2 As Double, ByRef dRadius As Double, ByRef dArcLen As Double, ByRef iChn1 As Short, ByRef iALAng As Short, ByRef iLenAng As Short, ByVal strAngle As String, ByRef iLenFil As Short, ByVal strInFile As String, ByRef iLenMsg As Short, ByVal sRetMsg As String) As Integer
     Private frmMyCaller As System.Windows.Forms.Form
     ''' <summary>
     ''' This is the form that receives message 1044 when this dialog closes.
@@ -36,7 +35,6 @@ Public Class ChArcTangentToLineAtPoint
             nTbNdx = Value
         End Set
     End Property
-    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
 
     ''' <summary>
     ''' Exactly one of the length box and the angle control is enabled at any time.
@@ -649,7 +647,7 @@ Public Class ChArcTangentToLineAtPoint
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         Dim i As Integer
         If (m.Msg = 1025) Then
-            Dim mySelect As SelectedElement = CType(m.GetLParam(GetType(SelectedElement)), SelectedElement)
+            Dim mySelect As SelectedElement = CType(SelectedElementOf(m), SelectedElement)
             For i = 0 To mySelect.Count - 1
                 ' Each element goes to the first active target, in the order line, arc, first
                 ' point, second point. Lines and arcs whose ends match at 4 decimals are ignored.
@@ -677,7 +675,7 @@ Public Class ChArcTangentToLineAtPoint
                 End If
             Next
         ElseIf (m.Msg = 1026) Then
-            Dim myDigitize As SelectedElement = CType(m.GetLParam(GetType(SelectedElement)), SelectedElement)
+            Dim myDigitize As SelectedElement = CType(SelectedElementOf(m), SelectedElement)
             For i = 0 To myDigitize.Count - 1
                 If (UsrctlRefPointXY1.chkDigitizeActive.Checked) Then
                     ' Y goes to Northing and X to Easting, rounded to 4 decimals.

@@ -5,30 +5,8 @@
 ''' </summary>
 Public Class ChBestFitLineArc
 
-    Private Declare Function ptatStationOffset Lib "SDMSGeom.dll" Alias "_ptatstationoffset@48" ( _
-        ByRef dX As Double, ByRef dY As Double, ByRef dZ As Double, _
-        ByRef nID As Short, ByRef dSta As Double, ByRef dOff As Double, _
-        ByRef lLenFil As Short, _
-        ByRef szFilename As String, _
-        ByRef lLenAliFil As Short, _
-        ByRef szAliFilename As String, _
-        ByRef lLenMsg As Short, _
-        ByRef sRetMsg As String) _
-    As Integer
 
-    Private Declare Function ArcByRad2Pts Lib "SDMSGeom.dll" Alias "_arcbyrad2pts@48" ( _
-        ByRef dX As Double, ByRef dY As Double, ByRef dZ As Double, _
-        ByRef dX1 As Double, ByRef dY1 As Double, ByRef dZ1 As Double, _
-        ByRef dX2 As Double, ByRef dY2 As Double, ByRef dZ2 As Double, _
-        ByRef dRadius As Double, _
-        ByRef iLenMsg As Short, _
-        ByRef sRetMsg As String) _
-    As Integer
 
-    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, _
-            ByVal wMsg As Integer, _
-            ByVal wParam As Integer, _
-            ByRef lParam As Integer) As Integer
 
     Private madechanges As Boolean
     Private theEditFile As String
@@ -2221,9 +2199,8 @@ Public Class ChBestFitLineArc
 
         If m.Msg = 1027 Then
 
-            ' GetLParam copies the structure lParam points to into a SelectedElement. The sender
-            ' must pass a pointer to that layout.
-            sel1 = CType(m.GetLParam(GetType(SelectedElement)), SelectedElement)
+            ' lParam carries the sender's SelectedElement, read back with SelectedElementOf.
+            sel1 = CType(SelectedElementOf(m), SelectedElement)
 
             If cboPntSelect.SelectedIndex = 1 Then
                 ' Process Moveable Fence
@@ -2305,7 +2282,7 @@ Public Class ChBestFitLineArc
                 My.Forms.View.UnhighlightAll()
                 DeleteMoveableFence()
             Else
-                sel1 = CType(m.GetLParam(GetType(SelectedElement)), SelectedElement)
+                sel1 = CType(SelectedElementOf(m), SelectedElement)
                 For i = 0 To sel1.Count - 1
                     If UsrctlSelectChainID1.chkEnterActive.Checked = True Then
                         nChnNumbr = FindChainIndex(sel1.ChainID(i))

@@ -1,20 +1,6 @@
 Imports System.Runtime.InteropServices
 
 Public Class ChChainFromAli
-    Private Declare Function ChainFromAlignment Lib "SDMSGeom.dll" Alias "_chainfromalignment@44" _
-                             (ByRef dBegSta As Double, ByRef dEndSta As Double, ByRef dBegOff As Double, _
-                             ByRef dEndOff As Double, ByRef nID As Short, ByRef lLenAliFil As Short, _
-                             ByVal szAliFilename As String, ByRef lLenOutFil As Short, _
-                             ByVal szOutFilename As String, ByRef lLenMsg As Short, _
-                             ByVal sRetMsg As String) As Integer
-    Private Declare Function FindStationAtXY Lib "SDMSGeom.dll" Alias "_findstationatxy@32" _
-                             (ByRef dX As Double, ByRef dY As Double, _
-                              ByRef iLenHA As Integer, ByVal szAliFileName As String, _
-                              ByRef dStation As Double, ByRef dOffset As Double, _
-                              ByRef iLenMsg As Integer, ByVal sRetMsg As String) As Integer
-    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" _
-                             (ByVal hwnd As IntPtr, ByVal wMsg As Integer, _
-                              ByVal wParam As Integer, ByRef lParam As Integer) As Integer
 
     Private strTagValue As String
     Private lFCPntNdx As Integer
@@ -393,8 +379,8 @@ Public Class ChChainFromAli
     End Sub
 
     ''' <summary>
-    ''' 1025-1028 arrive from the map view with lParam pointing to a SelectedElement. GetLParam
-    ''' marshals a copy of it.
+    ''' 1025-1028 arrive from the map view with lParam carrying a SelectedElement, which
+    ''' SelectedElementOf reads back.
     ''' </summary>
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         Dim db1, db2, dTestStatNum, dTestOffsetNum As Double
@@ -405,7 +391,7 @@ Public Class ChChainFromAli
         Dim lLenAliFil, lLenHA, lLenMsg As Integer
 
         If m.Msg = 1027 Then       'Select
-            SelectedElem = CType(m.GetLParam(GetType(SelectedElement)), SelectedElement)
+            SelectedElem = CType(SelectedElementOf(m), SelectedElement)
             For i = 0 To SelectedElem.Count - 1
                 If UsrctlAlignStaRng1.chkEnterActiveBegin.Checked Then
                     nResponse = FindHAIndex(SelectedElem.ChainID(i))
@@ -428,7 +414,7 @@ Public Class ChChainFromAli
                 End If
             Next
         ElseIf m.Msg = 1026 Then       'Digitize
-            SelectedElem = CType(m.GetLParam(GetType(SelectedElement)), SelectedElement)
+            SelectedElem = CType(SelectedElementOf(m), SelectedElement)
             For i = 0 To SelectedElem.Count - 1
                 ' Call for locator
                 If UsrctlAlignStaRng1.chkDigitizeActiveBegin.Checked Then
@@ -485,7 +471,7 @@ Public Class ChChainFromAli
                 End If
             Next
         ElseIf m.Msg = 1025 Then       'Highlight
-            SelectedElem = CType(m.GetLParam(GetType(SelectedElement)), SelectedElement)
+            SelectedElem = CType(SelectedElementOf(m), SelectedElement)
             For i = 0 To SelectedElem.Count - 1
                 If UsrctlAlignStaRng1.chkEnterActiveBegin.Checked = True Then
                     For n = 0 To UsrctlAlignStaRng1.cboAlignment.Items.Count - 1

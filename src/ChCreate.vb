@@ -14,10 +14,6 @@ Public Class ChCreate
     Private bChanged As Boolean
     Private frmMyCaller As frmCogoChains
 
-    ''' <summary>
-    ''' lParam is ByRef, so the receiver gets the address of the Integer rather than its value.
-    ''' </summary>
-    Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
 
     Public Property myCaller() As Form
         Get
@@ -408,9 +404,8 @@ AddInsertPointExit:
 
         ' Take care of point id selected.
         If m.Msg = 1027 Then
-            ' lParam must point to a block laid out as SelectedElement, or the marshalling reads
-            ' garbage.
-            seArr = CType(m.GetLParam(GetType(SelectedElement)), SelectedElement)
+            ' lParam must carry a SelectedElement (see SendMessage), or reading it back fails.
+            seArr = CType(SelectedElementOf(m), SelectedElement)
             ' Each pass overwrites the picker and status bar, so only the last selected element
             ' stays shown.
             For nCount = 0 To seArr.Count - 1
@@ -430,7 +425,7 @@ AddInsertPointExit:
 
         ElseIf m.Msg = 1025 Then
             ' Every selected point goes through AddInsertPoint using the current mode.
-            seArr = CType(m.GetLParam(GetType(SelectedElement)), SelectedElement)
+            seArr = CType(SelectedElementOf(m), SelectedElement)
             For nCount = 0 To seArr.Count - 1
                 nPointIndex = FindPointIndex(seArr.Name(nCount))
                 If nPointIndex > 0 Then

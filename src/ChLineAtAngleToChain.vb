@@ -21,8 +21,6 @@ Public Class ChLineAtAngleToChain
     Dim nTbNdx As Integer
     Dim frmMyCaller As System.Windows.Forms.Form
 
-    Private Declare Function LineThruPnt Lib "SDMSGeom.dll" Alias "_linethrupnt@88" (ByRef dXpnt As Double, ByRef dYpnt As Double, ByRef dZpnt As Double, ByRef dX1 As Double, ByRef dY1 As Double, ByRef dZ1 As Double, ByRef dX2 As Double, ByRef dY2 As Double, ByRef dZ2 As Double, ByRef dDist1 As Double, ByRef dDist2 As Double, ByRef iOpt1 As Short, ByRef iOpt2 As Short, ByRef iLenAng As Short, ByRef szAngle As String, ByRef iCommand As Short, ByRef iChnID As Short, ByRef iChnElm As Short, ByRef iLenFil As Short, ByRef szFileName As String, ByRef iLenMsg As Short, ByRef sRetMsg As String) As Integer
-    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
 
     Public Property myCaller() As System.Windows.Forms.Form
         Get
@@ -335,7 +333,7 @@ Public Class ChLineAtAngleToChain
         ' positions. When several elements arrive, each one overwrites the previous, so the last
         ' one wins.
         If m.Msg = 1025 Then
-            SelectedElem = m.GetLParam(GetType(SelectedElement))
+            SelectedElem = SelectedElementOf(m)
             With SelectedElem
                 For i = 0 To .Count - 1
                     ' A segment whose ends match to four decimals has zero length and cannot set a
@@ -359,7 +357,7 @@ Public Class ChLineAtAngleToChain
                 Next
             End With
         ElseIf m.Msg = 1026 Then
-            SelectedElem = m.GetLParam(GetType(SelectedElement))
+            SelectedElem = SelectedElementOf(m)
             With SelectedElem
                 For i = 0 To .Count - 1
                     ' Only digitized positions fill the typed coordinates, northing from Y and

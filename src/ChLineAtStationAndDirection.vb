@@ -1,26 +1,6 @@
 Imports System.Runtime.InteropServices
 
 Public Class ChLineAtStationAndDirection
-    ''' <summary>
-    ''' The alias suffix is the stdcall argument byte count: 12 ByRef parameters at 4 bytes each
-    ''' give 48. These bindings therefore match only a 32-bit process, and any change to the
-    ''' parameter list must change the alias too.
-    ''' </summary>
-    Private Declare Function ptatStationOffset Lib "SDMSGeom.dll" Alias "_ptatstationoffset@48" (ByRef dX As Double, ByRef dY As Double, ByRef dZ As Double, ByRef nID As Short, ByRef dSta As Double, ByRef dOff As Double, ByRef lLenFil As Short, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef szFilename As String, ByRef lLenAliFil As Short, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef szAliFilename As String, ByRef lLenMsg As Short, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef sRetMsg As String) As Integer
-    ''' <summary>
-    ''' 22 ByRef parameters at 4 bytes give the 88 in the alias. Each string argument is a buffer
-    ''' paired with its length argument.
-    ''' </summary>
-    Private Declare Function LineThruPnt Lib "SDMSGeom.dll" Alias "_linethrupnt@88" (ByRef dXpnt As Double, ByRef dYpnt As Double, ByRef dZpnt As Double, ByRef dX1 As Double, ByRef dY1 As Double, ByRef dZ1 As Double, ByRef dX2 As Double, ByRef dY2 As Double, ByRef dZ2 As Double, ByRef dDist1 As Double, ByRef dDist2 As Double, ByRef iOpt1 As Short, ByRef iOpt2 As Short, ByRef iLenAng As Short, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef szAngle As String, ByRef iCommand As Short, ByRef iChnID As Short, ByRef iChnElm As Short, ByRef iLenFil As Short, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef szFileName As String, ByRef iLenMsg As Short, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef sRetMsg As String) As Integer
-    ''' <summary>
-    ''' 8 parameters at 4 bytes give 32. On success sRetMsg carries the station text, not a message.
-    ''' </summary>
-    Private Declare Function FindStationAtXY Lib "SDMSGeom.dll" Alias "_findstationatxy@32" (ByRef dX As Double, ByRef dY As Double, ByRef iLenHA As Int32, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef szAliFileName As String, ByRef dStation As Double, ByRef dOffset As Double, ByRef iLenMsg As Int32, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef sRetMsg As String) As Int32
-    ''' <summary>
-    ''' lParam is passed by reference, so the receiver gets the address of the value, valid only
-    ''' during this synchronous call.
-    ''' </summary>
-    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
 
     ''' <summary>
     ''' Tag text from Edit Tags for the next chain; cleared on Load, on Reset and after each chain.
@@ -412,7 +392,7 @@ Public Class ChLineAtStationAndDirection
         Dim lLenHAMax As Integer
         If m.Msg = WM_DRAWSELECTION Then
             'A Point was selected, see if looking for one
-            pv = CType(m.GetLParam(GetType(SelectedElement)), SelectedElement)
+            pv = CType(SelectedElementOf(m), SelectedElement)
             ' Each element rewrites the same status bar items, so the last one in the selection
             ' decides what is shown.
             For j = 0 To pv.Count - 1
@@ -431,7 +411,7 @@ Public Class ChLineAtStationAndDirection
             Next
         ElseIf m.Msg = WM_DIGITIZEPOINT Then
             'A Point was Digitized, see if looking for one
-            pv = CType(m.GetLParam(GetType(SelectedElement)), SelectedElement)
+            pv = CType(SelectedElementOf(m), SelectedElement)
             For j = 0 To pv.Count - 1
                 'An alignment was selected
                 If Me.UsrctlAlignSta1.chkDigitizeActive.Checked Then
@@ -459,7 +439,7 @@ Public Class ChLineAtStationAndDirection
             Next
         ElseIf m.Msg = WM_DRAWPOINTNAME Then
             'A name was selected, see if looking for one
-            pv = CType(m.GetLParam(GetType(SelectedElement)), SelectedElement)
+            pv = CType(SelectedElementOf(m), SelectedElement)
             For j = 0 To pv.Count - 1
                 'An alignment was selected
                 If Me.UsrctlAlignSta1.chkEnterActive.Checked Then

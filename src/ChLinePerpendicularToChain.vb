@@ -1,6 +1,4 @@
 Public Class ChLinePerpendicularToChain
-    Private Declare Function LineThruPnt Lib "SDMSGeom.dll" Alias "_linethrupnt@88" (ByRef dXpnt As Double, ByRef dYpnt As Double, ByRef dZpnt As Double, ByRef dX1 As Double, ByRef dY1 As Double, ByRef dZ1 As Double, ByRef dX2 As Double, ByRef dY2 As Double, ByRef dZ2 As Double, ByRef dDist1 As Double, ByRef dDist2 As Double, ByRef iOpt1 As Short, ByRef iOpt2 As Short, ByRef iLenAng As Short, ByVal szAngle As String, ByRef iCommand As Short, ByRef iChnID As Short, ByRef iChnElm As Short, ByRef iLenFil As Short, ByVal szFileName As String, ByRef iLenMsg As Short, ByVal sRetMsg As String) As Integer
-    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
     ''' <summary>
     ''' Tags from Edit Tags for the next chain, cleared on Load, Reset and after a successful Apply.
     ''' </summary>
@@ -369,7 +367,7 @@ FinishUp:
         ' Message 1025 carries selected elements. Each element is routed to the first active pick
         ' box, and with several elements the last one wins.
         If m.Msg = 1025 Then
-            tSelect = m.GetLParam(GetType(SelectedElement))
+            tSelect = SelectedElementOf(m)
             For idx = 0 To tSelect.Count - 1
                 ' A segment whose ends match to 4 decimals (e.g. X 1.00001 and 1.00004 both give
                 ' "1.0000") is treated as zero length. It is not taken as the reference chain and
@@ -393,7 +391,7 @@ FinishUp:
                 End If
             Next idx
         ElseIf m.Msg = 1026 Then
-            tSelect = m.GetLParam(GetType(SelectedElement))
+            tSelect = SelectedElementOf(m)
             For idx = 0 To tSelect.Count - 1
                 If UsrctlRefPointXY1.chkDigitizeActive.Checked Then
                     UsrctlRefPointXY1.txtNorthing.Text = Format(Val(tSelect.Y1(idx)), "0.0000")

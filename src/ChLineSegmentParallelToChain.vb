@@ -4,15 +4,6 @@ Imports VB = Microsoft.VisualBasic
 Public Class ChLineSegmentParallelToChain
 
     ''' <summary>
-    ''' Both length arguments and the buffers go to SDMSGeom.dll. sRetMsg must be a preset string
-    ''' whose length is passed in iLenMsg, because the DLL writes its message back into that buffer.
-    ''' </summary>
-    Private Declare Function ChainParallel Lib "SDMSGeom.dll" Alias "_chainparallel@36" (ByRef dOffset As Double, ByRef iRefPt As Short, ByRef iNewPt As Short, ByRef iLenInFil As Short, ByVal szInFileName As String, ByRef iLenOutFil As Short, ByVal szOutFileName As String, ByRef iLenMsg As Short, ByVal sRetMsg As String) As Integer
-    ''' <summary>
-    ''' Used only to notify the calling form when this dialog closes.
-    ''' </summary>
-    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
-    ''' <summary>
     ''' Tags entered through Edit Tags are held here until Apply. Apply and Reset both clear them.
     ''' </summary>
     Private strTagValue As String
@@ -442,8 +433,8 @@ Public Class ChLineSegmentParallelToChain
         ' 1025 carries selected elements and 1026 carries digitized coordinates. Both arrive as a
         ' SelectedElement in lParam.
         If m.Msg = 1025 Then
-            ' GetLParam marshals the pointed-to data into a new managed object.
-            sel = m.GetLParam(GetType(SelectedElement))
+            ' SelectedElementOf reads back the SelectedElement that lParam carries.
+            sel = SelectedElementOf(m)
             For lCtr = 0 To sel.Count - 1
                 'Note the formatting of numbers to 4 decimal places is necessary to compare to 4 places
                 'This is needed when a Chain and Point are digitized at same location
@@ -460,7 +451,7 @@ Public Class ChLineSegmentParallelToChain
                 End If
             Next lCtr
         ElseIf m.Msg = 1026 Then
-            sel = m.GetLParam(GetType(SelectedElement))
+            sel = SelectedElementOf(m)
             For lCtr = 0 To sel.Count - 1
                 If (UsrctlOffsetGrp1.UsrctlRefPointXY1.chkDigitizeActive.Checked = True) Then
                     ' Y1 fills Northing and X1 fills Easting, each at four decimal places.

@@ -29,15 +29,7 @@ Public Class ChLineThruPointAtDirection
     Private nTbNdx As Integer
     Private frmMyCaller As Form
 
-    Private Declare Function LineThruPnt Lib "SDMSGeom.dll" Alias "_linethrupnt@88" (ByRef dXpnt As Double, ByRef dYpnt As Double, ByRef dZpnt As Double, ByRef dX1 As Double, _
-                                                                                    ByRef dY1 As Double, ByRef dZ1 As Double, ByRef dX2 As Double, ByRef dY2 As Double, _
-                                                                                    ByRef dZ2 As Double, ByRef dDist1 As Double, ByRef dDist2 As Double, ByRef iOpt1 As Short, _
-                                                                                    ByRef iOpt2 As Short, ByRef iLenAng As Short, ByVal szAngle As String, ByRef iCommand As Short, _
-                                                                                    ByRef iChnID As Short, ByRef iChnElm As Short, ByRef iLenFil As Short, _
-                                                                                    ByVal szFileName As String, ByRef iLenMsg As Short, ByVal sRetMsg As String) As Integer
 
-    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, _
-                                                               ByVal wParam As Integer, ByRef lParam As Integer) As Integer
 
 
     Public Property myCaller() As Form
@@ -425,7 +417,7 @@ Public Class ChLineThruPointAtDirection
                 'get the structure to manipulate
                 Dim SelectedGeometry As SelectedElement
 
-                SelectedGeometry = m.GetLParam(GetType(SelectedElement))
+                SelectedGeometry = SelectedElementOf(m)
 
                 'loop through all of the selected geometry
                 Dim zz As Integer
@@ -592,7 +584,7 @@ Public Class ChLineThruPointAtDirection
                 'get the structure to manipulate
                 Dim DigitizedGeometry As SelectedElement
 
-                DigitizedGeometry = m.GetLParam(GetType(SelectedElement))
+                DigitizedGeometry = SelectedElementOf(m)
 
                 'loop through all of the digitize geometry
                 Dim zz As Integer

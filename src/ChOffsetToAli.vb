@@ -11,17 +11,6 @@ Public Class ChOffsetToAli
     Private sEndOff As String
     Private nTbNdx As Integer
     Private frmMyCaller As Windows.Forms.Form
-    ''' <summary>
-    ''' The alias is the stdcall-decorated export name, and its suffix is the argument byte count
-    ''' (11 four-byte arguments). It must match the parameter list exactly. Each ByVal String goes
-    ''' out as a writable ANSI buffer with its length passed beside it.
-    ''' </summary>
-    Private Declare Function ChainFromAlignment Lib "SDMSGeom.dll" Alias "_chainfromalignment@44" (ByRef dBegSta As Double, ByRef dEndSta As Double, ByRef dBegOff As Double, ByRef dEndOff As Double, ByRef nID As Short, ByRef lLenAliFil As Short, ByVal szAliFilename As String, ByRef lLenOutFil As Short, ByVal szOutFilename As String, ByRef lLenMsg As Short, ByVal sRetMsg As String) As Integer
-    ''' <summary>
-    ''' Same decoration rule: 8 four-byte arguments give the 32 suffix.
-    ''' </summary>
-    Private Declare Function FindStationAtXY Lib "SDMSGeom.dll" Alias "_findstationatxy@32" (ByRef dX As Double, ByRef dY As Double, ByRef iLenHA As Integer, ByVal szAliFileName As String, ByRef dStation As Double, ByRef dOffset As Double, ByRef iLenMsg As Integer, ByVal sRetMsg As String) As Integer
-    Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
     Public Property myCaller() As Windows.Forms.Form
         Get
             Return frmMyCaller
@@ -472,7 +461,7 @@ Public Class ChOffsetToAli
             Dim myType As Type = _
             GetType(SelectedElement)
             Dim selection As SelectedElement = _
-            CType(m.GetLParam(myType), _
+            CType(SelectedElementOf(m), _
             SelectedElement)
             For nNdx = 0 To selection.Count - 1
                 If UsrctlAlignStaRng1.chkEnterActiveBegin.Checked = True Then 'begin station
@@ -502,7 +491,7 @@ Public Class ChOffsetToAli
             Dim myType As Type = _
             GetType(SelectedElement)
             Dim selection As SelectedElement = _
-            CType(m.GetLParam(myType), _
+            CType(SelectedElementOf(m), _
             SelectedElement)
             For nNdx = 0 To selection.Count - 1
                 'Digitize point
@@ -550,7 +539,7 @@ Public Class ChOffsetToAli
             Dim myType As Type = _
             GetType(SelectedElement)
             Dim selection As SelectedElement = _
-            CType(m.GetLParam(myType), _
+            CType(SelectedElementOf(m), _
             SelectedElement)
             For nNdx = 0 To selection.Count - 1
                 If UsrctlAlignStaRng1.chkEnterActiveBegin.Checked = True Or UsrctlAlignStaRng1.chkEnterActiveEnd.Checked = True Then 'begin or end sta

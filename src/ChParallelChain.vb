@@ -8,12 +8,6 @@ Public Class ChParallelChain
 
 #Region "Variables"
 
-    ''' <summary>
-    ''' Stdcall export whose nine arguments take 36 bytes, one 4-byte pointer each. File names and
-    ''' the message buffer go with their lengths, and the callee writes its message into sRetMsg up
-    ''' to iLenMsg characters.
-    ''' </summary>
-    Private Declare Function ChainParallel Lib "SDMSGeom.dll" Alias "_chainparallel@36" (ByRef dOffset As Double, ByRef iRefPt As Short, ByRef iNewPt As Short, ByRef iLenInFil As Short, ByVal szInFileName As String, ByRef iLenOutFil As Short, ByVal szOutFileName As String, ByRef iLenMsg As Short, ByVal sRetMsg As String) As Integer
 
     Private strTagValue As String
     Private lFCPntNdx As Integer
@@ -58,11 +52,6 @@ Public Class ChParallelChain
         End Set
     End Property
 
-    ''' <summary>
-    ''' lParam is ByRef, so the receiver gets the address of the Int32 rather than its value.
-    ''' SendMessage is synchronous, so the address stays valid for the call.
-    ''' </summary>
-    Public Overloads Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Int32, ByVal wParam As Int32, ByRef lParam As Int32) As Integer
 
 #End Region
 
@@ -549,7 +538,7 @@ SkipToNextArrayElement:
         If m.Msg = 1025 Then
 
 
-            Dim oData As SelectedElement = m.GetLParam(GetType(SelectedElement))
+            Dim oData As SelectedElement = SelectedElementOf(m)
             Dim i As Integer
 
             For i = 0 To oData.Count - 1
@@ -563,7 +552,7 @@ SkipToNextArrayElement:
         ElseIf m.Msg = 1026 Then
 
             ' Digitize message: Y goes to Northing and X to Easting, rounded to 4 decimals.
-            Dim oData As SelectedElement = m.GetLParam(GetType(SelectedElement))
+            Dim oData As SelectedElement = SelectedElementOf(m)
             Dim i As Integer
 
             For i = 0 To oData.Count - 1

@@ -6,16 +6,10 @@ Imports System.IO
 
 Imports SDMSProcessor.modCydedor
 Imports SDMSProcessor.modSettings
-Imports SDMSProcessor.modSEDisk
-Imports SDMSProcessor.modGlobal
 Imports System.Math
 
 
 Partial Module Module1
-    ''' <summary>
-    ''' Elevation value meaning "no height"; WriteSOE then leaves the height off the G 04 record.
-    ''' </summary>
-    Public Const NULL_ELEVATION As Double = -99999
 
 
     ''=================================================

@@ -1,6 +1,5 @@
 Imports Microsoft.VisualBasic.Compatibility
 Partial Module Module1
-    Public Const NULL_ELEVATION As Double = -99999
     Public Sub WriteXYZ(ByVal XYZIn As String)
 
         Dim moeda1 As Short

@@ -122,7 +122,7 @@ Partial Module Module1
 
                                 ' Only the azimuth is written. The distance returned in dLngRad is
                                 ' not used.
-                                SYDATRAUtil.ComputeBearingAndDistance(4, gfXYZEasting(OBSint(x, 1)), _
+                                CWBUtil.ComputeBearingAndDistance(4, gfXYZEasting(OBSint(x, 1)), _
                                                               gfXYZNorthing(OBSint(x, 1)), _
                                                               gfXYZEasting(OBSint(x, 2)), _
                                                               gfXYZNorthing(OBSint(x, 2)), _
@@ -169,7 +169,7 @@ Partial Module Module1
 
                                 '  If any of the necessary x, y values are missing,
                                 '  then we can't calculate anything with that element.
-                                bCurveExists = SYDATRAUtil.ComputeCenter(gfXYZEasting(OBSint(n1, 1)), _
+                                bCurveExists = CWBUtil.ComputeCenter(gfXYZEasting(OBSint(n1, 1)), _
                                                          gfXYZNorthing(OBSint(n1, 1)), _
                                                          gfXYZEasting(OBSint(n1, 2)), _
                                                          gfXYZNorthing(OBSint(n1, 2)), _
@@ -194,7 +194,7 @@ Partial Module Module1
                                 For x = nEnd To n1
                                     If gfXYZEasting(OBSint(x, 1)) <> 0 And gfXYZNorthing(OBSint(x, 1)) <> 0 _
                                        And gfXYZEasting(OBSint(x, 2)) <> 0 And gfXYZNorthing(OBSint(x, 2)) <> 0 Then
-                                        SYDATRAUtil.ComputeBearingAndDistance(4, gfXYZEasting(OBSint(x, 1)), _
+                                        CWBUtil.ComputeBearingAndDistance(4, gfXYZEasting(OBSint(x, 1)), _
                                                                   gfXYZNorthing(OBSint(x, 1)), _
                                                                   gfXYZEasting(OBSint(x, 2)), _
                                                                   gfXYZNorthing(OBSint(x, 2)), _
@@ -228,7 +228,7 @@ Partial Module Module1
                             If nCurveFirst = 0 Then 'no inserts before curve
                                 If gfXYZEasting(OBSint(n1, 1)) <> 0 And gfXYZNorthing(OBSint(n1, 1)) <> 0 _
                                    And gfXYZEasting(OBSint(n1, 2)) <> 0 And gfXYZNorthing(OBSint(n1, 2)) <> 0 Then
-                                    SYDATRAUtil.ComputeBearingAndDistance(4, gfXYZEasting(OBSint(n1, 1)), _
+                                    CWBUtil.ComputeBearingAndDistance(4, gfXYZEasting(OBSint(n1, 1)), _
                                                               gfXYZNorthing(OBSint(n1, 1)), _
                                                               gfXYZEasting(OBSint(n1, 2)), _
                                                               gfXYZNorthing(OBSint(n1, 2)), _
@@ -257,7 +257,7 @@ Partial Module Module1
                                 ' A reverse curve needs a fifth point, the end of row n1+3, so it
                                 ' is only tried while that row is still in this chain.
                                 If OBStag(n1 + 3, 1) = strChain Then
-                                    bCurveSecond = SYDATRAUtil.ComputeReverseCurve(gfXYZEasting(OBSint(n1, 1)), _
+                                    bCurveSecond = CWBUtil.ComputeReverseCurve(gfXYZEasting(OBSint(n1, 1)), _
                                                                   gfXYZNorthing(OBSint(n1, 1)), _
                                                                   gfXYZEasting(OBSint(n1, 2)), _
                                                                   gfXYZNorthing(OBSint(n1, 2)), _
@@ -294,10 +294,10 @@ Partial Module Module1
                                     PrintLine(nFileNumber, "YELE2=" & CStr(gfXYZNorthing(OBSint(n1 + 1, 2))))
                                     PrintLine(nFileNumber, "ZELE2=" & CStr(gfXYZElevation(OBSint(n1 + 1, 2))))
                                     PrintLine(nFileNumber, "AZRAD=" & CStr(dadr))
-                                    SYDATRAUtil.ComputeBearingAndDistance(4, xc, yc, gfXYZEasting(OBSint(n1, 2)), gfXYZNorthing(OBSint(n1, 2)), dLngRad, dAzRad)
-                                    SYDATRAUtil.ComputeBearingAndDistance(4, xc, yc, gfXYZEasting(OBSint(n1 + 1, 2)), gfXYZNorthing(OBSint(n1 + 1, 2)), dLngRad, dAzRad2)
+                                    CWBUtil.ComputeBearingAndDistance(4, xc, yc, gfXYZEasting(OBSint(n1, 2)), gfXYZNorthing(OBSint(n1, 2)), dLngRad, dAzRad)
+                                    CWBUtil.ComputeBearingAndDistance(4, xc, yc, gfXYZEasting(OBSint(n1 + 1, 2)), gfXYZNorthing(OBSint(n1 + 1, 2)), dLngRad, dAzRad2)
                                     PrintLine(nFileNumber, "STANG=" & CStr(dAzRad))
-                                    SYDATRAUtil.dgpcsw_vb(dAzRad, dAzRad2, US, sw_ang)
+                                    CWBUtil.dgpcsw_vb(dAzRad, dAzRad2, US, sw_ang)
                                     PrintLine(nFileNumber, "SWANG=" & CStr(sw_ang))
                                     PrintLine(nFileNumber, "CSYMB=A")
                                     PrintLine(nFileNumber, "PROFFLAG=0")
@@ -316,10 +316,10 @@ Partial Module Module1
                                     PrintLine(nFileNumber, "YELE2=" & CStr(gfXYZNorthing(OBSint(n1 + 2, 2))))
                                     PrintLine(nFileNumber, "ZELE2=" & CStr(gfXYZElevation(OBSint(n1 + 2, 2))))
                                     PrintLine(nFileNumber, "AZRAD=" & CStr(dadr2))
-                                    SYDATRAUtil.ComputeBearingAndDistance(4, xc2, yc2, gfXYZEasting(OBSint(n1 + 1, 2)), gfXYZNorthing(OBSint(n1 + 1, 2)), dLngRad, dAzRad)
-                                    SYDATRAUtil.ComputeBearingAndDistance(4, xc2, yc2, gfXYZEasting(OBSint(n1 + 2, 2)), gfXYZNorthing(OBSint(n1 + 2, 2)), dLngRad, dAzRad2)
+                                    CWBUtil.ComputeBearingAndDistance(4, xc2, yc2, gfXYZEasting(OBSint(n1 + 1, 2)), gfXYZNorthing(OBSint(n1 + 1, 2)), dLngRad, dAzRad)
+                                    CWBUtil.ComputeBearingAndDistance(4, xc2, yc2, gfXYZEasting(OBSint(n1 + 2, 2)), gfXYZNorthing(OBSint(n1 + 2, 2)), dLngRad, dAzRad2)
                                     PrintLine(nFileNumber, "STANG=" & CStr(dAzRad))
-                                    SYDATRAUtil.dgpcsw_vb(dAzRad, dAzRad2, US2, sw_ang)
+                                    CWBUtil.dgpcsw_vb(dAzRad, dAzRad2, US2, sw_ang)
                                     PrintLine(nFileNumber, "SWANG=" & CStr(sw_ang))
                                     PrintLine(nFileNumber, "CSYMB=A")
                                     PrintLine(nFileNumber, "PROFFLAG=0")
@@ -330,7 +330,7 @@ Partial Module Module1
 
                                     '  If any of the necessary x, y values are missing,
                                     '  then we can't calculate anything with that curve.
-                                    bCurveExists = SYDATRAUtil.ComputeCenter(gfXYZEasting(OBSint(n1, 2)), _
+                                    bCurveExists = CWBUtil.ComputeCenter(gfXYZEasting(OBSint(n1, 2)), _
                                                                   gfXYZNorthing(OBSint(n1, 2)), _
                                                                   gfXYZEasting(OBSint(n1 + 1, 2)), _
                                                                   gfXYZNorthing(OBSint(n1 + 1, 2)), _
@@ -357,7 +357,7 @@ Partial Module Module1
                                     ' The chain starts on a curve point, so the curve runs through
                                     ' the start of row n1, the start of row n1+1 and the end of
                                     ' row n1+1.
-                                    bCurveExists = SYDATRAUtil.ComputeCenter(gfXYZEasting(OBSint(n1, 1)), _
+                                    bCurveExists = CWBUtil.ComputeCenter(gfXYZEasting(OBSint(n1, 1)), _
                                                                     gfXYZNorthing(OBSint(n1, 1)), _
                                                                     gfXYZEasting(OBSint(n1 + 1, 1)), _
                                                                     gfXYZNorthing(OBSint(n1 + 1, 1)), _
@@ -382,7 +382,7 @@ Partial Module Module1
                                 For x = nEnd To n1
                                     If gfXYZEasting(OBSint(x, 1)) <> 0 And gfXYZNorthing(OBSint(x, 1)) <> 0 _
                                        And gfXYZEasting(OBSint(x, 2)) <> 0 And gfXYZNorthing(OBSint(x, 2)) <> 0 Then
-                                        SYDATRAUtil.ComputeBearingAndDistance(4, gfXYZEasting(OBSint(x, 1)), _
+                                        CWBUtil.ComputeBearingAndDistance(4, gfXYZEasting(OBSint(x, 1)), _
                                                                   gfXYZNorthing(OBSint(x, 1)), _
                                                                   gfXYZEasting(OBSint(x, 2)), _
                                                                   gfXYZNorthing(OBSint(x, 2)), _
@@ -427,11 +427,11 @@ Partial Module Module1
                             PrintLine(nFileNumber, "YELE2=" & CStr(gfXYZNorthing(OBSint(nIdx2 + 1, 2))))
                             PrintLine(nFileNumber, "ZELE2=" & CStr(gfXYZElevation(OBSint(nIdx2 + 1, 2))))
                             PrintLine(nFileNumber, "AZRAD=" & CStr(dadr))
-                            SYDATRAUtil.ComputeBearingAndDistance(4, xc, yc, gfXYZEasting(OBSint(nIdx2, 1)), gfXYZNorthing(OBSint(nIdx2, 1)), dLngRad, dAzRad)
-                            SYDATRAUtil.ComputeBearingAndDistance(4, xc, yc, gfXYZEasting(OBSint(nIdx2 + 1, 2)), gfXYZNorthing(OBSint(nIdx2 + 1, 2)), dLngRad, dAzRad2)
+                            CWBUtil.ComputeBearingAndDistance(4, xc, yc, gfXYZEasting(OBSint(nIdx2, 1)), gfXYZNorthing(OBSint(nIdx2, 1)), dLngRad, dAzRad)
+                            CWBUtil.ComputeBearingAndDistance(4, xc, yc, gfXYZEasting(OBSint(nIdx2 + 1, 2)), gfXYZNorthing(OBSint(nIdx2 + 1, 2)), dLngRad, dAzRad2)
 
                             PrintLine(nFileNumber, "STANG=" & CStr(dAzRad))
-                            SYDATRAUtil.dgpcsw_vb(dAzRad, dAzRad2, US, sw_ang)
+                            CWBUtil.dgpcsw_vb(dAzRad, dAzRad2, US, sw_ang)
                             PrintLine(nFileNumber, "SWANG=" & CStr(sw_ang))
                             PrintLine(nFileNumber, "CSYMB=A")
                             PrintLine(nFileNumber, "PROFFLAG=0")
@@ -475,7 +475,7 @@ Partial Module Module1
                     End If
                     If bForwardElemFlag Then
 
-                        SYDATRAUtil.ComputeBearingAndDistance(4, gfXYZEasting(OBSint(nIdx0, 1)), _
+                        CWBUtil.ComputeBearingAndDistance(4, gfXYZEasting(OBSint(nIdx0, 1)), _
                                                       gfXYZNorthing(OBSint(nIdx0, 1)), _
                                                       gfXYZEasting(OBSint(nIdx1, 2)), _
                                                       gfXYZNorthing(OBSint(nIdx1, 2)), _

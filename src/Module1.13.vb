@@ -19,7 +19,7 @@ Partial Module Module1
 		
         On Error Resume Next
         ' Switching to the job folder makes a relative strFileName resolve there.
-        VB.ChDrive(Mid(gsJobPath, 1, 1))
+        ChDrive(Mid(gsJobPath, 1, 1))
         VB.ChDir(gsJobPath)
         Dim booFwdCurve, booRevCurve, booIsCenter, booFound, booFoundStrt, booByeArc As Boolean
         Dim dSTAng, dENAng, dXc, dYc, dXRc, dYRc, dbrg, dL, dRL, dX, dY, dAzr, dRAzr, dT, dRT, LINSWANG As Double

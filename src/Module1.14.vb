@@ -4,10 +4,6 @@ Partial Module Module1
 
 #Region "Updated Module Variable Declarations"
 
-    ''' <summary>
-    ''' Points with this elevation are left out of the Z bounds.
-    ''' </summary>
-    Public Const NULL_ELEVATION As Double = -99999.0
 
 #End Region
 
@@ -441,6 +437,68 @@ WriteHAGeoFile_Err:
             End If
         End If
 
+    End Function
+
+    ''' <summary>
+    ''' Adds a chain through the comma-separated points of sPointList: one segment per pair of
+    ''' neighbouring points, after the last segment (after the project's segments while an
+    ''' overlay is open), shown and styled from its feature code as UpdateChainAttributes does.
+    ''' A name that is no point becomes a gap (index 0), as in frmChainEditor.UndoEditChain.
+    ''' bAddUndo records the "CreateChain" undo entry; the tools that first ask whether to keep
+    ''' the chain pass False and record it themselves once it is kept.
+    ''' </summary>
+    Public Function CreateNewChain(ByVal sChainID As String, ByVal sFeatureCode As String, ByVal sPointList As String, ByVal sTags As String, ByVal bAddUndo As Boolean) As Boolean
+        Dim sPoints() As String
+        Dim nNumPts, nStart, nSegs, i As Integer
+        Dim sPrefix As String
+        Dim nNum As Integer
+
+        ReDim sPoints(0)
+        nNumPts = ParseString(sPoints, sPointList, ",")
+        CreateNewChain = False
+        If nNumPts < 2 Then
+            MsgBox("Two or more points must be given for a chain.")
+            Exit Function
+        End If
+
+        nSegs = nNumPts - 1
+        nStart = total_obs_segments + 1
+        If numprojover <> 0 Or numasciiover <> 0 Then nStart = projOBSsegcnt + 1
+        InsertChainSegments(nStart, nSegs)
+
+        For i = 0 To nSegs - 1
+            OBSint(nStart + i, 1) = Math.Max(FindPointIndex(Trim(sPoints(i + 1))), 0)
+            OBSint(nStart + i, 2) = Math.Max(FindPointIndex(Trim(sPoints(i + 2))), 0)
+            OBStag(nStart + i, 0) = sFeatureCode
+            OBStag(nStart + i, 1) = sChainID
+            OBStag(nStart + i, 2) = sTags
+            ' Colour -1 draws the chain with the current or processor chain settings until
+            ' UpdateChainAttributes finds its feature code.
+            OBSColor(nStart + i) = -1
+            OBSLineStyle(nStart + i) = 0
+            OBSLineWeight(nStart + i) = 0
+            OBSUseCurrent(nStart + i) = 0
+            OBSDisplay(nStart + i) = 0
+        Next i
+        UpdateChainAttributes(sChainID, sFeatureCode)
+
+        gbSaveOBSFile = True
+        If bAddUndo Then AddCommandToUndo("CreateChain", nStart)
+
+        sPrefix = ""
+        Call GetPrefixAndNumber(sChainID, sPrefix, nNum)
+        Call SetNextChainNumber(sPrefix)
+        CreateNewChain = True
+    End Function
+
+    ''' <summary>
+    ''' A two-point chain from sPointID1 to sPointID2; returns its segment index, or 0 when it
+    ''' could not be made.
+    ''' </summary>
+    Public Function CreateLineSegmentChain(ByVal sChainID As String, ByVal sFeatureCode As String, ByVal sPointID1 As String, ByVal sPointID2 As String, ByVal sTags As String) As Integer
+        If CreateNewChain(sChainID, sFeatureCode, sPointID1 & "," & sPointID2, sTags, True) Then
+            CreateLineSegmentChain = FindChainIndex(sChainID)
+        End If
     End Function
 
     Public Sub GetRidOfNulls(ByVal strFileName As String)

@@ -4,17 +4,11 @@ Option Explicit On
 Imports System.Runtime.InteropServices
 Imports System.Drawing.Imaging
 Imports ADODB
-Imports SDMSProcessor.SYDATRAUtil
 Imports System.IO
 
 Partial Module Module1
     ' Variables for XYZ processing.
     ' These hold intermediate data that is passed from one class to another.
-    ''' <summary>
-    ''' Missing-elevation marker; it is compared exactly, so it must not be rounded or offset before
-    ''' the test.
-    ''' </summary>
-    Public Const NULL_ELEVATION As Double = -99999
     'This variable contains the XYZ information for aboslute bounding
     'Variables for information about the horizontal and vertical alignments
     ' Variables for processing observations
@@ -203,7 +197,7 @@ Partial Module Module1
             'set the real world bounds of each open view
             For nWin = 1 To View.MaxDrawWin
                 If View.Item(nWin) Is Nothing = False Then
-                    View.Item(nWin).SYDATRASetRealWorldBounds(minE, minN, minZ, maxE, maxN, maxZ)
+                    View.Item(nWin).CWBSetRealWorldBounds(minE, minN, minZ, maxE, maxN, maxZ)
                 End If
             Next
 

@@ -3,12 +3,6 @@ Option Explicit On
 
 Partial Module Module1
 
-    ''' <summary>
-    ''' An elevation equal to NULL_ELEVATION means none was observed, and drawing uses
-    ''' NULL_ELEVATION_USE_VALUE in its place.
-    ''' </summary>
-    Public Const NULL_ELEVATION As Double = -99999
-    Public Const NULL_ELEVATION_USE_VALUE As Double = -100
 
 #Region "Coord data"
 

@@ -2,12 +2,6 @@ Option Strict Off
 Option Explicit On
 
 Partial Module Module1
-    ''' <summary>
-    ''' Marker for a point with no elevation. DisplayXYZ draws such points at
-    ''' NULL_ELEVATION_USE_VALUE.
-    ''' </summary>
-    Public Const NULL_ELEVATION As Double = -99999
-    Public Const NULL_ELEVATION_USE_VALUE As Double = -100
 
     ''' <summary>
     ''' Draws one survey point in a view with its symbol, colour and optional label. Highlighting
@@ -153,9 +147,9 @@ Partial Module Module1
             dElevation = NULL_ELEVATION_USE_VALUE
         End If
         If bShowText = True Then
-            win.SYDATRAPoint(gfXYZEasting(nNdx), gfXYZNorthing(nNdx), dElevation, nLS, Val(fSymbSize), clr, 0, nHSize, gsXYZName(nNdx), gsXYZName(nNdx), sFont, nFSize, tclr, "", 1, bDisplay)
+            win.CWBPoint(gfXYZEasting(nNdx), gfXYZNorthing(nNdx), dElevation, nLS, Val(fSymbSize), clr, 0, nHSize, gsXYZName(nNdx), gsXYZName(nNdx), sFont, nFSize, tclr, "", 1, bDisplay)
         Else
-            win.SYDATRAPoint(gfXYZEasting(nNdx), gfXYZNorthing(nNdx), dElevation, nLS, Val(fSymbSize), clr, 0, nHSize, gsXYZName(nNdx), "", "", nFSize, tclr, "", 1, bDisplay)
+            win.CWBPoint(gfXYZEasting(nNdx), gfXYZNorthing(nNdx), dElevation, nLS, Val(fSymbSize), clr, 0, nHSize, gsXYZName(nNdx), "", "", nFSize, tclr, "", 1, bDisplay)
         End If
     End Sub
     ''' <summary>
@@ -192,9 +186,9 @@ Partial Module Module1
         End If
         If bLabel Then
             ' Label text is the station name, drawn in the same colour as the symbol.
-            win.SYDATRAPoint(gfEasting(nNdx), gfNorthing(nNdx), 0, nLS, Val(fSymbSize), clr, 0, nHSize, gsStation(nNdx), gsStation(nNdx), theProcessorSettings.TextFont, 1, clr, "", 1, True)
+            win.CWBPoint(gfEasting(nNdx), gfNorthing(nNdx), 0, nLS, Val(fSymbSize), clr, 0, nHSize, gsStation(nNdx), gsStation(nNdx), theProcessorSettings.TextFont, 1, clr, "", 1, True)
         Else
-            win.SYDATRAPoint(gfEasting(nNdx), gfNorthing(nNdx), 0, nLS, Val(fSymbSize), clr, 0, nHSize, gsStation(nNdx), "", "", 1, clr, "", 1, True)
+            win.CWBPoint(gfEasting(nNdx), gfNorthing(nNdx), 0, nLS, Val(fSymbSize), clr, 0, nHSize, gsStation(nNdx), "", "", 1, clr, "", 1, True)
         End If
 
     End Sub
@@ -411,26 +405,26 @@ Partial Module Module1
                     ' A non-empty LongDescription is what marks a code as defined in the "<code>
                     ' P" section. An undefined code gets colour -1, which makes DisplayXYZ fall
                     ' back to the default styling.
-                    If Len(SYDATRAUtil.GetIniString(sSDMSFileName, sSection, "LongDescription")) > 0 Then
-                        If SYDATRAUtil.GetIniString(sSDMSFileName, sSection, "UseCurrentSettings") = "YES" Then
+                    If Len(CWBUtil.GetIniString(sSDMSFileName, sSection, "LongDescription")) > 0 Then
+                        If CWBUtil.GetIniString(sSDMSFileName, sSection, "UseCurrentSettings") = "YES" Then
                             ' This only ever sets the flag to 1 and never clears it back to 0,
                             ' unlike UpdatePointAttributes.
                             gsXYZUseCurrent(nCount) = 1
                         End If
                         ' CShort of a blank or non-numeric entry raises an exception. Val, used
                         ' for the symbol size, turns a blank entry into 0 instead.
-                        gsXYZSymbol(nCount) = CShort(SYDATRAUtil.GetIniString(sSDMSFileName, sSection, "PointSymbology"))
-                        gsXYZSymbolSize(nCount) = CSng(Val(SYDATRAUtil.GetIniString(sSDMSFileName, sSection, "PointSymbolSize")))
-                        sRGB = Trim(SYDATRAUtil.GetIniString(sSDMSFileName, sSection, "PointColor"))
-                        SYDATRAUtil.StringToRGB(sRGB, iRed, iGreen, iBlue)
+                        gsXYZSymbol(nCount) = CShort(CWBUtil.GetIniString(sSDMSFileName, sSection, "PointSymbology"))
+                        gsXYZSymbolSize(nCount) = CSng(Val(CWBUtil.GetIniString(sSDMSFileName, sSection, "PointSymbolSize")))
+                        sRGB = Trim(CWBUtil.GetIniString(sSDMSFileName, sSection, "PointColor"))
+                        CWBUtil.StringToRGB(sRGB, iRed, iGreen, iBlue)
                         ' RGB packs red into the low byte, for example RGB(255,0,0) = 255. This
                         ' matches the OLE form that DisplayXYZ reads back with
                         ' ColorTranslator.FromOle.
                         gsXYZPointColor(nCount) = RGB(iRed, iGreen, iBlue)
-                        gsXYZFont(nCount) = CShort(SYDATRAUtil.GetIniString(sSDMSFileName, sSection, "Font"))
-                        gsXYZFontSize(nCount) = CShort(SYDATRAUtil.GetIniString(sSDMSFileName, sSection, "FontPointSize"))
-                        sRGB = Trim(SYDATRAUtil.GetIniString(sSDMSFileName, sSection, "FontColor"))
-                        SYDATRAUtil.StringToRGB(sRGB, iRed, iGreen, iBlue)
+                        gsXYZFont(nCount) = CShort(CWBUtil.GetIniString(sSDMSFileName, sSection, "Font"))
+                        gsXYZFontSize(nCount) = CShort(CWBUtil.GetIniString(sSDMSFileName, sSection, "FontPointSize"))
+                        sRGB = Trim(CWBUtil.GetIniString(sSDMSFileName, sSection, "FontColor"))
+                        CWBUtil.StringToRGB(sRGB, iRed, iGreen, iBlue)
                         gsXYZTextColor(nCount) = RGB(iRed, iGreen, iBlue)
                     Else
                         gsXYZPointColor(nCount) = -1
@@ -468,16 +462,16 @@ Partial Module Module1
                     OBSColor(nCount) = OBSColor(nIndex)
                 Else
                     sSection = OBStag(nCount, 0) & " C"
-                    If Len(SYDATRAUtil.GetIniString(sSDMSFileName, sSection, "LongDescription")) > 0 Then
-                        If SYDATRAUtil.GetIniString(sSDMSFileName, sSection, "UseCurrentSettings") = "YES" Then
+                    If Len(CWBUtil.GetIniString(sSDMSFileName, sSection, "LongDescription")) > 0 Then
+                        If CWBUtil.GetIniString(sSDMSFileName, sSection, "UseCurrentSettings") = "YES" Then
                             OBSUseCurrent(nCount) = 1
                         End If
                         ' The stored weight is one more than the ini value, so an ini weight of 0
                         ' is stored as 1.
-                        OBSLineWeight(nCount) = CShort(SYDATRAUtil.GetIniString(sSDMSFileName, sSection, "ChainLineWeight")) + 1
-                        OBSLineStyle(nCount) = CShort(SYDATRAUtil.GetIniString(sSDMSFileName, sSection, "ChainLineStyle"))
-                        sRGB = Trim(SYDATRAUtil.GetIniString(sSDMSFileName, sSection, "ChainColor"))
-                        SYDATRAUtil.StringToRGB(sRGB, iRed, iGreen, iBlue)
+                        OBSLineWeight(nCount) = CShort(CWBUtil.GetIniString(sSDMSFileName, sSection, "ChainLineWeight")) + 1
+                        OBSLineStyle(nCount) = CShort(CWBUtil.GetIniString(sSDMSFileName, sSection, "ChainLineStyle"))
+                        sRGB = Trim(CWBUtil.GetIniString(sSDMSFileName, sSection, "ChainColor"))
+                        CWBUtil.StringToRGB(sRGB, iRed, iGreen, iBlue)
                         OBSColor(nCount) = RGB(iRed, iGreen, iBlue)
                     Else
                         OBSColor(nCount) = -1
@@ -511,23 +505,23 @@ Partial Module Module1
                 bFound = True
                 gsXYZFE(nPointIndex) = sFeature
                 sSection = sFeature & " P"
-                If Len(SYDATRAUtil.GetIniString(sSDMSFileName, sSection, "LongDescription")) > 0 Then
-                    If SYDATRAUtil.GetIniString(sSDMSFileName, sSection, "UseCurrentSettings") = "YES" Then
+                If Len(CWBUtil.GetIniString(sSDMSFileName, sSection, "LongDescription")) > 0 Then
+                    If CWBUtil.GetIniString(sSDMSFileName, sSection, "UseCurrentSettings") = "YES" Then
                         gsXYZUseCurrent(nPointIndex) = 1
                     Else
                         ' Unlike the bulk update, the flag is reset to 0 here when the code does
                         ' not ask for the current settings.
                         gsXYZUseCurrent(nPointIndex) = 0
                     End If
-                    gsXYZSymbol(nPointIndex) = CShort(SYDATRAUtil.GetIniString(sSDMSFileName, sSection, "PointSymbology"))
-                    gsXYZSymbolSize(nPointIndex) = CSng(Val(SYDATRAUtil.GetIniString(sSDMSFileName, sSection, "PointSymbolSize")))
-                    sRGB = Trim(SYDATRAUtil.GetIniString(sSDMSFileName, sSection, "PointColor"))
-                    SYDATRAUtil.StringToRGB(sRGB, iRed, iGreen, iBlue)
+                    gsXYZSymbol(nPointIndex) = CShort(CWBUtil.GetIniString(sSDMSFileName, sSection, "PointSymbology"))
+                    gsXYZSymbolSize(nPointIndex) = CSng(Val(CWBUtil.GetIniString(sSDMSFileName, sSection, "PointSymbolSize")))
+                    sRGB = Trim(CWBUtil.GetIniString(sSDMSFileName, sSection, "PointColor"))
+                    CWBUtil.StringToRGB(sRGB, iRed, iGreen, iBlue)
                     gsXYZPointColor(nPointIndex) = RGB(iRed, iGreen, iBlue)
-                    gsXYZFont(nPointIndex) = CShort(SYDATRAUtil.GetIniString(sSDMSFileName, sSection, "Font"))
-                    gsXYZFontSize(nPointIndex) = CShort(SYDATRAUtil.GetIniString(sSDMSFileName, sSection, "FontPointSize"))
-                    sRGB = Trim(SYDATRAUtil.GetIniString(sSDMSFileName, sSection, "FontColor"))
-                    SYDATRAUtil.StringToRGB(sRGB, iRed, iGreen, iBlue)
+                    gsXYZFont(nPointIndex) = CShort(CWBUtil.GetIniString(sSDMSFileName, sSection, "Font"))
+                    gsXYZFontSize(nPointIndex) = CShort(CWBUtil.GetIniString(sSDMSFileName, sSection, "FontPointSize"))
+                    sRGB = Trim(CWBUtil.GetIniString(sSDMSFileName, sSection, "FontColor"))
+                    CWBUtil.StringToRGB(sRGB, iRed, iGreen, iBlue)
                     gsXYZTextColor(nPointIndex) = RGB(iRed, iGreen, iBlue)
                 Else
                     ' For "NONE" the old colour is kept, since DisplayXYZ ignores per-point

@@ -14,11 +14,6 @@ Partial Module Module1
 	'The following variables are used for writing to the project file
 	'-----------------------------------------------------
 	
-	Public Structure ViewStatus
-		Dim nStatus As Short
-		Dim hdlWnd As Integer
-	End Structure
-	
 	Public theViewStatus(4) As ViewStatus
 	Public nDisplayStatus(7) As Integer
 	Public SavedView(3, 14) As Double
@@ -228,30 +223,6 @@ Partial Module Module1
 	' Undo List
 	
 	' NOTE: Undo Feature only goes back to last display command
-	Public Structure EditUndo
-		Dim sCommand As String
-		Dim sName As String
-		Dim sFeatureCode As String
-		Dim sTags As String
-		Dim sGMCode As String
-		Dim sChainPoints As String
-		Dim sChainName As String
-		Dim nIndex As Integer
-		Dim nDisplay As Short
-		Dim nUseCurrent As Short
-		Dim nSymbol As Short
-		Dim nFont As Short
-		Dim nFontSize As Short
-		Dim nLineStyle As Short
-		Dim nLineWeight As Short
-		Dim nColor As Integer
-		Dim nTextColor As Integer
-		Dim nNumberOfSegments As Short
-		Dim fNorthing As Double
-		Dim fEasting As Double
-		Dim fElevation As Double
-		Dim fSymbolSize As Single
-	End Structure
 	
 	''' <summary>
 	''' Entries are used from index 1 to 20.
@@ -280,6 +251,30 @@ Partial Module Module1
 	Public gVertEx As Double
     Public gDisplayViewMode As Short
 	Public gProcessorVersion As String
+    ''' <summary>
+    ''' gDisplayViewMode values: 0 shows in all views (frmCurSetting's "All Views"), 1 only in
+    ''' the active one ("Selected View").
+    ''' </summary>
+    Public Enum ViewMode
+        SinglePlan = 0
+    End Enum
+    Public Enum WinMode
+        [Single] = 1
+    End Enum
+    ''' <summary>
+    ''' The select and user-type masks View.ActivateSelect passes to _3DDraw for point picks.
+    ''' </summary>
+    Public Enum SelectionGroup
+        Points = 1
+    End Enum
+    Public Enum Action
+        macro = 1
+    End Enum
+    ''' <summary>
+    ''' Value of the display flag arrays (gsXYZDisplay, OBSDisplay, gnHADisplay) for "shown in no
+    ''' view".
+    ''' </summary>
+    Public Const DISPLAY_NO As Short = 0
 
     Public Const USER_CLOSEFORM As Integer = 1044
     Public winWidth As Integer
@@ -295,7 +290,6 @@ Partial Module Module1
 	Public Const NULL_ELEVATION_USE_VALUE As Double = - 100d
 
 
-	Private Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" (ByVal AppName As String, ByVal KeyName As String, ByVal keydefault As String, ByVal FileName As String) As Integer
 	' ==========================================================================================
     ' Public Functions
 	' ==========================================================================================
@@ -332,6 +326,62 @@ Partial Module Module1
             Undo(n).fElevation = 0
             Undo(n).fSymbolSize = 0
         Next
+    End Sub
+
+    ''' <summary>
+    ''' Records an edit before it is made, for UndoEditCommand. The list is a ring of slots 1 to
+    ''' 20, so the 21st entry overwrites the oldest. Point commands snapshot point nIndex; chain
+    ''' commands snapshot segment nIndex and its chain's point list, and keep in nIndex the
+    ''' segment's offset from the chain's first segment, which the break and gap undos add back.
+    ''' </summary>
+    Public Sub AddCommandToUndo(ByVal sCommand As String, ByVal nIndex As Integer)
+        Dim i As Integer
+
+        nLastUndoItem = nLastUndoItem Mod 20 + 1
+        Undo(nLastUndoItem) = New EditUndo
+        With Undo(nLastUndoItem)
+            .sCommand = sCommand
+            .nIndex = nIndex
+            If InStr(sCommand, "Chain") > 0 Then
+                .sName = OBStag(nIndex, 1)
+                .sFeatureCode = OBStag(nIndex, 0)
+                .sTags = OBStag(nIndex, 2)
+                .nDisplay = OBSDisplay(nIndex)
+                .nUseCurrent = OBSUseCurrent(nIndex)
+                .nColor = OBSColor(nIndex)
+                .nLineStyle = OBSLineStyle(nIndex)
+                .nLineWeight = OBSLineWeight(nIndex)
+                i = FindChainIndex(.sName)
+                If i > 0 Then
+                    .nIndex = nIndex - i
+                    ' The point list is read the way frmChainEditor.LoadPoints lists a chain.
+                    .sChainPoints = gsXYZName(OBSint(i, 1))
+                    Do While OBStag(i, 1) = .sName And i <= total_obs_segments
+                        .sChainPoints = .sChainPoints & "," & gsXYZName(OBSint(i, 2))
+                        i = i + 1
+                    Loop
+                End If
+            Else
+                .sName = gsXYZName(nIndex)
+                .fNorthing = gfXYZNorthing(nIndex)
+                .fEasting = gfXYZEasting(nIndex)
+                .fElevation = gfXYZElevation(nIndex)
+                .sFeatureCode = gsXYZFE(nIndex)
+                .sGMCode = gsXYZGM(nIndex)
+                .sTags = gsXYZPD(nIndex)
+                .nColor = gsXYZPointColor(nIndex)
+                .nSymbol = gsXYZSymbol(nIndex)
+                .fSymbolSize = gsXYZSymbolSize(nIndex)
+                .nTextColor = gsXYZTextColor(nIndex)
+                .nFont = gsXYZFont(nIndex)
+                .nFontSize = gsXYZFontSize(nIndex)
+                .nDisplay = gsXYZDisplay(nIndex)
+                .nUseCurrent = gsXYZUseCurrent(nIndex)
+            End If
+        End With
+
+        View.mnuEditUndo.Enabled = True
+        View.tbrTool.Items("EditUndo").Enabled = True
     End Sub
 	
     ''' <summary>

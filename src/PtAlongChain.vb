@@ -24,13 +24,7 @@ Public Class PtAlongChain
     Private nTbNdx As Integer
     Private frmMyCaller As System.Windows.Forms.Form
 
-    <DllImport("SDMSGeom.dll", EntryPoint:="_ptalongchain@56", ExactSpelling:=True, CharSet:=CharSet.Ansi, SetLastError:=True)> _
-    Private Shared Function ptalongchain(ByRef dX As Double, ByRef dY As Double, ByRef dZ As Double, ByRef dDist As Double, ByRef dX1 As Double, ByRef dY1 As Double, ByRef dOff1 As Double, ByRef iElemNum As Integer, ByRef iPntNum As Integer, ByRef iType As Integer, ByRef iLenFil As Short, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef sFileName As String, ByRef iLenMsg As Short, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef sRetMsg As String) As Integer
-    End Function
 
-    <DllImport("user32", EntryPoint:="SendMessageA", CharSet:=CharSet.Ansi, SetLastError:=True, ExactSpelling:=True)> _
-    Public Shared Function SendMessage(ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
-    End Function
 
     Public Property myCaller() As System.Windows.Forms.Form
         Get
@@ -206,7 +200,7 @@ Public Class PtAlongChain
         sRetMsg = "Calling ptalongchain                    42"
 
         iLenMsg = Len(sRetMsg)
-        iRetVal = ptalongchain(dX, dY, dZ, dDist, dX1, dY1, dOff, iPrefLen, iType, iElemNum, iLenFil, sFileName, iLenMsg, sRetMsg)
+        iRetVal = SDMSGeom.ptalongchain(dX, dY, dZ, dDist, dX1, dY1, dOff, iPrefLen, iType, iElemNum, iLenFil, sFileName, iLenMsg, sRetMsg)
         If iRetVal < 0 Then
             MsgBox(sRetMsg)
         Else
@@ -258,7 +252,7 @@ Public Class PtAlongChain
         ' several elements the last one wins.
         Select Case m.Msg
             Case WM_POINT_SELECTED
-                recvStruct = m.GetLParam(GetType(SelectedElement))
+                recvStruct = SelectedElementOf(m)
                 For i = 0 To CInt(recvStruct.Count - 1)
                     ' The reference point takes priority over the chain when both entry modes are
                     ' active.
@@ -270,7 +264,7 @@ Public Class PtAlongChain
                     End If
                 Next i
             Case WM_POINT_DIGITIZED
-                recvStruct = m.GetLParam(GetType(SelectedElement))
+                recvStruct = SelectedElementOf(m)
                 For i = 0 To CInt(recvStruct.Count - 1)
                     If UsrctlRefPointXY1.chkDigitizeActive.Checked Then
                         UsrctlRefPointXY1.txtNorthing.Text = Format(Val(recvStruct.Y1(i)), "0.0000")

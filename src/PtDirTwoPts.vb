@@ -30,18 +30,6 @@ Public Class PtDirTwoPts
     Private bTempGraphics As Boolean                    ' tell if temporary graphics are showing
     Private nTbNdx As Integer
 
-    ''' <summary>
-    ''' The alias suffix is the stdcall decoration for 84 bytes of arguments, which is 21 four-byte
-    ''' references, so adding, removing or reordering a parameter breaks the binding. Each string
-    ''' travels with its length in a separate integer argument.
-    ''' </summary>
-    Private Declare Function ptint2ptangdis Lib "SDMSGeom.dll" Alias "_ptint2ptangdis@84" (ByRef dXa As Double, ByRef dYa As Double, ByRef dZa As Double, _
-        ByRef dXb As Double, ByRef dYb As Double, ByRef dZb As Double, _
-        ByRef dX1 As Double, ByRef dY1 As Double, ByRef dDist1 As Double, _
-        ByRef dX2 As Double, ByRef dY2 As Double, ByRef dDist2 As Double, _
-        ByRef iLenAng1 As Integer, ByRef iLenAng2 As Integer, ByRef iPntNum As Integer, ByRef iLenFea As Integer, ByRef iLenMsg As Integer, _
-        ByRef sAngle1 As String, ByRef sAngle2 As String, ByRef sFeature As String, ByRef sRetMsg As String) As Integer
-    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
 
 #Region "View Preview Properties"
     Private frmMyCaller As Form
@@ -520,9 +508,8 @@ Public Class PtDirTwoPts
         Const WIN_UPDATE_DIGITIZE As Int32 = 1026
 
         If m.Msg = WIN_UPDATE_SELECTION Then                ' process a select update message
-            ' lParam points to a SelectedElement structure, which GetLParam copies out of
-            ' unmanaged memory.
-            S2 = CType(m.GetLParam(GetType(SelectedElement)), SelectedElement)
+            ' lParam carries a SelectedElement, which SelectedElementOf reads back.
+            S2 = CType(SelectedElementOf(m), SelectedElement)
             For lCtr = 0 To S2.Count - 1                         ' loop over the selected elements
                 lIndex = FindPointIndex(S2.Name(lCtr))                                           ' find the index  for the point
                 ' Each picked element goes to the first active target in this order: reference
@@ -691,7 +678,7 @@ Public Class PtDirTwoPts
                 End If
             Next lCtr
         ElseIf m.Msg = WIN_UPDATE_DIGITIZE Then
-            S = CType(m.GetLParam(GetType(SelectedElement)), SelectedElement)
+            S = CType(SelectedElementOf(m), SelectedElement)
             For lCtr = 0 To S.Count - 1
                 If UsrctlRefPointXY1.chkDigitizeActive.Checked = True Then
                     ' Only the first coordinate pair of each element is used, kept to four

@@ -17,12 +17,6 @@ Public Class PtDistAngle
     Private frmMyCaller As Form
 
 
-    Private Declare Function ptdistangle Lib "SDMSGeom.dll" Alias "_ptdistangle@72" (ByRef dX As Double, ByRef dY As Double, ByRef dZ As Double, ByRef dDist As Double, ByRef dX1 As Double, ByRef dY1 As Double, ByRef dX2 As Double, ByRef dY2 As Double, ByRef dZ2 As Double, ByRef dOff1 As Double, ByRef dVAngle As Double, ByRef iPntNum As Integer, ByRef iLenAng As Integer, ByRef szAngle As String, ByRef iLenFea As Integer, ByRef szFeature As String, ByRef iLenMsg As Integer, ByRef sRetMsg As String) As Integer
-    ''' <summary>
-    ''' lParam is ByRef, so the receiver gets a pointer to the integer, not its value. That pointer
-    ''' is only valid while this synchronous call runs.
-    ''' </summary>
-    Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
     Public Property myCaller() As Form
         Get
             Return frmMyCaller
@@ -270,7 +264,7 @@ Public Class PtDistAngle
         sFeaLen = "Calling ptdistangle                     42"
         lMsgLen = Len(sFeaLen)
 
-        RetCode = ptdistangle(dPtX, dPtY, dPtZ, dDist, dBSPtX, dBSPtY, dOPtX, dOPtY, dOPtZ, dOff, dAng, lPtNum, lAngLen, sAngType, lFeaLen, sFeaCode, lMsgLen, sFeaLen)
+        RetCode = SDMSGeom.ptdistangle(dPtX, dPtY, dPtZ, dDist, dBSPtX, dBSPtY, dOPtX, dOPtY, dOPtZ, dOff, dAng, lPtNum, lAngLen, sAngType, lFeaLen, sFeaCode, lMsgLen, sFeaLen)
         ' A negative return means failure, and sFeaLen then holds the DLL's message.
         If (RetCode >= 0) Then
             ' get elevation 
@@ -318,11 +312,11 @@ Public Class PtDistAngle
         Dim RetCd, i As Integer
 
         ' 1025 (WM_USER + 1) carries picked point IDs and 1026 (WM_USER + 2) carries digitized
-        ' coordinates. Both are marshalled into SelectedElement. When several elements arrive, the
+        ' coordinates. Both are read back as SelectedElement. When several elements arrive, the
         ' last one wins. The back sight panel is checked before the occupied one.
         If (m.Msg = 1025) Then
             Dim Element As SelectedElement
-            Element = CType(m.GetLParam(GetType(SelectedElement)), SelectedElement)
+            Element = CType(SelectedElementOf(m), SelectedElement)
 
             For i = 0 To Element.Count - 1
                 RetCd = FindPointIndex(Element.Name(i))
@@ -336,7 +330,7 @@ Public Class PtDistAngle
         ElseIf (m.Msg = 1026) Then
             Dim Element As SelectedElement
             Dim dZ As Double
-            Element = CType(m.GetLParam(GetType(SelectedElement)), SelectedElement)
+            Element = CType(SelectedElementOf(m), SelectedElement)
 
             For i = 0 To Element.Count - 1
                 If (Me.UsrctlRefPointXY1.chkDigitizeActive.Checked = True) Then

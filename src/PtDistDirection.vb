@@ -18,7 +18,6 @@ Public Class PtDistDirection
     Private nTbNdx As Integer
     Private frmMyCaller As Form
 
-    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
 
     Public Property myCaller() As Form
         Get
@@ -107,11 +106,6 @@ Public Class PtDistDirection
 
 #Region "Module Functions"
 
-    ''' <summary>
-    ''' The suffix 68 is the stdcall argument size: 17 arguments of 4 bytes each. Changing the
-    ''' parameter list means changing the alias too.
-    ''' </summary>
-    Private Declare Function ptbeardist Lib "SDMSGeom.dll" Alias "_ptbeardist@68" (ByRef dX As Double, ByRef dY As Double, ByRef dZ As Double, ByRef dX1 As Double, ByRef dY1 As Double, ByRef dZ1 As Double, ByRef dOff1 As Double, ByRef dVAngle As Double, ByRef dDist As Double, ByRef iPntNum As Integer, ByRef iFlag As Integer, ByRef iLenAng As Integer, ByVal szAngle As String, ByRef iLenFea As Integer, ByVal szFeature As String, ByRef iLenMsg As Integer, ByVal sRetMsg As String) As Integer
 
     Private Sub btnApply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnApply.Click
         Dim status As Boolean
@@ -324,7 +318,7 @@ Public Class PtDistDirection
         Dim dElev1 As Double
 
         If m.Msg = 1025 Then
-            SelectedPoint = m.GetLParam(GetType(SelectedElement))
+            SelectedPoint = SelectedElementOf(m)
 
             'trace through one or more selected Pts and enter into appropriate text box if active
 
@@ -426,7 +420,7 @@ Public Class PtDistDirection
         ElseIf m.Msg = 1026 Then
             ' Point Selection was from the View rather than the database
             Dim PointSelected As SelectedElement
-            PointSelected = m.GetLParam(GetType(SelectedElement))
+            PointSelected = SelectedElementOf(m)
             For lNdx = 0 To PointSelected.Count - 1
                 If UsrctlRefPointXYZ1.chkDigitizeActive.Checked Then
                     ' Digitization of first reference point

@@ -16,23 +16,7 @@ Public Class PtDistTwoPts
     Private nTbNdx As Integer
     Private frmMyCaller As Form
 
-    ''' <summary>
-    ''' Decorated stdcall name: 21 ByRef parameters, each passed as a 4-byte pointer, make 84 bytes.
-    ''' Adding or removing a parameter changes the alias, and the pointer size ties this to a 32-bit
-    ''' process. The first six arguments receive the two solutions.
-    ''' </summary>
-    Private Declare Function ptint2ptangdis Lib "SDMSGeom.dll" Alias "_ptint2ptangdis@84" (ByRef dXa As Double, ByRef dYa As Double, ByRef dZa As Double, _
-    ByRef dXb As Double, ByRef dYb As Double, ByRef dZb As Double, _
-    ByRef dX1 As Double, ByRef dY1 As Double, ByRef dDist1 As Double, ByRef dX2 As Double, ByRef dY2 As Double, ByRef dDist2 As Double, _
-    ByRef iLenAng1 As Integer, ByRef iLenAng2 As Integer, ByRef iPntNum As Integer, ByRef iLenFea As Integer, ByRef iLenMsg As Integer, _
-    ByRef sAngle1 As String, ByRef sAngle2 As String, ByRef sFeature As String, ByRef sRetMsg As String) As Integer
 
-    ''' <summary>
-    ''' lParam is declared ByRef, so the receiver gets the address of the integer rather than its
-    ''' value.
-    ''' </summary>
-    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, _
-    ByVal wParam As Integer, ByRef lParam As Integer) As Integer
 
     Public Property myCaller() As Form
         Get
@@ -371,15 +355,15 @@ Public Class PtDistTwoPts
 
         ' Both circles are drawn at Z 0 in every open draw window, indices 1 to MaxDrawWin.
         For i As Integer = 1 To View.MaxDrawWin
-            If View.Windows(i) IsNot Nothing Then
-                View.Windows(i).CWBCircle(dEast1, dNorth1, 0, dDist1,
+            If View.Item(i) IsNot Nothing Then
+                View.Item(i).CWBCircle(dEast1, dNorth1, 0, dDist1,
                                            System.Drawing.Color.Aqua, 0, 1,
                                            "", 0, False)
-                View.Windows(i).CWBCircle(dEast2, dNorth2, 0, dDist2,
+                View.Item(i).CWBCircle(dEast2, dNorth2, 0, dDist2,
                        System.Drawing.Color.Aqua, 0, 1,
                        "", 0, False)
 
-                View.Windows(i).CWBPaint()
+                View.Item(i).CWBPaint()
 
             End If
         Next
@@ -400,7 +384,7 @@ Public Class PtDistTwoPts
             ' Selected point names go to the first reference control whose entry checkbox is
             ' checked. With several items, the last name wins.
             Case 1025
-                tSelectedElement = m.GetLParam(GetType(SelectedElement))
+                tSelectedElement = SelectedElementOf(m)
                 With tSelectedElement
                     'both types of points point to names and are processed the same.
                     For n = 0 To .Count - 1
@@ -415,7 +399,7 @@ Public Class PtDistTwoPts
             ' Digitized X and Y go to the first reference control whose digitize checkbox is
             ' checked, formatted to 4 decimals. The last item wins.
             Case 1026
-                tSelectedElement = m.GetLParam(GetType(SelectedElement))
+                tSelectedElement = SelectedElementOf(m)
                 With tSelectedElement
                     'digitizer only sends x,y 
                     For n = 0 To .Count - 1

@@ -11,13 +11,7 @@ Public Class PtInsectChainAli
     Private nTbNdx As Integer
     Private frmMyCaller As Form
 
-    ''' <summary>
-    ''' The alias carries the stdcall argument size: 18 parameters of 4 bytes each make 72, which
-    ''' holds only while the process runs as 32-bit.
-    ''' </summary>
-    Private Declare Function ptatintersect Lib "SDMSGeom.dll" Alias "_ptatintersect@72" (ByRef dX As Double, ByRef dY As Double, ByRef dZ As Double, ByRef dX1 As Double, ByRef dY1 As Double, ByRef dZ1 As Double, ByRef iType1 As Integer, ByRef iElemNum1 As Integer, ByRef dOff1 As Double, ByRef iType2 As Integer, ByRef iElemNum2 As Integer, ByRef dOff2 As Double, ByRef iPntNum As Integer, ByVal nShow As Integer, ByRef lLenFea As Short, ByVal szFeature As String, ByRef lLenMsg As Short, ByVal sRetMsg As String) As Integer
 
-    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
 
     Public Property myCaller() As Form
         Get
@@ -297,7 +291,7 @@ Public Class PtInsectChainAli
 
         Select Case m.Msg
             Case 1027
-                s = m.GetLParam(GetType(SelectedElement))
+                s = SelectedElementOf(m)
                 For i = 0 To s.Count - 1
                     If UsrctlRefPointXY1.chkEnterActive.Checked Then
                         lRetVal = FindPointIndex(s.Name(i))
@@ -318,8 +312,8 @@ Public Class PtInsectChainAli
                             View.StatusBar1.Items(1).Text = "Chain # " & OBStag(lRetVal, 1)
                             View.StatusBar1.Items(2).Text = "Feature =" & OBStag(lRetVal, 0)
                             For j = 1 To View.MaxDrawWin
-                                If Not View.Docs(j) Is Nothing Then
-                                    View.Docs(j).CWBHighlightAllChain(OBStag(lRetVal, 1))
+                                If Not View.Item(j) Is Nothing Then
+                                    View.Item(j).CWBHighlightAllChain(OBStag(lRetVal, 1))
                                 End If
                             Next j
                         Else
@@ -339,7 +333,7 @@ Public Class PtInsectChainAli
                     End If
                 Next i
             Case 1025
-                s = m.GetLParam(GetType(SelectedElement))
+                s = SelectedElementOf(m)
                 For i = 0 To s.Count - 1
                     If UsrctlRefPointXY1.chkEnterActive.Checked Then
                         lRetVal = FindPointIndex(s.Name(i))
@@ -360,7 +354,7 @@ Public Class PtInsectChainAli
                     End If
                 Next i
             Case 1026
-                s = m.GetLParam(GetType(SelectedElement))
+                s = SelectedElementOf(m)
                 For i = 0 To s.Count - 1
                     If UsrctlRefPointXY1.chkDigitizeActive.Checked Then
                         UsrctlRefPointXY1.txtNorthing.Text = Format(Val(s.Y1(i)), "0.0000")

@@ -13,12 +13,8 @@ Public Class PtInsectTwoAlis
     Private sEast As String
 
 
-    'Declaration required for ptatintersect'
-    Private Declare Function ptatintersect Lib "SDMSGeom.dll" Alias "_ptatintersect@72" (ByRef dX As Double, ByRef dY As Double, ByRef dZ As Double, ByRef dX1 As Double, ByRef dY1 As Double, ByRef dZ1 As Double, ByRef iType1 As Integer, ByRef iElemNum1 As Integer, ByRef dOff1 As Double, ByRef iType2 As Integer, ByRef iElemNum2 As Integer, ByRef dOff2 As Double, ByRef iPntNum As Integer, ByVal nShow As Integer, ByRef lLenFea As Short, ByRef szFeature As String, ByRef lLenMsg As Short, ByRef sRetMsg As String) As Integer
 
 
-    'Used to notify the calling form when this form closes'
-    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
 
     'Keeps the reference to the calling form'
     Private frmMyCaller As Form
@@ -315,9 +311,9 @@ Public Class PtInsectTwoAlis
         Select Case m.Msg
 
             Case 1027
-                ' The lParam is marshaled into a SelectedElement, which holds the names and
+                ' The lParam carries a SelectedElement, which holds the names and
                 ' coordinates of the selected items.
-                Index = m.GetLParam(GetType(SelectedElement))
+                Index = SelectedElementOf(m)
                 ' Shared highlight operation, must test that calling routine is active window.
 
                 For Item = 0 To Index.Count - 1
@@ -341,7 +337,7 @@ Public Class PtInsectTwoAlis
 
             Case 1025
 
-                Index = m.GetLParam(GetType(SelectedElement))
+                Index = SelectedElementOf(m)
 
                 For Item = 0 To Index.Count - 1
                     If UsrctlRefPointXY1.chkEnterActive.Checked Then
@@ -353,7 +349,7 @@ Public Class PtInsectTwoAlis
 
             Case 1026
 
-                Index = m.GetLParam(GetType(SelectedElement))
+                Index = SelectedElementOf(m)
                 For Item = 0 To (Index.Count - 1)
                     If UsrctlRefPointXY1.chkDigitizeActive.Checked Then
                         ' Use digitized point to set northing and easting textboxes in controlref point xy. 

@@ -9,31 +9,7 @@ Public Class PtInsectTwoChains
     Private nTbNdx As Integer
     Private frmMyCaller As Form
 
-    Private Declare Function ptatintersect Lib "SDMSGeom.dll" Alias "_ptatintersect@72" ( _
-                    ByRef dX As Double, _
-                    ByRef dY As Double, _
-                    ByRef dZ As Double, _
-                    ByRef dX1 As Double, _
-                    ByRef dY1 As Double, _
-                    ByRef dZ1 As Double, _
-                    ByRef iType1 As Integer, _
-                    ByRef iElemNum1 As Integer, _
-                    ByRef dOff1 As Double, _
-                    ByRef iType2 As Integer, _
-                    ByRef iElemNum2 As Integer, _
-                    ByRef dOff2 As Double, _
-                    ByRef iPntNum As Integer, _
-                    ByVal nShow As Integer, _
-                    ByRef lLenFea As Short, _
-                    ByRef szFeature As String, _
-                    ByRef lLenMsg As Short, _
-                    ByRef sRetMsg As String) As Integer
 
-    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" ( _
-                    ByVal hwnd As IntPtr, _
-                    ByVal wMsg As Integer, _
-                    ByVal wParam As Integer, _
-                    ByRef lParam As Integer) As Integer
 
     ''' <summary>
     ''' Runs for every way of closing, so digitize and select on the view are switched off even
@@ -313,7 +289,7 @@ exit1:
 
         ' Shows the element under consideration in the status bar for accept or reject.
         If m.Msg = 1027 Then
-            theSelect = m.GetLParam(GetType(SelectedElement))
+            theSelect = SelectedElementOf(m)
 
             For lNdx = 0 To theSelect.Count - 1
                 If UsrctlRefPointXY1.chkEnterActive.Checked Then
@@ -340,8 +316,8 @@ exit1:
 
                         ' ViewPort slots 1 to MaxDrawWin may be Nothing and are skipped.
                         For i = 1 To View.MaxDrawWin
-                            If View.ViewPort(i) Is Nothing Then GoTo nxt9
-                            View.ViewPort(i).CWBHighlightAllChain(OBStag(k, 1))
+                            If View.Item(i) Is Nothing Then GoTo nxt9
+                            View.Item(i).CWBHighlightAllChain(OBStag(k, 1))
 
 nxt9:
                         Next i
@@ -357,7 +333,7 @@ nxt9:
 
         ElseIf m.Msg = 1025 Then
             ' Copies the chosen name or chain ID into whichever field is active.
-            theSelect = m.GetLParam(GetType(SelectedElement))
+            theSelect = SelectedElementOf(m)
 
             For lNdx = 0 To theSelect.Count - 1
                 If UsrctlRefPointXY1.chkEnterActive.Checked Then
@@ -372,7 +348,7 @@ nxt9:
             Next lNdx
 
         ElseIf m.Msg = 1026 Then
-            theSelect = m.GetLParam(GetType(SelectedElement))
+            theSelect = SelectedElementOf(m)
 
             For lNdx = 0 To theSelect.Count - 1
                 If UsrctlRefPointXY1.chkDigitizeActive.Checked Then

@@ -15,7 +15,6 @@ Friend Class PtLocation
 	Private frmMyCaller As Form
     Private nTbNdx As Integer
 
-    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
     Public Property myCaller() As Form
         Get
             myCaller = frmMyCaller
@@ -124,7 +123,7 @@ Friend Class PtLocation
         If m.Msg = WM_CLOSE_SELECT Then
             ' Each pick overwrites the boxes, so only the last selected element's coordinates
             ' remain.
-            SelectInfo = m.GetLParam(GetType(SelectedElement))
+            SelectInfo = SelectedElementOf(m)
             With SelectInfo
                 For i = 0 To .Count - 1
                     UsrctlCoordinates1.txtNorthing.Text = Format(Val(.Y1(i)), "0.0000")

@@ -40,22 +40,14 @@ Partial Public Class PtProjChain
         End Set
     End Property
 
-    ''' <summary>
-    ''' The decorated name only resolves for a 32-bit process: 14 arguments, each passed as a 4-byte
-    ''' pointer, give 14 x 4 = 56 bytes. Changing how any parameter is passed changes that suffix.
-    ''' </summary>
-    Private Declare Ansi Function ptatproject Lib "SDMSGeom.dll" Alias "_ptatproject@56" (ByRef dX As Double, ByRef dY As Double, ByRef dZ As Double, ByRef dX1 As Double, ByRef dY1 As Double, _
-        ByRef dZ1 As Double, ByRef iType1 As Integer, ByRef iElemNum1 As Integer, ByRef dOff1 As Double, ByRef iPntNum As Integer, ByRef iLenFil As Short, _
-        ByVal szFileName As String, ByRef iLenMsg As Short, ByVal sRetMsg As String) As Integer
 
-    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
 
     Private Sub PtProjChain_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Cursor.Current = Cursors.Default
         If Not frmMyCaller Is Nothing Then
             If Not frmMyCaller.IsDisposed Then
                 ' nTbNdx tells the caller which text box on its user control this form served.
-                Call SendMessage(frmMyCaller.Handle, CDFMSG.PtProjChainA_Deactivate, 0, nTbNdx)
+                Call SendMessage(frmMyCaller.Handle, USER_CLOSEFORM, 0, nTbNdx)
             End If
         End If
         View.DeactivateDigitize()
@@ -258,7 +250,7 @@ Partial Public Class PtProjChain
         Select Case m.Msg
             Case WM_CDF_SELECTELEMENT
                 'Get the list of elements that were selected
-                SelementList = m.GetLParam(GetType(SelectedElement))
+                SelementList = SelectedElementOf(m)
                 ' Each element overwrites the same text box, so with several selected the last one
                 ' wins. The chain ID is taken only when point entry is not active.
                 For j = 0 To SelementList.Count - 1
@@ -271,7 +263,7 @@ Partial Public Class PtProjChain
                 Next
             Case WM_CDF_DIGITIZE
                 'Get the coordinates that were digitized
-                SelementList = m.GetLParam(GetType(SelectedElement))
+                SelementList = SelectedElementOf(m)
                 For j = 0 To SelementList.Count - 1
                     If UsrctlRefPointXY1.chkDigitizeActive.Checked Then
                         ' Y maps to northing and X to easting, shown to four decimals.

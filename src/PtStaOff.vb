@@ -18,13 +18,6 @@ Public Class PtStaOff
     Dim nTbNdx As Integer
     Dim frmMyCaller As System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Each string goes to the native library with its length beside it. Recompute every length
-    ''' with Len whenever its string changes, or the library reads the wrong number of characters.
-    ''' </summary>
-    Private Declare Function ptatStationOffset Lib "SDMSGeom.dll" Alias "_ptatstationoffset@48" (ByRef dX As Double, ByRef dY As Double, ByRef dZ As Double, ByRef nID As Short, ByRef dSta As Double, ByRef dOff As Double, ByRef lLenFil As Short, ByRef szFilename As String, ByRef lLenAliFil As Short, ByRef szAliFilename As String, ByRef lLenMsg As Short, ByRef sRetMsg As String) As Integer
-    Private Declare Function FindStationAtXY Lib "SDMSGeom.dll" Alias "_findstationatxy@32" (ByRef dX As Double, ByRef dY As Double, ByRef iLenHA As Integer, ByRef szAliFileName As String, ByRef dStation As Double, ByRef dOffset As Double, ByRef iLenMsg As Integer, ByRef sRetMsg As String) As Integer
-    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
 
     Public Property myCaller() As System.Windows.Forms.Form
         Get
@@ -251,7 +244,7 @@ Public Class PtStaOff
             Case 1027
 
                 Dim s As SelectedElement
-                s = m.GetLParam(GetType(SelectedElement))
+                s = SelectedElementOf(m)
 
                 Dim i As Integer
                 Dim lHAIndex As Integer
@@ -273,7 +266,7 @@ Public Class PtStaOff
             Case 1026
 
                 Dim s As SelectedElement
-                s = m.GetLParam(GetType(SelectedElement))
+                s = SelectedElementOf(m)
 
                 Dim i As Integer
                 Dim xStation As Double
@@ -313,7 +306,7 @@ Public Class PtStaOff
             Case 1025
 
                 Dim ss As SelectedElement
-                ss = m.GetLParam(GetType(SelectedElement))
+                ss = SelectedElementOf(m)
 
                 Dim ii As Integer
                 Dim iAl As Integer

@@ -3,12 +3,6 @@ Imports SDMSProcessor.Module1
 Imports SDMSProcessor.CWBUtil
 
 Public Class PtTangOffArc
-    Private Declare Function ptchnTangentOffArc Lib "SDMSGeom.dll" Alias "_ptchntangentoffarc@72" (ByRef dX As Double, ByRef dY As Double, ByRef dZ As Double, ByRef dX1 As Double, ByRef dY1 As Double, ByRef dZ1 As Double, ByRef iType1 As Short, ByRef iID1 As Short, ByRef dOff1 As Double, ByRef iType2 As Short, ByRef iID2 As Short, ByRef dOff2 As Double, ByRef iPntNum As Short, ByVal nShow As Short, ByRef iLenFil As Short, ByVal szFilename As String, ByRef iLenMsg As Short, ByVal sRetMsg As String) As Integer
-    ''' <summary>
-    ''' lParam is ByRef, so the receiver gets the address of the value, not the value itself. The
-    ''' address stays valid because SendMessage returns only after the message is handled.
-    ''' </summary>
-    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
     Private strTagValue As String
     Private sArc1Nam As String
     Private sArc2Nam As String
@@ -516,14 +510,14 @@ Public Class PtTangOffArc
             Dim ivwin As Integer
             'Ok, always display the start point
             For ivwin = 1 To View.MaxDrawWin
-                If View.Frm(ivwin) Is Nothing Then
+                If View.Item(ivwin) Is Nothing Then
                 Else
-                    Call View.Frm(ivwin).CWBPoint(dX1, dY1, dZ1, 1, 1.0, Color.Aqua, 0, 1, "T", "", "", 1, Color.Aqua, "", 1, False)
-                    Call View.Frm(ivwin).CWBPoint(dPx, dPy, dPz, 1, 1.0, Color.Aqua, 0, 1, "T", "", "", 1, Color.Aqua, "", 1, False)
+                    Call View.Item(ivwin).CWBPoint(dX1, dY1, dZ1, 1, 1.0, Color.Aqua, 0, 1, "T", "", "", 1, Color.Aqua, "", 1, False)
+                    Call View.Item(ivwin).CWBPoint(dPx, dPy, dPz, 1, 1.0, Color.Aqua, 0, 1, "T", "", "", 1, Color.Aqua, "", 1, False)
                     If chkChain.Checked Then
-                        Call View.Frm(ivwin).CWBLine(dX1, dY1, dZ1, dPx, dPy, dPz, Color.Aqua, 0, 1, "", "", 0, False)
+                        Call View.Item(ivwin).CWBLine(dX1, dY1, dZ1, dPx, dPy, dPz, Color.Aqua, 0, 1, "", "", 0, False)
                     End If
-                    Call View.Frm(ivwin).CWBPaint()
+                    Call View.Item(ivwin).CWBPaint()
                 End If
             Next
             ' Marks temporary graphics so that Reset, the next preview or closing the form redraws
@@ -539,10 +533,10 @@ Public Class PtTangOffArc
         Dim iPtNdx As Integer
         Dim dZ1 As Double
         ' 1025 delivers selected elements and 1026 delivers digitized positions. The lParam is
-        ' marshalled into a SelectedElement. When several entries arrive, the last one that
+        ' read back as a SelectedElement. When several entries arrive, the last one that
         ' qualifies wins.
         If m.Msg = 1025 Then
-            Dim theSelected As SelectedElement = m.GetLParam(GetType(SelectedElement))
+            Dim theSelected As SelectedElement = SelectedElementOf(m)
             With theSelected
                 For iCnt = 0 To .Count - 1
                     If UsrctlRefPointXYZ1.chkEnterActive.Checked Then
@@ -561,7 +555,7 @@ Public Class PtTangOffArc
                 Next iCnt
             End With
         ElseIf m.Msg = 1026 Then
-            Dim theDigitized As SelectedElement = m.GetLParam(GetType(SelectedElement))
+            Dim theDigitized As SelectedElement = SelectedElementOf(m)
 
             With theDigitized
                 For iCnt = 0 To .Count - 1

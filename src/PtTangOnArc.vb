@@ -10,22 +10,7 @@ Partial Public Class PtTangOnArc
     Dim lGMndx, lFCpt, lFCch, lTOpt As Integer
     Dim lElNdx1, lElNdx2 As Integer
 
-    ''' <summary>
-    ''' The alias is the decorated export name in SDMSGeom.dll, so the argument order and types here
-    ''' must stay exactly as declared. The ByVal strings go out as ANSI buffers, each with its
-    ''' length passed alongside.
-    ''' </summary>
-    Private Declare Function ptchnTangentOnArc Lib "SDMSGeom.dll" Alias "_ptchntangentonarc@72" ( _
-    ByRef dX As Double, ByRef dY As Double, ByRef dZ As Double, _
-    ByRef dX1 As Double, ByRef dY1 As Double, ByRef dZ1 As Double, _
-    ByRef iType1 As Short, ByRef iID1 As Short, ByRef dOff1 As Double, _
-    ByRef iType2 As Short, ByRef iID2 As Short, ByRef dOff2 As Double, _
-    ByRef iPntNum As Short, ByVal nDist As Short, ByRef iLenFil As Short, _
-    ByVal szFilename As String, ByRef iLenMsg As Short, ByVal sRetMsg As String) As Integer
 
-    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" ( _
-    ByVal hwnd As IntPtr, ByVal wMsg As Integer, _
-    ByVal wParam As Integer, ByRef lParam As Integer) As Integer
 
     Private bChk As Boolean
     ''' <summary>
@@ -630,7 +615,7 @@ Partial Public Class PtTangOnArc
         Const WM_DODBLECLICK = 1026
 
         If m.Msg = WM_DOCLICK Then
-            myChains = m.GetLParam(GetType(SelectedElement))
+            myChains = SelectedElementOf(m)
             For nRet = 0 To myChains.Count - 1
                 If UsrctlRefPointXY1.chkEnterActive.Checked = True Then
                     nIndex = FindPointIndex(myChains.Name(nRet))
@@ -651,7 +636,7 @@ Partial Public Class PtTangOnArc
                 End If
             Next
         ElseIf m.Msg = WM_DODBLECLICK Then
-            myChains = m.GetLParam(GetType(SelectedElement))
+            myChains = SelectedElementOf(m)
             For nRet = 0 To myChains.Count - 1
                 If UsrctlRefPointXY1.chkDigitizeActive.Checked = True Then
                     UsrctlRefPointXY1.txtNorthing.Text = Format(Val(myChains.Y1(nRet)), "0.0000")

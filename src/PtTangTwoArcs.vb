@@ -3,12 +3,6 @@ Option Explicit On
 Imports VB = Microsoft.VisualBasic
 
 Public Class PtTangTwoArcs
-    ''' <summary>
-    ''' The library writes the first tangent point into dX/dY/dZ and the second into dX1/dY1/dZ1.
-    ''' Both string arguments go with their lengths, and sRetMsg is the buffer for the library's
-    ''' reply, so its starting length sets how much of the reply can come back.
-    ''' </summary>
-    Private Declare Ansi Function ptchnTangent2Arc Lib "SDMSGeom.dll" Alias "_ptchntangent2arc@72" (ByRef dX As Double, ByRef dY As Double, ByRef dZ As Double, ByRef dX1 As Double, ByRef dY1 As Double, ByRef dZ1 As Double, ByRef iType1 As Short, ByRef iID1 As Short, ByRef dOff1 As Double, ByRef iType2 As Short, ByRef iID2 As Short, ByRef dOff2 As Double, ByRef iPntNum As Short, ByVal nShow As Short, ByRef iLenFil As Short, ByVal szFilename As String, ByRef iLenMsg As Short, ByVal sRetMsg As String) As Integer
 
     Private strTagValue As String
     Private strType As String
@@ -49,13 +43,6 @@ Public Class PtTangTwoArcs
         End Set
     End Property
 
-    <System.Runtime.InteropServices.DllImport("user32", EntryPoint:="SendMessageA", _
-        CharSet:=Runtime.InteropServices.CharSet.Ansi, SetLastError:=True, _
-        ExactSpelling:=True)> _
-    Public Shared Function SendMessage(ByVal hwnd As IntPtr, _
-        ByVal wMsg As Integer, ByVal wParam As Integer, _
-        ByRef lParam As Integer) As Integer
-    End Function
 
     ''' <summary>
     ''' This closes out any preview graphics and the digitize/select modes the dialog may have left
@@ -409,7 +396,7 @@ LeaveAppy:
         Dim oSElem As SelectedElement = Nothing
         ' 1025 is WM_USER + 1. lParam must point to data laid out as SelectedElement.
         If m.Msg = 1025 Then
-            oSElem = m.GetLParam(GetType(SelectedElement))
+            oSElem = SelectedElementOf(m)
             For j As Integer = 0 To oSElem.Count - 1
                 ' A segment whose ends match in both X and Y to four decimals is ignored. When
                 ' both pickers are active, the first arc gets the segment. When several elements

@@ -5,8 +5,6 @@ Imports Microsoft.VisualBasic
 Imports System
 
 Public Class PtsFromChain
-    Private Declare Function ptDivideChain Lib "SDMSGeom.dll" Alias "_ptdividechain@60" (ByRef dXb As Double, ByRef dYb As Double, ByRef dZb As Double, ByRef dXe As Double, ByRef dYe As Double, ByRef dZe As Double, ByRef iType1 As Short, ByRef iID1 As Short, ByVal nSegs As Short, ByRef iLenInFil As Short, ByVal szInFileName As String, ByRef iLenOutFil As Short, ByVal szOutFileName As String, ByRef iLenMsg As Short, ByVal sRetMsg As String) As Integer
-    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As System.IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
     Private strTagValue As String
 
     '''''saved initial values
@@ -354,7 +352,7 @@ Public Class PtsFromChain
         If m.Msg = MYMESSAGE Then
             ' lParam carries a SelectedElement record. The first selector whose chkEnterActive is
             ' checked takes every name, so with several elements the last one wins.
-            UdtElement = CType(m.GetLParam(GetType(SelectedElement)), SelectedElement)
+            UdtElement = CType(SelectedElementOf(m), SelectedElement)
             For I As Integer = 0 To UdtElement.Count - 1
                 If UsrctlSelectPointID1.chkEnterActive.Checked Then        'next point name request
                     nPtNdx = FindPointIndex(UdtElement.Name(I))

@@ -5,8 +5,8 @@ Partial Public Class View
 
 	''' <summary>
 	''' Receives the custom selection and window messages (&amp;H401 to &amp;H407) from the drawing
-	''' windows. lParam is marshaled into SelectedElement, so that structure's layout must match
-	''' what the sender packs.
+	''' windows. lParam carries the sender's SelectedElement, read back with
+	''' SelectedElementOf.
 	''' </summary>
 	Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
 		Dim i As Integer
@@ -32,7 +32,7 @@ Partial Public Class View
 		End If
 		
 		If m.Msg = &H403 Then  'tentative selection
-			sElement = m.GetLParam(GetType(SelectedElement))
+			sElement = SelectedElementOf(m)
 			' Each selected element goes to every open toolbar's handler in turn. One handler does
 			' not exclude the others.
 			For i = 0 To sElement.Count - 1
@@ -47,7 +47,7 @@ Partial Public Class View
 		ElseIf m.Msg = &H401 Then
 			'got selection
 			sCoordInfo = ""
-			sElement = m.GetLParam(GetType(SelectedElement))
+			sElement = SelectedElementOf(m)
 			' sCoordInfo starts empty and is passed to each handler. Whatever it holds after the
 			' loop becomes the status text.
 			For i = 0 To sElement.Count - 1
@@ -77,13 +77,13 @@ Partial Public Class View
 			End If
 		ElseIf m.Msg = &H406 Then
 			'got active window
-			sElement = m.GetLParam(GetType(SelectedElement))
+			sElement = SelectedElementOf(m)
 			' The sixth character of the first name is the window number, e.g. "View 3" gives 3.
 			' It is converted implicitly, so a non-digit there throws.
 			nActiveWindow = Mid(sElement.Name(0), 6, 1)
 		ElseIf m.Msg = &H407 Then
 			'save draw window
-			sElement = m.GetLParam(GetType(SelectedElement))
+			sElement = SelectedElementOf(m)
 			If Mid(sElement.Name(0), 1, 4) = "View" Then
 				nWindow = Mid(sElement.Name(0), 6, 1)
 				' Only windows 1 to 4 are saved. Any other digit is ignored.

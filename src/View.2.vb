@@ -8,6 +8,7 @@ Partial Public Class View
     ''' index above 5 throws IndexOutOfRangeException.
     ''' </summary>
     Private m_DrawWindows(5) As _3DDraw
+    Private IsTerminal As Boolean
 
 #Region " Windows Form Designer generated code "
 

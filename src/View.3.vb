@@ -7,8 +7,6 @@ Imports System.Runtime.InteropServices
 Imports System.DBNull
 Imports System.Math
 Imports System.Convert
-Imports SDMSProcessor.DXFReaderModule
-Imports SDMSProcessor.DXFWriterModule
 
 Partial Public Class View
 	Inherits System.Windows.Forms.Form

@@ -1,6 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports CoGO.CWBUtil
 Imports Microsoft.VisualBasic.Compatibility
 Partial Public Class View
 	Inherits System.Windows.Forms.Form
@@ -13,7 +12,7 @@ Partial Public Class View
 
 	Public ReadOnly Property MaxDrawWin() As Integer
 		Get
-			' This matches the five DrawWindows slots, 1 to 5, used when closing a project.
+			' This matches the five draw-window slots, 1 to 5, used when closing a project.
 			MaxDrawWin = 5
 		End Get
 	End Property
@@ -36,9 +35,9 @@ Partial Public Class View
 		End Set
 	End Property
 
-    Default Public Property DrawWindows(ByVal i As Integer) As _3DDraw
+    Default Public Property Item(ByVal i As Integer) As _3DDraw
         Get
-            DrawWindows = m_DrawWindows(i)
+            Item = m_DrawWindows(i)
         End Get
         Set(ByVal Value As _3DDraw)
             m_DrawWindows(i) = Value
@@ -75,14 +74,14 @@ Partial Public Class View
                 End If
             End If
             For i = 0 To 4
-                ' SavedView rows are 0-based, while DrawWindows slots run from 1 to 5, hence i +
+                ' SavedView rows are 0-based, while draw-window slots run from 1 to 5, hence i +
                 ' 1.
-                If DrawWindows(i + 1) Is Nothing = False Then
+                If Item(i + 1) Is Nothing = False Then
                     ' The window's top-left and bottom-right screen corners are converted to real
                     ' coordinates. This has to happen before the windows are closed below.
-                    DrawWindows(i + 1).CWBScreenToReal(winLeft, winTop, dSEEx, dSEEy, dSEEvc)
+                    Item(i + 1).CWBScreenToReal(winLeft, winTop, dSEEx, dSEEy, dSEEvc)
                     SavedView(i, 1) = dSEEx : SavedView(i, 2) = dSEEy
-                    DrawWindows(i + 1).CWBScreenToReal(winWidth + winLeft, winHeight + winTop, dSEEx, dSEEy, dSEEvc)
+                    Item(i + 1).CWBScreenToReal(winWidth + winLeft, winHeight + winTop, dSEEx, dSEEy, dSEEvc)
                     SavedView(i, 3) = dSEEx : SavedView(i, 4) = dSEEy
                     ' The toggle states are stored as CInt of a Boolean, so checked is saved as -1
                     ' and unchecked as 0.
@@ -127,8 +126,8 @@ Partial Public Class View
 
         ' The windows are closed whether or not a project was open.
         For i = 1 To 5
-            If DrawWindows(i) Is Nothing = False Then
-                DrawWindows(i).CWBCloseWin()
+            If Item(i) Is Nothing = False Then
+                Item(i).CWBCloseWin()
             End If
         Next
 

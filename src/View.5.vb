@@ -472,7 +472,7 @@ Partial Public Class View
 			If yesno = MsgBoxResult.Ok Then
 				
 				' The editor opens only when editfile exists and ends in .ALI.
-				If (Dir(editfile) = "" Or UCase(Right(editfile, 4)) <> ".ALI") Then
+				If (Dir(editfile) = "" Or UCase(Strings.Right(editfile, 4)) <> ".ALI") Then
 					MsgBox("The File " & editfile & " does not exist.", MsgBoxStyle.Exclamation)
 				Else
 					frmEditor.mnuEditorView.Enabled = True

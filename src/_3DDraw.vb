@@ -132,10 +132,6 @@ Public Class _3DDraw
 
 
     '********************* DLL FUNCTIONS ****************************************
-    Public Declare Function SendMessage _
-         Lib "user32" Alias "SendMessageA" _
-         (ByVal hwnd As IntPtr, ByVal wMsg As Integer, _
-         ByVal wParam As Integer, ByRef lParam As SelectedElement) As Integer
     'Multimedia timer functions
     Public Declare Function timeGetTime Lib "winmm.dll" () As Integer
     Public Declare Function timeBeginPeriod Lib "winmm.dll" (ByVal uPeriod As Integer) As Integer
@@ -565,7 +561,7 @@ Public Class _3DDraw
             ' Highlight is set on the element and cleared after it is drawn.
             theGraphic.HighlightElement()
             Select Case theGraphic.GetGEType()
-                Case GE_POINT, GE_RANDOMSPOT
+                Case GraphicsElement.grPOINT, GraphicsElement.grSPOTFEATURE
                     'Determine the display size of the point
                     If gZoomDepPoints Then
                         ' Below gMinPointZoomLevel, highlighted points are not drawn. At or above
@@ -584,7 +580,7 @@ Public Class _3DDraw
                         dPointSize = theGraphic.GetSize()
                     End If
 
-                Case GE_TEXT
+                Case GraphicsElement.grTEXT
                     ' Find out how many pixels high we want the current text to be
                     If (gZoomDepFonts) Then
                         If (gZoomLevel < gMinFontZoomLevel) Then
@@ -1581,69 +1577,69 @@ Public Class _3DDraw
 
         nGEType = SrcElem.GetGEType
         Select Case nGEType
-            Case GE_CIRCLE
+            Case GraphicsElement.grCIRCLE
                 aCircle = New GraphicsCircle
                 aCircle.Copy(CType(SrcElem, GraphicsCircle))
                 DestList.Add(aCircle)
 
-            Case GE_LINE
+            Case GraphicsElement.grLINE
                 aLine = New GraphicsLine
                 aLine.Copy(CType(SrcElem, GraphicsLine))
                 DestList.Add(aLine)
 
-            Case GE_POLYGON
+            Case GraphicsElement.grPOLYGON
                 aPolygon = New GraphicsPolygon
                 aPolygon.Copy(CType(SrcElem, GraphicsPolygon))
                 DestList.Add(aPolygon)
 
-            Case GE_POLYLINE
+            Case GraphicsElement.grPOLYLINE
                 aPolyLine = New GraphicsPolyLine
                 aPolyLine.Copy(CType(SrcElem, GraphicsPolyLine))
                 DestList.Add(aPolyLine)
 
-            Case GE_POINT
+            Case GraphicsElement.grPOINT
                 aPoint = New GraphicsPoint
                 aPoint.Copy(CType(SrcElem, GraphicsPoint))
                 DestList.Add(aPoint)
 
-            Case GE_TEXT
+            Case GraphicsElement.grTEXT
                 aText = New GraphicsText
                 aText.Copy(CType(SrcElem, GraphicsText))
                 DestList.Add(aText)
 
-            Case GE_BREAKLINE
+            Case GraphicsElement.grBREAKLINE
                 aBreakLine = New GraphicsBreakLine
                 ' Breakline, contour, island and boundary copies take a polyline source. Triangle
                 ' copies take a polygon and random-spot copies take a point.
                 aBreakLine.Copy(CType(SrcElem, GraphicsPolyLine))
                 DestList.Add(aBreakLine)
 
-            Case GE_CONTOUR
+            Case GraphicsElement.grCONTOUR
                 aContour = New GraphicsContour
                 aContour.Copy(CType(SrcElem, GraphicsPolyLine))
                 DestList.Add(aContour)
 
-            Case GE_ISLAND
+            Case GraphicsElement.grISLAND
                 aIsland = New GraphicsIsland
                 aIsland.Copy(CType(SrcElem, GraphicsPolyLine))
                 DestList.Add(aIsland)
 
-            Case GE_EXTBOUND
+            Case GraphicsElement.grEXTBOUNDARY
                 anExternalBoundary = New GraphicsExtBoundary
                 anExternalBoundary.Copy(CType(SrcElem, GraphicsPolyLine))
                 DestList.Add(anExternalBoundary)
 
-            Case GE_INTBOUND
+            Case GraphicsElement.grINTBOUNDARY
                 anInternalBoundary = New GraphicsIntBoundary
                 anInternalBoundary.Copy(CType(SrcElem, GraphicsPolyLine))
                 DestList.Add(anInternalBoundary)
 
-            Case GE_TRIANGLE
+            Case GraphicsElement.grTRIANGLE
                 aTriangle = New GraphicsTriangle
                 aTriangle.Copy(CType(SrcElem, GraphicsPolygon))
                 DestList.Add(aTriangle)
 
-            Case GE_RANDOMSPOT
+            Case GraphicsElement.grSPOTFEATURE
                 aRandomSpot = New GraphicsRandomSpot
                 aRandomSpot.Copy(CType(SrcElem, GraphicsPoint))
                 DestList.Add(aRandomSpot)
@@ -2112,7 +2108,7 @@ Public Class _3DDraw
             If ((displayList.Item(nIdx).GetGEName() = sName) And (displayList.Item(nIdx).GetGEType() = nType)) Then
                 CWBCopyElement(displayList.Item(nIdx), highlightList)
                 'If this is a point, then we also need to add its label text entry to the list
-                If ((nType = GE_POINT) And (nIdx + 1 <= nCount - 1)) Then
+                If ((nType = GraphicsElement.grPOINT) And (nIdx + 1 <= nCount - 1)) Then
                     ' A point's label is the element directly after it with the same name, as
                     ' CWBPoint adds it.
                     sNextName = displayList.Item(nIdx + 1).GetGEName()
@@ -2285,7 +2281,7 @@ Public Class _3DDraw
                 ' Elements colored like the background are skipped entirely, neither drawn nor
                 ' z-buffered.
                 Select Case theGraphic.GetGEType()
-                    Case GE_POINT, GE_RANDOMSPOT, 512, 1024
+                    Case GraphicsElement.grPOINT, GraphicsElement.grSPOTFEATURE, 512, 1024
                         'Determine the display size of the point
                         If gZoomDepPoints Then
                             ' Below gMinPointZoomLevel (0.5 by default), points are hidden.
@@ -2307,7 +2303,7 @@ Public Class _3DDraw
                         'Don't allow points to be zero or negative
                         If dPointSize <= 0 Then dPointSize = 1
 
-                    Case GE_TEXT
+                    Case GraphicsElement.grTEXT
                         ' Find out how many pixels high we want the current text to be
                         If (gZoomDepFonts) Then
                             If (gZoomLevel < gMinFontZoomLevel) Then
@@ -2923,7 +2919,7 @@ Public Class _3DDraw
                             'Highlight only those elements which satisfy the selection parameters
                             CWBCopyElement(displayList.Item(nCtr), highlightList)
                             'If a point is selected, then we also need to add its label text entry to the list
-                            If (nType = GE_POINT And (nCtr + 1 <= nCount - 1)) Then
+                            If (nType = GraphicsElement.grPOINT And (nCtr + 1 <= nCount - 1)) Then
                                 ' CWBPoint and CWBSpotFeature add a label text right after its
                                 ' point, under the same name. Only the element directly after a
                                 ' point is checked, so the label must stay adjacent in
@@ -3099,7 +3095,7 @@ Public Class _3DDraw
                             'Highlight only those elements which satisfy the selection parameters
                             CWBCopyElement(displayList.Item(nIdx), highlightList)
                             'If a point is selected, then we also need to add its label text entry to the list
-                            If (nType = GE_POINT And (nIdx + 1 <= nCount - 1)) Then
+                            If (nType = GraphicsElement.grPOINT And (nIdx + 1 <= nCount - 1)) Then
                                 sNextName = displayList.Item(nIdx + 1).GetGEName()
                                 If ((sNextName <> vbNullString) And (sNextName = sName)) Then CWBCopyElement(displayList.Item(nIdx + 1), highlightList)
                             End If

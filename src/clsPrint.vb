@@ -25,11 +25,6 @@ Public Class clsPrint
     Private memoryImage As Bitmap
     Private mPrintLandscape As Boolean
 
-    Private Declare Function BitBlt Lib "gdi32.dll" (ByVal hdcDest As IntPtr, ByVal nXDest As Integer, _
-                ByVal nYDest As Integer, ByVal nWidth As Integer, _
-                ByVal nHeight As Integer, ByVal hdcSrc As IntPtr, _
-                ByVal nXSrc As Integer, ByVal nYSrc As Integer, _
-                ByVal dwRop As Integer) As Long
 
     Sub New()
         localPrintDialog = New PrintDialog

@@ -43,7 +43,6 @@ Public Class frmChainAnnotate
     '
     '-----------------------------------------------------------------------------------------
 
-    Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
 
     ''' <summary>
     ''' Form that receives a message when this dialog closes.
@@ -1377,7 +1376,7 @@ Public Class frmChainAnnotate
 
     End Sub
 
-    Private Sub cboUnits_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cboUnits_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboUnits.SelectedIndexChanged
 
     End Sub
 
@@ -1397,7 +1396,7 @@ Public Class frmChainAnnotate
         Select Case m.Msg
             Case 1027
 
-                Dim tmpCurr = m.GetLParam(GetType(SelectedElement))
+                Dim tmpCurr = SelectedElementOf(m)
 
                 Curr = If(tmpCurr Is Nothing, Prev, DirectCast(tmpCurr, SelectedElement))
 
@@ -1429,7 +1428,7 @@ Public Class frmChainAnnotate
 
             Case 1025
 
-                Dim tmpCurr = m.GetLParam(GetType(SelectedElement))
+                Dim tmpCurr = SelectedElementOf(m)
 
                 Curr = If(tmpCurr Is Nothing, Prev, DirectCast(tmpCurr, SelectedElement))
 

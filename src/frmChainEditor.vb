@@ -18,10 +18,6 @@ Partial Public Class frmChainEditor
     ''' Set by any point or tag edit. It drives the save prompts on close, reset and chain change.
     ''' </summary>
     Private bChanged As Boolean
-    ''' <summary>
-    ''' ByRef lParam passes the address of the Integer, not its value.
-    ''' </summary>
-    Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
 #End Region
 
 #Region " Properties "
@@ -45,6 +41,68 @@ Partial Public Class frmChainEditor
 
     Private Sub chkCreateChain_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkCreateChain.CheckStateChanged
 
+    End Sub
+
+    ''' <summary>
+    ''' Writes the grid's points back as the chain named in txtChainNumber, with the feature code
+    ''' and class tag chosen here, recording "EditChain" so UndoEditChain can put the old chain
+    ''' back. With chkCreateChain checked a chain that does not exist yet is created instead. Rows
+    ''' shown as GAP go back as gaps. Wired in the designer's New.
+    ''' </summary>
+    Private Sub cmdApply_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        Dim i, nStart, nNumSegs As Integer
+        Dim sChain, sFeature, sPoints, sTags, sTag, sOldTags As String
+
+        sChain = Trim(txtChainNumber.Text)
+        If dgvChain.Rows.Count < 2 Then
+            MsgBox("Two or more points must be in the chain.")
+            Exit Sub
+        End If
+        sPoints = ""
+        For i = 0 To dgvChain.Rows.Count - 1
+            sTag = Trim(dgvChain.Rows(i).Cells("PointID").Value)
+            If sTag = "GAP" Then sTag = ""
+            If i > 0 Then sPoints = sPoints & ","
+            sPoints = sPoints & sTag
+        Next i
+        ' Index 0 is no feature code; an item is the code, a space and its description.
+        sFeature = ""
+        If UsrctlFeatureCode1.cboFeatureCode.SelectedIndex > 0 Then
+            sFeature = UsrctlFeatureCode1.cboFeatureCode.SelectedItem
+            sFeature = Mid(sFeature, 1, InStr(1, sFeature, " ") - 1)
+        End If
+
+        i = FindChainIndex(sChain)
+        sTags = ""
+        If i > 0 Then
+            sTags = OBStag(i, 2)
+        ElseIf chkCreateChain.CheckState = 0 Then
+            MsgBox("Chain " & sChain & " does not exist.  Check Create Chain to create it.")
+            Exit Sub
+        End If
+        ' A changed class replaces the CL: tag; Blank (index 3) leaves none.
+        If bViewClassTag And cmbClassTag.SelectedIndex <> nOrigClassTag Then
+            sOldTags = sTags
+            sTags = ""
+            For Each sTag In Split(sOldTags, "~")
+                If VB.Left(sTag, 3) <> "CL:" And sTag <> "" Then sTags = sTags & IIf(sTags = "", "", "~") & sTag
+            Next
+            If cmbClassTag.SelectedIndex >= 0 And cmbClassTag.SelectedIndex < 3 Then sTags = sTags & IIf(sTags = "", "", "~") & "CL:" & cmbClassTag.Text
+        End If
+
+        If i > 0 Then
+            ' The old chain is recorded, then replaced by the edited one.
+            AddCommandToUndo("EditChain", i)
+            If FindChainSegments(i, nStart, nNumSegs) Then RemoveChainSegments(nStart, nNumSegs)
+            If Not CreateNewChain(sChain, sFeature, sPoints, sTags, False) Then Exit Sub
+        ElseIf Not CreateNewChain(sChain, sFeature, sPoints, sTags, True) Then
+            Exit Sub
+        End If
+
+        gnFirstChainIndex = FindChainIndex(sChain)
+        cmdEditTags.Enabled = True
+        bChanged = False
+        ReDraw(0)
     End Sub
 
     Private Sub cmdAppend_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdAppend.Click
@@ -729,7 +787,7 @@ EventExitSub:
         ' Listen for Messages
         If m.Msg = 1027 Then
             ' Get the Selected element from the Message
-            SE = m.GetLParam(GetType(SelectedElement))
+            SE = SelectedElementOf(m)
 
             For i = 0 To SE.Count - 1
                 If gnFirstChainIndex = 0 Or txtChainNumber.Focus Then
@@ -763,7 +821,7 @@ EventExitSub:
             Next i
         ElseIf m.Msg = 1025 Then
             ' Get the Selected element from the Message
-            SE = m.GetLParam(GetType(SelectedElement))
+            SE = SelectedElementOf(m)
             For i = 0 To SE.Count - 1
                 ' While no chain is loaded, a selection picks a chain. Otherwise it supplies a
                 ' point to AddInsertPoint.

@@ -238,9 +238,9 @@ Friend Class frmEraseHA
 		
 		'Set the TheSelectionList object to the selection made by the user
 		If m.Msg = 1027 Then
-			' The LParam is marshalled into a SelectedElement. Only the last element's index stays
+			' The LParam carries a SelectedElement. Only the last element's index stays
 			' in gnCurXYZIndex, and that is the one Apply will erase.
-			TheSelectionList = m.GetLParam(GetType(SelectedElement))
+			TheSelectionList = SelectedElementOf(m)
 			With TheSelectionList
 				For nCount = 0 To .Count - 1
                     gnCurXYZIndex = FindHAIndex(.ChainID(nCount))
@@ -249,7 +249,7 @@ Friend Class frmEraseHA
                 Next
             End With
 		ElseIf m.Msg = 1025 Then 
-            TheSelectionList = m.GetLParam(GetType(SelectedElement))
+            TheSelectionList = SelectedElementOf(m)
             With TheSelectionList
                 For nCount = 0 To .Count - 1
                     ' Each picked alignment is erased at once. Picks that FindHAIndex maps to 0

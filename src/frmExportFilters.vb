@@ -1,5 +1,5 @@
 Option Explicit On
-Imports System.Data.OleDb
+Imports JetOleDb
 Imports System.IO
 Imports Microsoft.Win32
 

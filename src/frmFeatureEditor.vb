@@ -113,8 +113,8 @@ Friend Class frmFeatureEditor
         ' 5, so Mid(..., 1, 6) gives "TREE P".
         sFeature = Mid(CStr(cmbFeature.SelectedItem), 1, nFound + 1)
 
-        txtFeatureDescription.Text = SYDATRAUtil.GetIniString(sSDMSFileName, sFeature, "LongDescription")
-        FCClass = SYDATRAUtil.GetIniString(sSDMSFileName, sFeature, "FeatureCodeClass")
+        txtFeatureDescription.Text = CWBUtil.GetIniString(sSDMSFileName, sFeature, "LongDescription")
+        FCClass = CWBUtil.GetIniString(sSDMSFileName, sFeature, "FeatureCodeClass")
         Select Case FCClass
             Case "F"
                 cmbFeatureClass.SelectedIndex = 0
@@ -131,7 +131,7 @@ Friend Class frmFeatureEditor
         ' Setting chkUseCurrent fires its handler, which hides controls for the current
         ' cmbFeatureType. That is why the type is set above before this. Only the exact text "YES"
         ' counts as checked.
-        If SYDATRAUtil.GetIniString(sSDMSFileName, sFeature, "UseCurrentSettings") = "YES" Then
+        If CWBUtil.GetIniString(sSDMSFileName, sFeature, "UseCurrentSettings") = "YES" Then
             chkUseCurrent.CheckState = System.Windows.Forms.CheckState.Checked
         Else
             chkUseCurrent.CheckState = System.Windows.Forms.CheckState.Unchecked
@@ -140,22 +140,22 @@ Friend Class frmFeatureEditor
         If cmbFeatureType.SelectedIndex = 0 Then
             ' PointSymbology and Font hold list positions, so the designer's item order for
             ' symbols and fonts must stay fixed.
-            cmbPointSymbol.SelectedIndex = CInt(Val(SYDATRAUtil.GetIniString(sSDMSFileName, sFeature, "PointSymbology")))
-            txtPointSize.Text = CStr(Val(SYDATRAUtil.GetIniString(sSDMSFileName, sFeature, "PointSymbolSize")))
-            FCClass = Trim(SYDATRAUtil.GetIniString(sSDMSFileName, sFeature, "PointColor"))
-            SYDATRAUtil.StringToRGB(FCClass, red, blue, green)
+            cmbPointSymbol.SelectedIndex = CInt(Val(CWBUtil.GetIniString(sSDMSFileName, sFeature, "PointSymbology")))
+            txtPointSize.Text = CStr(Val(CWBUtil.GetIniString(sSDMSFileName, sFeature, "PointSymbolSize")))
+            FCClass = Trim(CWBUtil.GetIniString(sSDMSFileName, sFeature, "PointColor"))
+            CWBUtil.StringToRGB(FCClass, red, blue, green)
             cmdPointColor.BackColor = System.Drawing.ColorTranslator.FromOle(VB.RGB(red, blue, green))
 
-            cmbTextFont.SelectedIndex = CShort(SYDATRAUtil.GetIniString(sSDMSFileName, sFeature, "Font"))
-            txtTextSize.Text = CStr(CShort(SYDATRAUtil.GetIniString(sSDMSFileName, sFeature, "FontPointSize")))
-            FCClass = Trim(SYDATRAUtil.GetIniString(sSDMSFileName, sFeature, "FontColor"))
-            SYDATRAUtil.StringToRGB(FCClass, red, blue, green)
+            cmbTextFont.SelectedIndex = CShort(CWBUtil.GetIniString(sSDMSFileName, sFeature, "Font"))
+            txtTextSize.Text = CStr(CShort(CWBUtil.GetIniString(sSDMSFileName, sFeature, "FontPointSize")))
+            FCClass = Trim(CWBUtil.GetIniString(sSDMSFileName, sFeature, "FontColor"))
+            CWBUtil.StringToRGB(FCClass, red, blue, green)
             cmdTextColor.BackColor = System.Drawing.ColorTranslator.FromOle(VB.RGB(red, blue, green))
         ElseIf cmbFeatureType.SelectedIndex = 1 Then
-            imgcmbLineWeight.SelectedItem = imgcmbLineWeight.Items(CShort(CDbl(SYDATRAUtil.GetIniString(sSDMSFileName, sFeature, "ChainLineWeight"))))
-            imgcmbLineStyle.SelectedItem = imgcmbLineStyle.Items(CShort(SYDATRAUtil.GetIniString(sSDMSFileName, sFeature, "ChainLineStyle")))
-            FCClass = Trim(SYDATRAUtil.GetIniString(sSDMSFileName, sFeature, "ChainColor"))
-            SYDATRAUtil.StringToRGB(FCClass, red, blue, green)
+            imgcmbLineWeight.SelectedItem = imgcmbLineWeight.Items(CShort(CDbl(CWBUtil.GetIniString(sSDMSFileName, sFeature, "ChainLineWeight"))))
+            imgcmbLineStyle.SelectedItem = imgcmbLineStyle.Items(CShort(CWBUtil.GetIniString(sSDMSFileName, sFeature, "ChainLineStyle")))
+            FCClass = Trim(CWBUtil.GetIniString(sSDMSFileName, sFeature, "ChainColor"))
+            CWBUtil.StringToRGB(FCClass, red, blue, green)
             cmdChainColor.BackColor = System.Drawing.ColorTranslator.FromOle(VB.RGB(red, blue, green))
         End If
     End Sub
@@ -199,7 +199,7 @@ lbl_Exit:
 
         ' The key argument is Nothing, so the call targets section sTag as a whole rather than one
         ' entry.
-        SYDATRAUtil.WriteIniString(sSDMSFileName, sTag, Nothing, " ")
+        CWBUtil.WriteIniString(sSDMSFileName, sTag, Nothing, " ")
 
         ' Reloads the list so the removed code no longer appears.
         LoadFeatureCombo(Me, cmbFeature, CShort(False))
@@ -245,29 +245,29 @@ lbl_Exit:
             sTemp = Mid(CStr(cmbFeature.SelectedItem), 1, nFound + 1)
         End If
 
-        Call SYDATRAUtil.WriteIniString(sSDMSFileName, sTemp, "LongDescription", Me.txtFeatureDescription.Text)
-        Call SYDATRAUtil.WriteIniString(sSDMSFileName, sTemp, "FeatureCodeClass", CStr(cmbFeatureClass.SelectedItem))
+        Call CWBUtil.WriteIniString(sSDMSFileName, sTemp, "LongDescription", Me.txtFeatureDescription.Text)
+        Call CWBUtil.WriteIniString(sSDMSFileName, sTemp, "FeatureCodeClass", CStr(cmbFeatureClass.SelectedItem))
         If chkUseCurrent.CheckState Then
-            Call SYDATRAUtil.WriteIniString(sSDMSFileName, sTemp, "UseCurrentSettings", "YES")
+            Call CWBUtil.WriteIniString(sSDMSFileName, sTemp, "UseCurrentSettings", "YES")
         Else
-            Call SYDATRAUtil.WriteIniString(sSDMSFileName, sTemp, "UseCurrentSettings", "NO")
+            Call CWBUtil.WriteIniString(sSDMSFileName, sTemp, "UseCurrentSettings", "NO")
         End If
         If cmbFeatureType.SelectedItem = "Point" Then
-            Call SYDATRAUtil.WriteIniString(sSDMSFileName, sTemp, "PointSymbology", CStr(cmbPointSymbol.SelectedIndex))
-            Call SYDATRAUtil.WriteIniString(sSDMSFileName, sTemp, "PointSymbolSize", CStr(txtPointSize.Text))
+            Call CWBUtil.WriteIniString(sSDMSFileName, sTemp, "PointSymbology", CStr(cmbPointSymbol.SelectedIndex))
+            Call CWBUtil.WriteIniString(sSDMSFileName, sTemp, "PointSymbolSize", CStr(txtPointSize.Text))
             ' Colours are written as decimal "R,G,B", e.g. "255,0,0", and read back through
             ' StringToRGB.
             sTag = CStr(cmdPointColor.BackColor.R) & "," & CStr(cmdPointColor.BackColor.G) & "," & CStr(cmdPointColor.BackColor.B)
-            Call SYDATRAUtil.WriteIniString(sSDMSFileName, sTemp, "PointColor", sTag)
-            Call SYDATRAUtil.WriteIniString(sSDMSFileName, sTemp, "Font", CStr(cmbTextFont.SelectedIndex))
-            Call SYDATRAUtil.WriteIniString(sSDMSFileName, sTemp, "FontPointSize", CStr(txtTextSize.Text))
+            Call CWBUtil.WriteIniString(sSDMSFileName, sTemp, "PointColor", sTag)
+            Call CWBUtil.WriteIniString(sSDMSFileName, sTemp, "Font", CStr(cmbTextFont.SelectedIndex))
+            Call CWBUtil.WriteIniString(sSDMSFileName, sTemp, "FontPointSize", CStr(txtTextSize.Text))
             sTag = CStr(cmdTextColor.BackColor.R) & "," & CStr(cmdTextColor.BackColor.G) & "," & CStr(cmdTextColor.BackColor.B)
-            Call SYDATRAUtil.WriteIniString(sSDMSFileName, sTemp, "FontColor", sTag)
+            Call CWBUtil.WriteIniString(sSDMSFileName, sTemp, "FontColor", sTag)
         ElseIf cmbFeatureType.SelectedItem = "Chain" Then
-            Call SYDATRAUtil.WriteIniString(sSDMSFileName, sTemp, "ChainLineWeight", CStr(imgcmbLineWeight.SelectedItem.ImageIndex))
-            Call SYDATRAUtil.WriteIniString(sSDMSFileName, sTemp, "ChainLineStyle", CStr(imgcmbLineStyle.SelectedItem.ImageIndex))
+            Call CWBUtil.WriteIniString(sSDMSFileName, sTemp, "ChainLineWeight", CStr(imgcmbLineWeight.SelectedItem.ImageIndex))
+            Call CWBUtil.WriteIniString(sSDMSFileName, sTemp, "ChainLineStyle", CStr(imgcmbLineStyle.SelectedItem.ImageIndex))
             sTag = CStr(cmdChainColor.BackColor.R) & "," & CStr(cmdChainColor.BackColor.G) & "," & CStr(cmdChainColor.BackColor.B)
-            Call SYDATRAUtil.WriteIniString(sSDMSFileName, sTemp, "ChainColor", sTag)
+            Call CWBUtil.WriteIniString(sSDMSFileName, sTemp, "ChainColor", sTag)
         End If
 
         If chkNewFeature.CheckState Then
@@ -458,7 +458,7 @@ lbl_Exit:
 
         ' Spaces are removed because a space separates the code from its type letter in section
         ' names. Upper-casing and the 8-character cut match the limit enforced on save.
-        txtNewFeature.Text = SYDATRAUtil.EliminateSpaces((txtNewFeature.Text), "EntireString")
+        txtNewFeature.Text = CWBUtil.EliminateSpaces((txtNewFeature.Text), "EntireString")
         txtNewFeature.Text = VB.UCase(txtNewFeature.Text)
 
         If Len(txtNewFeature.Text) > 8 Then

@@ -14,7 +14,7 @@ Friend Class frmGlobalMult
 		For I = 1 To View.MaxDrawWin
 			' View slots run from 1, and empty slots are skipped.
 			If View(I) Is Nothing Then GoTo nView
-			View(I).SYDATRASetViewParameters(0, 0.1, 0, 0, 0, 0, 0, 0, 0, CShort(0), CShort(gPointMult), CShort(gTextMult), CShort(1), CShort(1), CShort(gVertEx))
+			View(I).CWBSetViewParameters(0, 0.1, 0, 0, 0, 0, 0, 0, 0, CShort(0), CShort(gPointMult), CShort(gTextMult), CShort(1), CShort(1), CShort(gVertEx))
 nView: 
 		Next 
 		' Redraw once, after every view holds the new factors.

@@ -32,15 +32,15 @@ Friend Class frmHAReport
 			End If
 			' With only one alignment file, that file is compiled alone even when All is chosen.
 			If rbAlignment.Checked Or cmbAlignments.Items.Count = 1 Then
-				SYDATRAUtil.CompileAlignmentFiles(cmbAlignments.SelectedItem, lDispRep, lErr)
-				SYDATRAUtil.SplitPath(cmbAlignments.SelectedItem, sDMat, sPrev, sFile, sDir)
+				CWBUtil.CompileAlignmentFiles(cmbAlignments.SelectedItem, lDispRep, lErr)
+				CWBUtil.SplitPath(cmbAlignments.SelectedItem, sDMat, sPrev, sFile, sDir)
 				' The report sits in the job folder, named after the alignment with a .HAR
 				' extension.
 				editfile = gsJobPath & sFile & ".HAR"
 			Else
 				'Ticket #157  Create .HAR processing
 				cmbAlignments.SelectedIndex = 0
-				SYDATRAUtil.CompileAlignmentFiles("ALL", lDispRep, lErr)
+				CWBUtil.CompileAlignmentFiles("ALL", lDispRep, lErr)
 				editfile = gsJobPath & "COMBRPTS.HAR"
 			End If
 

@@ -502,7 +502,7 @@ L0:
         For iResult = 1 To My.Forms.View.MaxDrawWin
             If Not My.Forms.View(iResult) Is Nothing Then
                 If iResult = nActiveWindow Then
-                    My.Forms.View(iResult).SYDATRAFit()
+                    My.Forms.View(iResult).CWBFit()
                     Exit For
                 End If
             End If

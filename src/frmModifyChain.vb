@@ -10,7 +10,6 @@ Imports VB = Microsoft.VisualBasic
 Public Class frmModifyChain
 	Inherits System.Windows.Forms.Form
 	''for use in sending a message to the calling window when this modeless dialog closes.
-    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As System.IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
 
     Private nTbNdx As Integer
     Dim frmMyCaller As Form ''Address of form to pass message to
@@ -1144,11 +1143,11 @@ ExitSub:
 
         If m.Msg = 1027 Then
             bRejectReturns = False
-            ' The lParam is marshalled into a SelectedElement, which can list several picks; each
+            ' The lParam carries a SelectedElement, which can list several picks; each
             ' one is handled in turn.
-            selElement = CType(m.GetLParam(GetType(SelectedElement)), SelectedElement)
+            selElement = CType(SelectedElementOf(m), SelectedElement)
             For i = 0 To selElement.Count - 1
-                j = FindChainIndex(selElement.ChainID.Item(i))
+                j = FindChainIndex(selElement.ChainID(i))
 
                 If (gnModifyChainCommand = 1) Or (gnModifyChainCommand = 4) Or (gnModifyChainCommand = 5) Or (gnModifyChainCommand = 6) Then
                     ' Any index below 1 clears the preview and resets the picks in the active
@@ -1174,9 +1173,9 @@ ExitSub:
                 End If
             Next i
         ElseIf m.Msg = 1025 Then
-            selElement = CType(m.GetLParam(GetType(SelectedElement)), SelectedElement)
+            selElement = CType(SelectedElementOf(m), SelectedElement)
             For i = 0 To selElement.Count - 1
-                gnCurXYZIndex = FindChainIndex(selElement.ChainID.Item(i))
+                gnCurXYZIndex = FindChainIndex(selElement.ChainID(i))
                 If gnCurXYZIndex = -1 Then
                     MsgBox("Please select a valid Chain or Chain segment")
                     Exit For
@@ -1200,11 +1199,11 @@ ExitSub:
 
                                 ' A pick matches segment j when both its ends are within 0.06 of
                                 ' the segment's start and end points, in easting and northing.
-                                If Math.Abs(gfXYZEasting(OBSint(j, 1)) - selElement.X1.Item(i)) < 0.06 And Math.Abs(gfXYZNorthing(OBSint(j, 1)) - selElement.Y1.Item(i)) < 0.06 And Math.Abs(gfXYZEasting(OBSint(j, 2)) - selElement.X2.Item(i)) < 0.06 And Math.Abs(gfXYZNorthing(OBSint(j, 2)) - selElement.Y2.Item(i)) < 0.06 Then
+                                If Math.Abs(gfXYZEasting(OBSint(j, 1)) - selElement.X1(i)) < 0.06 And Math.Abs(gfXYZNorthing(OBSint(j, 1)) - selElement.Y1(i)) < 0.06 And Math.Abs(gfXYZEasting(OBSint(j, 2)) - selElement.X2(i)) < 0.06 And Math.Abs(gfXYZNorthing(OBSint(j, 2)) - selElement.Y2(i)) < 0.06 Then
                                     bRejectReturns = True
                                     GoTo Identified
 
-                                ElseIf Math.Abs(gfXYZEasting(OBSint(j, 1)) - selElement.X1.Item(i)) < 0.06 And Math.Abs(gfXYZNorthing(OBSint(j, 1)) - selElement.Y1.Item(i)) < 0.06 And Math.Abs(gfXYZEasting(OBSint(j + 1, 2)) - selElement.X2.Item(i)) < 0.06 And Math.Abs(gfXYZNorthing(OBSint(j + 1, 2)) - selElement.Y2.Item(i)) < 0.06 Then
+                                ElseIf Math.Abs(gfXYZEasting(OBSint(j, 1)) - selElement.X1(i)) < 0.06 And Math.Abs(gfXYZNorthing(OBSint(j, 1)) - selElement.Y1(i)) < 0.06 And Math.Abs(gfXYZEasting(OBSint(j + 1, 2)) - selElement.X2(i)) < 0.06 And Math.Abs(gfXYZNorthing(OBSint(j + 1, 2)) - selElement.Y2(i)) < 0.06 Then
                                     ' The pick spans segment j's start and segment j+1's end, so
                                     ' the user picks which one to act on. Second moves to j+1;
                                     ' Cancel leaves bRejectReturns False so nothing changes.

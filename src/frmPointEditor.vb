@@ -17,7 +17,6 @@ Friend Class frmPointEditor
 
     Private frmMyCaller As System.Windows.Forms.Form
 
-    Public Declare Ansi Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
 
     ''' <summary>
     ''' Receives a notification when the editor closes, unless it has been disposed.
@@ -544,7 +543,7 @@ Friend Class frmPointEditor
         ' digitized coordinates and 1028 clears the selection display.
         If m.Msg = 1027 Then
             'Process 1st Point (Only 1 Point Can Be Selected At One Time)
-            selset = m.GetLParam(GetType(SelectedElement))
+            selset = SelectedElementOf(m)
 
             ' When several names arrive, the last one found becomes gnCurXYZIndex.
             For i = 0 To selset.Count - 1
@@ -568,14 +567,14 @@ Friend Class frmPointEditor
 
         ElseIf m.Msg = 1025 Then
             'Change Edit Pad To Reflect Selected Point
-            selset = m.GetLParam(GetType(SelectedElement))
+            selset = SelectedElementOf(m)
             For i = 0 To selset.Count - 1
                 nNdx = FindPointIndex(selset.Name(i))
                 ' Each found point is loaded in turn, so the last one stays on the form.
                 If nNdx > 0 Then UpdateFields(nNdx)
             Next
         ElseIf m.Msg = 1026 Then
-            selset = m.GetLParam(GetType(SelectedElement))
+            selset = SelectedElementOf(m)
             For i = 0 To selset.Count - 1
                 ' Y1 goes to Northing and X1 to Easting, always with four places; btnApply_Click
                 ' rounds again per profile.

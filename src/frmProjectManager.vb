@@ -599,8 +599,8 @@ canceldlg:
         End If
         ' The first two characters of the jobs folder are taken as the drive, e.g. "D:\Jobs" gives
         ' "D:". ChDir alone does not switch drives, so ChDrive must run first for the relative
-        ' file names below to resolve inside gsJobPath. The jobs folder must therefore begin with
-        ' a drive letter and colon.
+        ' file names below to resolve inside gsJobPath. Where the file system has drives, the jobs
+        ' folder must therefore begin with a drive letter and colon.
         localpath = Mid$(theProcessorSettings.JobsFolder, 1, 2)
         ChDrive(localpath)
         ChDir(gsJobPath)

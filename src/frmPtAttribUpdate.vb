@@ -9,10 +9,6 @@ Imports VB = Microsoft.VisualBasic
 Friend Class frmPtAttribUpdate
 	Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Used only on close, to send message 1044 to the calling form with nTbNdx as lParam.
-    ''' </summary>
-    Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
     Dim nprevIndex As Integer
     Dim IsInitializing As Boolean
     Dim bChanged As Boolean
@@ -420,17 +416,17 @@ Friend Class frmPtAttribUpdate
                 If gDisplayViewMode = 0 Then
                     gsXYZDisplay(m) = 255
                     For i = 1 To View.MaxDrawWin
-                        If View.Drawwin(i) IsNot Nothing Then
-                            DisplayXYZ(View.Drawwin(i), i, m, gsXYZName(m), False, 0)
-                            View.Drawwin(i).CWBPaint()
+                        If View.Item(i) IsNot Nothing Then
+                            DisplayXYZ(View.Item(i), i, m, gsXYZName(m), False, 0)
+                            View.Item(i).CWBPaint()
                         End If
                     Next i
                 Else
                     ' And is a bitwise combination of the two integer status entries.
                     gsXYZDisplay(m) = nDisplayStatus(nActiveWindow - 1) And nDisplayStatus(nActiveWindow + 3)
-                    If View.Drawwin(nActiveWindow) IsNot Nothing Then
-                        DisplayXYZ(View.Drawwin(nActiveWindow), nActiveWindow, m, gsXYZName(m), False, 0)
-                        View.Drawwin(nActiveWindow).CWBPaint()
+                    If View.Item(nActiveWindow) IsNot Nothing Then
+                        DisplayXYZ(View.Item(nActiveWindow), nActiveWindow, m, gsXYZName(m), False, 0)
+                        View.Item(nActiveWindow).CWBPaint()
                     End If
                 End If
             End If
@@ -438,11 +434,11 @@ Friend Class frmPtAttribUpdate
             ' Every window highlights the point; the last argument is True only for the active
             ' window.
             For i = 1 To View.MaxDrawWin
-                If View.Drawwin(i) IsNot Nothing Then
+                If View.Item(i) IsNot Nothing Then
                     If (i = nActiveWindow) Then
-                        View.Drawwin(i).CWBHighlightByName(gsXYZName(m), 1, True)
+                        View.Item(i).CWBHighlightByName(gsXYZName(m), 1, True)
                     Else
-                        View.Drawwin(i).CWBHighlightByName(gsXYZName(m), 1, False)
+                        View.Item(i).CWBHighlightByName(gsXYZName(m), 1, False)
                     End If
                 End If
             Next i
@@ -459,7 +455,7 @@ Friend Class frmPtAttribUpdate
 		' nAcceptCount starts at 0 for each message, so the first name of each 1027 message
 		' restarts sPntList and discards an unflushed earlier batch.
 		If m.Msg = 1027 Then
-			Dim tmpObject As Object = m.GetLParam(GetType(SelectedElement))
+			Dim tmpObject As Object = SelectedElementOf(m)
 			Dim tmpVar As SelectedElement
 			If tmpObject Is Nothing Then
 				tmpVar = Nothing
@@ -492,7 +488,7 @@ Friend Class frmPtAttribUpdate
             End If
             sPntList = ""
         ElseIf m.Msg = 1026 Then
-            Dim tmpObject As Object = m.GetLParam(GetType(SelectedElement))
+            Dim tmpObject As Object = SelectedElementOf(m)
             Dim tmpVar As SelectedElement
             If tmpObject Is Nothing Then
                 tmpVar = Nothing

@@ -259,7 +259,7 @@ Friend Class frmSelDisplay
             Dim i, nPointIndex As Integer
             Dim pSelectedElement As SelectedElement
 
-            pSelectedElement = m.GetLParam(GetType(SelectedElement))
+            pSelectedElement = SelectedElementOf(m)
 
             ' When several elements arrive, the last one found wins gnCurXYZIndex. A name not
             ' found resets the status bar but leaves gnCurXYZIndex unchanged.
@@ -281,7 +281,7 @@ Friend Class frmSelDisplay
             Dim i As Integer
             Dim pSelectedElement As SelectedElement
 
-            pSelectedElement = m.GetLParam(GetType(SelectedElement))
+            pSelectedElement = SelectedElementOf(m)
 
             For i = 0 To pSelectedElement.Count - 1
                 ' SelDisplayApply reads gnCurXYZIndex, so it must be set before each call. Each

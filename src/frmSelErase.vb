@@ -12,6 +12,82 @@ Friend Class frmSelErase
 		SelEraseApply(True)
 	End Sub
 	
+	''' <summary>
+	''' The erase counterpart of frmSelDisplay.SelDisplayApply: clears the display flags of the
+	''' chosen elements (all, by number, by feature or the picked one in gnCurXYZIndex) in every
+	''' view (view mode 0) or only in the active one. For Chain Annotation the chains' .AGE files
+	''' are deleted instead, as SetChainDisplayStatus does.
+	''' </summary>
+	Public Sub SelEraseApply(ByVal bRedraw As Boolean)
+		Dim i As Integer
+		Dim n As Integer
+		Dim strFeat4 As String
+		
+		If Me.rbAll.Checked Then
+			If cboElemType.Text = "Points" Then
+				For i = 1 To nXYZ
+					If gDisplayViewMode = ViewMode.SinglePlan Then
+						If gsXYZDisplay(i) >= 0 Then gsXYZDisplay(i) = 0
+					ElseIf gsXYZDisplay(i) >= 0 Then
+						' The name bit goes with the point, as in SetPointDisplayStatus.
+						gsXYZDisplay(i) = gsXYZDisplay(i) And Not (nDisplayStatus(nActiveWindow - 1) Or nDisplayStatus(nActiveWindow + 3))
+					End If
+				Next
+			ElseIf cboElemType.Text = "Chains" Then 
+				For i = 1 To total_obs_segments
+					If gDisplayViewMode = ViewMode.SinglePlan Then
+						If OBSDisplay(i) > 0 Then OBSDisplay(i) = 0
+					ElseIf OBSDisplay(i) > 0 Then
+						OBSDisplay(i) = OBSDisplay(i) And Not nDisplayStatus(nActiveWindow - 1)
+					End If
+				Next
+			ElseIf cboElemType.Text = "Point Names" Then 
+				For i = 1 To nXYZ
+					If gDisplayViewMode = ViewMode.SinglePlan Then
+						If gsXYZDisplay(i) >= 1 Then gsXYZDisplay(i) = 15
+					ElseIf gsXYZDisplay(i) > 0 Then
+						gsXYZDisplay(i) = gsXYZDisplay(i) And Not nDisplayStatus(nActiveWindow + 3)
+					End If
+				Next
+			ElseIf cboElemType.Text = "Chain Annotation" Then 
+				For i = 1 To total_obs_segments
+					If My.Computer.FileSystem.FileExists(gsJobPath & Trim(OBStag(i, 1)) & ".AGE") Then
+						My.Computer.FileSystem.DeleteFile(gsJobPath & Trim(OBStag(i, 1)) & ".AGE")
+					End If
+				Next
+			End If
+		Else
+			If Me.rbByNum.Checked Then
+				strFeat4 = Me.txtNums.Text
+			ElseIf Me.rbByFeature.Checked Then 
+				' The feature code is the text before the first space of the selected item.
+				n = InStr(1, cmbFeature.SelectedItem, " ")
+				strFeat4 = Mid(cmbFeature.SelectedItem, 1, n - 1)
+			ElseIf Me.rbByGraphic.Checked Then 
+				' The picked element's index was kept in gnCurXYZIndex by WndProc.
+				If cboElemType.Text = "Points" Or cboElemType.Text = "Point Names" Then
+					strFeat4 = gsXYZName(gnCurXYZIndex)
+				Else
+					strFeat4 = OBStag(gnCurXYZIndex, 1)
+				End If
+			Else
+				MsgBox("invalid case")
+				Exit Sub
+			End If
+			If cboElemType.Text = "Points" Then
+				SetPointDisplayStatus(False, False, strFeat4, Me.rbByFeature.Checked)
+			ElseIf cboElemType.Text = "Chains" Then 
+				SetChainDisplayStatus(False, strFeat4, Me.rbByFeature.Checked, False)
+			ElseIf cboElemType.Text = "Point Names" Then 
+				SetPointNameDisplayStatus(False, strFeat4, Me.rbByFeature.Checked)
+			ElseIf cboElemType.Text = "Chain Annotation" Then 
+				SetChainDisplayStatus(False, strFeat4, Me.rbByFeature.Checked, True)
+			End If
+		End If
+		
+		If bRedraw Then ReDraw(0)
+	End Sub
+	
 	Private Sub btnClose_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnClose.Click
 
 		CType(View.tbrTool.Items.Item("SelErase"), System.Windows.Forms.ToolStripButton).Checked = False
@@ -170,9 +246,9 @@ Friend Class frmSelErase
 		' element under the selection and its index is kept for Apply, but nothing is erased.
 		If m.Msg = 1027 Then
 			
-			' GetLParam marshals the structure that lParam points to into a copy, so reading it
-			' only works while the sender keeps that memory alive.
-			CurSel = m.GetLParam(GetType(SelectedElement))
+			' SelectedElementOf reads the sender's SelectedElement, which lParam carries only while
+			' the sender's SendMessage runs.
+			CurSel = SelectedElementOf(m)
 			With CurSel
 				' When the selection holds several elements, the last one decides the status text
 				' and the kept index.
@@ -208,7 +284,7 @@ Friend Class frmSelErase
 			End With
 		ElseIf m.Msg = 1025 Then 
 			' Here each matched element is erased at once through SelEraseApply.
-			CurSel = m.GetLParam(GetType(SelectedElement))
+			CurSel = SelectedElementOf(m)
 			With CurSel
 				For i = 0 To .Count - 1
 					If cboElemType.Text = "Points" Or cboElemType.Text = "Point Names" Then

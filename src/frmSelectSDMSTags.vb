@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 Imports System.Data
-Imports System.Data.OleDb
+Imports JetOleDb
 Imports SDMSProcessor.modSettings
 
 ''' <summary>

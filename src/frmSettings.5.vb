@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports ADODB.RecordsetEnum
 Imports ADODB.CursorLocationEnum
 Imports ADODB.LockTypeEnum
 Imports ADODB.DataTypeEnum

@@ -22,7 +22,7 @@ Friend Class frmSplash
         Me.BringToFront()
     End Sub
 	
-	Private Sub Frame1_Click()
+	Private Sub Frame1_Click() Handles Frame1.Click
 		Me.Close()
 	End Sub
 	

@@ -8,55 +8,9 @@ Imports SDMSProcessor.CWBUtil
 ''' </summary>
 Public Class frmStaOffReport
 
-    ''' <summary>
-    ''' ANSI SendMessage, used only on close to notify the calling form. lParam is passed by
-    ''' reference as an Integer.
-    ''' </summary>
-    Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
 
-    ''' <summary>
-    ''' Native geometry entry points. Each string goes in with its length. The last string is a
-    ''' preloaded buffer whose length is the room the DLL has for its reply; callers show it when
-    ''' the call fails.
-    ''' </summary>
-    Private Declare Function ChainParallel Lib "SDMSGeom.dll" Alias "_chainparallel@36" (ByRef dOffset As Double, _
-                                          ByRef iRefPt As Short, _
-                                          ByRef iNewPt As Short, _
-                                          ByRef iLenInFil As Short, _
-                                          ByRef szInFileName As String, _
-                                          ByRef iLenOutFil As Short, _
-                                          ByRef szOutFileName As String, _
-                                          ByRef iLenMsg As Short, _
-                                          ByRef sRetMsg As String) As Integer
 
-    ''' <summary>
-    ''' Builds an offset line between two stations. Its output file is read back as X,Y,Z,type
-    ''' lines.
-    ''' </summary>
-    Private Declare Function ChainFromAlignment Lib "SDMSGeom.dll" Alias "_chainfromalignment@44" (ByRef dBegSta As Double, _
-                                               ByRef dEndSta As Double, _
-                                               ByRef dBegOff As Double, _
-                                               ByRef dEndOff As Double, _
-                                               ByRef nID As Short, _
-                                               ByRef lLenAliFil As Short, _
-                                               ByRef szAliFilename As String, _
-                                               ByRef lLenOutFil As Short, _
-                                               ByRef szOutFilename As String, _
-                                               ByRef lLenMsg As Short, _
-                                               ByRef sRetMsg As String) As Integer
 
-    ''' <summary>
-    ''' Gives station and offset of an XY against the alignment file. Callers also read the station
-    ''' back as text from the message buffer.
-    ''' </summary>
-    Private Declare Function FindStationAtXY Lib "SDMSGeom.dll" Alias "_findstationatxy@32" (ByRef dX As Double, _
-                                            ByRef dY As Double, _
-                                            ByRef iLenHA As Integer, _
-                                            ByRef szAliFileName As String, _
-                                            ByRef dStation As Double, _
-                                            ByRef dOffset As Double, _
-                                            ByRef iLenMsg As Integer, _
-                                            ByRef sRetMsg As String) As Integer
 
     Private strTagValue As String
     Private lAliNdx As Integer
@@ -1623,7 +1577,7 @@ Public Class frmStaOffReport
             'when this routine was called it was passed a pointer to a SelectedElement
             '(declared in globals). So you are casting the pointer into something that
             'VB understands and may access
-            Dim nX As SelectedElement = m.GetLParam(GetType(SelectedElement))
+            Dim nX As SelectedElement = SelectedElementOf(m)
             For ndX = 0 To nX.Count - 1
                 If UsrctlAlignStaRng1.chkEnterActiveBegin.Checked Then
                     nFil = FindHAIndex(nX.ChainID(ndX))
@@ -1661,7 +1615,7 @@ Public Class frmStaOffReport
                 End If
             Next ndX
         ElseIf m.Msg = 1026 Then
-            Dim nX As SelectedElement = m.GetLParam(GetType(SelectedElement))
+            Dim nX As SelectedElement = SelectedElementOf(m)
             For ndX = 0 To nX.Count - 1
                 If UsrctlAlignStaRng1.chkDigitizeActiveBegin.Checked Then
                     szAliFileName = gsJobPath + UsrctlAlignStaRng1.cboAlignment.SelectedItem
@@ -1728,7 +1682,7 @@ Public Class frmStaOffReport
                 End If
             Next ndX
         ElseIf m.Msg = 1025 Then
-            Dim nX As SelectedElement = m.GetLParam(GetType(SelectedElement))
+            Dim nX As SelectedElement = SelectedElementOf(m)
             For ndX = 0 To nX.Count - 1
                 If UsrctlAlignStaRng1.chkEnterActiveBegin.Checked Then
                     For i = 0 To UsrctlAlignStaRng1.cboAlignment.Items.Count - 1

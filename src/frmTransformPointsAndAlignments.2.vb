@@ -1,9 +1,5 @@
 Imports ADODB
 Imports System.math
-Imports SDMSProcessor.clsUtilities
-Imports SDMSProcessor.clsConvertCoord
-Imports SDMSProcessor.clsCoord
-Imports SDMSProcessor.clsDataAccess
 
 Partial Public Class frmTransformPointsAndAlignments
     Inherits System.Windows.Forms.Form
@@ -218,5 +214,13 @@ Partial Public Class frmTransformPointsAndAlignments
 
     End Sub
 #End Region
+
+    Private Sub frmTransformPointsAndAlignments_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' The designer places of the elevation label and box are kept first: the method
+        ' selected by SetDefaults puts them back there.
+        origLblElevation = lblDeltaElevation.Location
+        origTxtElevation = txtDeltaElevation.Location
+        SetDefaults()
+    End Sub
 
 End Class

@@ -5,7 +5,6 @@ Partial Public Class frmTransformPointsAndAlignments
 	Inherits System.Windows.Forms.Form
 	
 	'Using Windows API for SendMessage
-	Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
 
 	Private Sub TransformAlignment(ByRef transform As Matrix3d, ByVal sAlignment As String, ByRef sErrorMsg As String)
 		Dim nSaveFile As Short
@@ -236,17 +235,17 @@ Partial Public Class frmTransformPointsAndAlignments
 		' example, bearings of 30 and 10 degrees give 20, which turns into 340.
 		angleDiff = angle1 - angle2
 		If angleDiff < 0 Then
-			angleDiff = (2 * PI) + angleDiff
+			angleDiff = (2 * Math.PI) + angleDiff
 		End If
-		If angleDiff > 2 * PI Then
-			angleDiff = angleDiff - (2 * PI)
+		If angleDiff > 2 * Math.PI Then
+			angleDiff = angleDiff - (2 * Math.PI)
 		End If
-		angleDiff = (2 * PI) - angleDiff
+		angleDiff = (2 * Math.PI) - angleDiff
 		If angleDiff < 0 Then
-			angleDiff = angleDiff + (2 * PI)
+			angleDiff = angleDiff + (2 * Math.PI)
 		End If
-		If angleDiff > 2 * PI Then
-			angleDiff = angleDiff - (2 * PI)
+		If angleDiff > 2 * Math.PI Then
+			angleDiff = angleDiff - (2 * Math.PI)
 		End If
 		n = 7
 		sDir1 = ""
@@ -319,7 +318,7 @@ Partial Public Class frmTransformPointsAndAlignments
 			tmpPoint.Y = 0.0
 			tmpPoint.Z = 0.0
 			If decimalDegrees <> 0.0 Then
-				Dim radians As Double = decimalDegrees * (2 * PI) / 360
+				Dim radians As Double = decimalDegrees * (2 * Math.PI) / 360
 				rotate.RotateZ(radians)
 			End If
 			

@@ -20,7 +20,7 @@ Partial Public Class frmTransformPointsAndAlignments
         Dim bFoundPoint As Boolean
 
         If m.Msg = WM_VB_MOUSE_UP Then
-            SelectedElement = m.GetLParam(GetType(SelectedElement))
+            SelectedElement = SelectedElementOf(m)
             For i = 0 To SelectedElement.Count - 1
                 If UsrctlRefPointXY1.chkDigitizeActive.Checked = True Then
                     ' Four decimals, so Val("123.45678") shows as "123.4568". Each element
@@ -38,7 +38,7 @@ Partial Public Class frmTransformPointsAndAlignments
             'get current coord clicked on screen...
             Dim lpg As Integer
 
-            SelectedElement = m.GetLParam(GetType(SelectedElement))
+            SelectedElement = SelectedElementOf(m)
 
             ' The first checked control in this chain takes the pick, so the order of these tests
             ' sets the priority.
@@ -150,7 +150,7 @@ Partial Public Class frmTransformPointsAndAlignments
             End If
         ElseIf m.Msg = WM_USER + 1 Then
             'pass values back to combo.text ID - may require a change back to numeric id from string.
-            SelectedElement = m.GetLParam(GetType(SelectedElement))
+            SelectedElement = SelectedElementOf(m)
 
             If UsrctlSelectPointID1.chkEnterActive.Checked = True Then
                 ' A name picked on the drawing replaces whatever was typed. Otherwise the typed ID
@@ -357,7 +357,7 @@ Partial Public Class frmTransformPointsAndAlignments
                 End If
             Else
                 If nActiveControl = 1 Then
-                    SelectedElement = m.GetLParam(GetType(SelectedElement))
+                    SelectedElement = SelectedElementOf(m)
                     For i = 0 To SelectedElement.Count - 1
                         ' Outside "By Graphic Selection", gnCurXYZIndex keeps the value set by the
                         ' last WM_USER + 3 hover. Only an index above zero is appended.

@@ -174,16 +174,6 @@ Partial Public Class frmTransformPointsAndAlignments
     Private gsAlignmentNames(100) As String
     Private nNumPickedALI As Integer
 
-    ''' <summary>
-    ''' ExactSpelling binds the ANSI entry point SendMessageA by that exact name. The empty body is
-    ''' never run, because the DllImport attribute supplies the implementation. lParam is passed
-    ''' ByRef, so the native side receives a pointer to a 32-bit integer.
-    ''' </summary>
-    <DllImport("user32", EntryPoint:="SendMessageA", ExactSpelling:=True, CharSet:=CharSet.Ansi, SetLastError:=True)> _
-    Public Shared Function SendMessage(ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, _
-    ByRef lParam As Integer) As Int32
-        ' Nothing to implement here
-    End Function
 
 #End Region
 

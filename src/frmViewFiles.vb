@@ -407,7 +407,7 @@ Friend Class frmViewFiles
         Me.Cursor = Cursors.Default
     End Sub
 
-    Private Sub rtbFiles_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub rtbFiles_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles rtbFiles.MouseDown
         If eventArgs.Button = System.Windows.Forms.MouseButtons.Right Then
             mnuAllFilesEdit.ShowDropDown()
         Else

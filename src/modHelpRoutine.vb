@@ -1,9 +1,6 @@
 Module modHelpRoutine
 
     'Source: http://support.microsoft.com/kb/811674
-    Public Declare Function HtmlHelp Lib "hhctrl.ocx" Alias "HtmlHelpA" (ByVal hwndCaller As Integer, _
-    ByVal pszFile As String, _
-    ByVal uCommand As HH_COMMAND, ByRef dwData As Integer) As Integer
 
     ''' <summary>
     ''' Command codes passed as uCommand to the ANSI HtmlHelpA entry point, matching the HtmlHelp

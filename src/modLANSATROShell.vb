@@ -11,14 +11,14 @@ Module modLANSATROShell
 	''' Handles are declared as 32-bit Integer, so these layouts match the Win32 structures only in
 	''' a 32-bit process.
 	''' </summary>
-	Private Structure PROCESS_INFORMATION
+	Friend Structure PROCESS_INFORMATION
 		Dim hProcess As Integer
 		Dim hThread As Integer
 		Dim dwProcessID As Integer
 		Dim dwThreadID As Integer
 	End Structure
 	
-	Private Structure STARTUPINFO
+	Friend Structure STARTUPINFO
 		Dim cb As Integer
 		Dim lpReserved As String
 		Dim lpDesktop As String
@@ -39,10 +39,6 @@ Module modLANSATROShell
 		Dim hStdError As Integer
 	End Structure
 	
-	Private Declare Function WaitForSingleObject Lib "kernel32" (ByVal hHandle As Integer, ByVal dwMilliseconds As Integer) As Integer
-	Private Declare Function CreateProcessA Lib "kernel32" (ByVal lpApplicationName As Integer, ByVal lpCommandLine As String, ByVal lpProcessAttributes As Integer, ByVal lpThreadAttributes As Integer, ByVal bInheritHandles As Integer, ByVal dwCreationFlags As Integer, ByVal lpEnvironment As Integer, ByVal lpCurrentDirectory As Integer, ByRef lpStartupInfo As STARTUPINFO, ByRef lpProcessInformation As PROCESS_INFORMATION) As Integer
-	Private Declare Function CloseHandle Lib "kernel32" (ByVal hObject As Integer) As Integer
-	Private Declare Function GetExitCodeProcess Lib "kernel32" (ByVal hProcess As Integer, ByRef lpExitCode As Integer) As Integer
 	
 	' Processing Constants
 	Const NORMAL_PRIORITY_CLASS As Integer = &H20

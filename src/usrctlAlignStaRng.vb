@@ -72,8 +72,8 @@ Public Class usrctlAlignStaRng
 
         ' Drawing windows are numbered from 1 and unopened slots are Nothing, so they are skipped.
         For idx = 1 To View.MaxDrawWin
-            If View.DrawWin(idx) Is Nothing Then Continue For
-            View.DrawWin(idx).CWBDeactivateDigitize()
+            If View.Item(idx) Is Nothing Then Continue For
+            View.Item(idx).CWBDeactivateDigitize()
         Next
 
         chkDigitizeActiveBegin.Checked = False
@@ -93,8 +93,8 @@ Public Class usrctlAlignStaRng
         Dim idx As Integer
 
         For idx = 1 To View.MaxDrawWin
-            If View.DrawWin(idx) Is Nothing Then Continue For
-            View.DrawWin(idx).CWBDeactivateDigitize()
+            If View.Item(idx) Is Nothing Then Continue For
+            View.Item(idx).CWBDeactivateDigitize()
         Next
 
         chkDigitizeActiveEnd.Checked = False

@@ -44,7 +44,7 @@ Public Class usrctlAngleDMS
 
         If txtDegree.Text.Length > 0 Then
             'Eliminate any leading spaces
-            strDMS = SYDATRAUtil.EliminateSpaces(txtDegree.Text, "Leading")
+            strDMS = CWBUtil.EliminateSpaces(txtDegree.Text, "Leading")
             ' InStr is 1-based and returns 0 when absent, so tmpCount is the count of characters
             ' after the period.
             intDinD = InStr(strDMS, ".")

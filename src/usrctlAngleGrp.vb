@@ -146,7 +146,7 @@ Public Class usrctlAngleGrp
             Dim intInputDegrees, intInputMinutes, intLengthThruDecimal, intLengthThruSpace As Integer
             Dim sngInputSeconds As Double
             Dim intPeriodPlace, intSpacePlace, intExtraSecondPartLength As Integer
-            strInputAngles = SYDATRAUtil.EliminateSpaces(txtDegree.Text, "Leading")
+            strInputAngles = CWBUtil.EliminateSpaces(txtDegree.Text, "Leading")
             intPeriodPlace = InStr(strInputAngles, ".")
             intSpacePlace = InStr(strInputAngles, " ")
             ' InStr is 1-based and gives 0 when the character is absent. With no period, this is

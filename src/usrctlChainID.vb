@@ -29,8 +29,8 @@ Public Class usrctlChainID
             ' Only prefixes of the current profile are listed. The list is sorted, so an index
             ' follows alphabetical order, not record order.
             For i = 0 To theAlphaRecords.Count - 1
-                If theCurrentChainAlphaProfile = theAlphaRecords.ID.Item(i) Then
-                    cboAlpha.Items.Add(theAlphaRecords.Prefix.Item(i))
+                If theCurrentChainAlphaProfile = theAlphaRecords.ID(i) Then
+                    cboAlpha.Items.Add(theAlphaRecords.Prefix(i))
                 End If
             Next i
             If cboAlpha.Items.Count > 0 Then

@@ -29,10 +29,10 @@ Public Class usrctlCoordinates
         '*****Deactivate the Digitize Event*****
         For index = 1 To View.MaxDrawWin
             ' Window slots run from 1 to MaxDrawWin and may be empty; empty ones are skipped.
-            If View.MapWindow(index) Is Nothing Then
+            If View.Item(index) Is Nothing Then
                 GoTo Skip
             End If
-            View.MapWindow(index).CWBDeactivateDigitize()
+            View.Item(index).CWBDeactivateDigitize()
 Skip:
         Next index
 

@@ -1,10 +1,5 @@
 Public Class usrctlDirection
     Inherits System.Windows.Forms.UserControl
-    ''' <summary>
-    ''' Windows SendMessage, passing lParam by reference so the parent form receives the
-    ''' SelectedElement structure during the call.
-    ''' </summary>
-    Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As SelectedElement) As Integer
 
     Private Sub usrctlDirection_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.cboDirectionType.Items.Clear()
@@ -83,8 +78,8 @@ Public Class usrctlDirection
                 bFindFirstPoint = FindPoint(Me.lbl1stPt.Text, bPointFound, nPtCnt, Pt1East, Pt1North, Pt1Elev)
                 bFindSecondPoint = FindPoint(Me.lbl2ndPt.Text, bPointFound, nPtCnt, Pt2East, Pt2North, Pt2Elev)
                 If bFindFirstPoint And bFindSecondPoint Then
-                    SYDATRAUtil.ComputeBearingAndDistance(1, Pt1East, Pt1North, Pt2East, Pt2North, sngDistance, sngBearing)
-                    SYDATRAUtil.ConvertAzimuth(2, sngBearing, sEW, sNS, dms, sDMS)
+                    CWBUtil.ComputeBearingAndDistance(1, Pt1East, Pt1North, Pt2East, Pt2North, sngDistance, sngBearing)
+                    CWBUtil.ConvertAzimuth(2, sngBearing, sEW, sNS, dms, sDMS)
                     ' Here the degree mark is "°", and each part is formatted: degrees without
                     ' padding, minutes to two digits, seconds to two digits plus two decimals.
                     sDirn = sNS + Format(dms(0), "##0") + "°" + Format(dms(1), "00") + "'" + Format(dms(2), "00.00") + """" + sDMS
@@ -328,7 +323,7 @@ Public Class usrctlDirection
         Dim NoSpaceDMS As Integer
 
         If Me.txtDegree.Text.Length > 0 Then
-            sDMS = SYDATRAUtil.EliminateSpaces(Me.txtDegree.Text, "Leading")
+            sDMS = CWBUtil.EliminateSpaces(Me.txtDegree.Text, "Leading")
             NoPeriodDMS = InStr(sDMS, ".")
             NoSpaceDMS = InStr(sDMS, " ")
             DEGDMS = sDMS.Length - NoPeriodDMS

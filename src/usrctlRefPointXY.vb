@@ -106,8 +106,8 @@ Public Class usrctlRefPointXY
         Dim i As Integer
         ' Graphics windows are indexed from 1 to MaxDrawWin, and unused slots are Nothing.
         For i = 1 To View.MaxDrawWin
-            If Not (View.GraphicsList.Item(i) Is Nothing) Then
-                View.GraphicsList.Item(i).CWBDeactivateDigitize()
+            If Not (View.Item(i) Is Nothing) Then
+                View.Item(i).CWBDeactivateDigitize()
             End If
         Next
 
@@ -144,8 +144,8 @@ Public Class usrctlRefPointXY
 
         Dim i As Integer
         For i = 1 To View.MaxDrawWin
-            If Not (View.GraphicsList.Item(i) Is Nothing) Then
-                View.GraphicsList.Item(i).CWBDeactivateDigitize()
+            If Not (View.Item(i) Is Nothing) Then
+                View.Item(i).CWBDeactivateDigitize()
             End If
         Next
 

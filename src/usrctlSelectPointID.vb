@@ -1,11 +1,6 @@
 Public Class usrctlSelectPointID
     Inherits System.Windows.Forms.UserControl
 
-    ''' <summary>
-    ''' lParam is passed ByRef, so the host window receives a pointer to the marshalled
-    ''' SelectedElement.
-    ''' </summary>
-    Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As SelectedElement) As Integer
 
     Private bAlsoSelectDTMFeatures As Boolean = False
 
