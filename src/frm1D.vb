@@ -68,7 +68,7 @@ Friend Class frm1D
 	Private Sub cmd1DOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmd1DOK.Click
 		Dim lngFreeFile As Integer
 		lngFreeFile = FreeFile
-		FileOpen(lngFreeFile, gsJobPath & "\lchk.inf", OpenMode.Output)
+		FileOpen(lngFreeFile, gsJobPath & "\LCHK.inf", OpenMode.Output)
 		Print(lngFreeFile, VB6.Format(txtStadiaConstant.Text, "@@@@@@@@@@@@"))
 		If chkNGSClosureTest.CheckState = System.Windows.Forms.CheckState.Checked Then
 			Print(lngFreeFile, "Y")

@@ -367,6 +367,10 @@
         '
         'GroupBox3
         '
+        Me.GroupBox3.Controls.Add(Me.btnPACBrowse)
+        Me.GroupBox3.Controls.Add(Me.chkPAC)
+        Me.GroupBox3.Controls.Add(Me.txtPACFile)
+        Me.GroupBox3.Controls.Add(Me.lblPACFilename)
         Me.GroupBox3.Location = New System.Drawing.Point(8, 8)
         Me.GroupBox3.Margin = New System.Windows.Forms.Padding(4)
         Me.GroupBox3.Name = "GroupBox3"

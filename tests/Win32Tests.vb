@@ -6,7 +6,13 @@ Public Class Win32Tests
     ' point-location tool, whose WndProc puts the picked coordinates in its boxes.
     <Fact>
     Public Sub DigitizedPickFillsPointLocation()
-        Using tool As New PtLocation, win As New _3DDraw
+        Using tool As New PtLocation, mdi As New Form With {.IsMdiContainer = True}, win As New _3DDraw With {.MdiParent = mdi}
+            ' Opened as View.OpenDrawWin opens a view, with a drawing fitted to it.
+            mdi.Show()
+            win.Show()
+            win.CWBInitGraphics()
+            win.CWBLine(500, 1000, 0, 700, 1100, 0, Drawing.Color.Black, 0, 1)
+            win.CWBFit()
             win.CWBActivateDigitize(tool)
             GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(win.DrawArea, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 40, 30, 0)})
             Dim x, y, z As Double

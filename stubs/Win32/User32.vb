@@ -49,8 +49,8 @@ Module User32
     End Function
 
     ''' <summary>
-    ''' The SelectedElement a message's lParam carries, as an Object like m.GetLParam gives:
-    ''' Nothing for a zero lParam (Mono's own WM_MOUSE_ENTER is &amp;H401 with lParam 0).
+    ''' The SelectedElement a message's lParam carries, as an Object (Nothing for a zero lParam)
+    ''' like m.GetLParam gives.
     ''' </summary>
     Public Function SelectedElementOf(ByVal m As Message) As Object
         If m.LParam = IntPtr.Zero Then Return Nothing
@@ -86,8 +86,9 @@ Friend Class MonoUserMessages
     Implements IMessageFilter
 
     Public Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
+        If m.Msg < &H401 OrElse m.Msg > &H414 Then Return False
         Dim target As Control = Control.FromHandle(m.HWnd)
-        If m.Msg < &H401 OrElse m.Msg > &H414 OrElse target Is Nothing OrElse target.GetType().Assembly IsNot GetType(MonoUserMessages).Assembly Then Return False
+        If target Is Nothing OrElse target.GetType().Assembly IsNot GetType(MonoUserMessages).Assembly Then Return False
         Dim frameworkType As Type = target.GetType()
         Do While frameworkType.Assembly Is GetType(MonoUserMessages).Assembly
             frameworkType = frameworkType.BaseType
@@ -107,7 +108,7 @@ End Class
 Namespace My
     Partial Friend Class MyApplication
         Private Sub AddMonoUserMessages(ByVal sender As Object, ByVal e As ApplicationServices.StartupEventArgs) Handles Me.Startup
-            Application.AddMessageFilter(New MonoUserMessages)
+            System.Windows.Forms.Application.AddMessageFilter(New MonoUserMessages)
         End Sub
     End Class
 End Namespace

@@ -1,0 +1,99 @@
+Imports System.Reflection
+
+''' <summary>
+''' Test support: starts the main window as My.Application does, answers the message and input boxes
+''' the code shows, and makes a project on disk through the program's own code.
+''' </summary>
+Public Module TestSupport
+    Private ReadOnly Replies As New Queue(Of String)
+    ''' <summary>Texts of the message boxes answered, in order.</summary>
+    Public ReadOnly Messages As New List(Of String)
+    Private WithEvents Clicker As Timer
+
+    ''' <summary>
+    ''' Queues replies for the next boxes: a button text ("Yes", "No", "OK", "Cancel") or, for an input box,
+    ''' the text to enter. A box with no reply queued gets its first button. Call it on the test's thread
+    ''' before the code that shows the boxes.
+    ''' </summary>
+    Public Sub Answer(ParamArray replyTexts() As String)
+        For Each r In replyTexts
+            Replies.Enqueue(r)
+        Next
+        If Clicker IsNot Nothing Then Clicker.Dispose()
+        Clicker = New Timer With {.Interval = 50}
+        Clicker.Start()
+    End Sub
+
+    Private Sub Clicker_Tick(sender As Object, e As EventArgs) Handles Clicker.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+            Dim isMessage = f.GetType().Name = "MessageBoxForm"
+            Dim input = f.Controls.OfType(Of TextBox)().FirstOrDefault()
+            If Not isMessage AndAlso Not (f.GetType() Is GetType(Form) AndAlso input IsNot Nothing) Then Continue For
+            Dim reply = If(Replies.Count > 0, Replies.Dequeue(), Nothing)
+            If isMessage Then
+                Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+            ElseIf reply IsNot Nothing Then
+                input.Text = reply
+                reply = "OK"
+            End If
+            Dim button = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) reply Is Nothing OrElse b.Text.Replace("&", "") = reply)
+            If button IsNot Nothing Then button.PerformClick()
+        Next
+    End Sub
+
+    ''' <summary>Starts the main window as My.Application does; View_Load makes or reads sdmsp.mdb.</summary>
+    Public Function StartProgram() As View
+        Answer()
+        Dim main = SDMSProcessor.My.MyProject.Forms.View
+        main.Show()
+        Application.DoEvents()
+        Return main
+    End Function
+
+    ''' <summary>A new, empty jobs folder, set as the profile's jobs folder.</summary>
+    Public Function NewJobsFolder() As String
+        Dim sFolder = Path.Combine(Path.GetTempPath(), "sdmsjobs_" & Guid.NewGuid().ToString("N").Substring(0, 8))
+        Directory.CreateDirectory(sFolder)
+        theProcessorSettings.JobsFolder = sFolder
+        Return sFolder
+    End Function
+
+    ''' <summary>
+    ''' Makes project sName in the jobs folder with the given points ("ID,X,Y,Z") and chains
+    ''' ("ID:P1,P2,..."), through AddPoint, CreateNewChain and File > Save OBS/XYZ.
+    ''' Returns the project folder. Open it with OpenProject.
+    ''' </summary>
+    Public Function MakeProject(ByVal sName As String, ByVal points() As String, Optional ByVal chains() As String = Nothing) As String
+        Dim sFolder = Path.Combine(theProcessorSettings.JobsFolder, sName)
+        Directory.CreateDirectory(sFolder)
+        File.WriteAllText(Path.Combine(sFolder, "TEMP.JOB"), sName.ToUpper() & vbCrLf)
+        gsTempJob = sName
+        gsJobPath = sFolder & "\"
+        gsJob = gsJobPath & sName
+        For Each p In points
+            Dim f = p.Split(","c)
+            AddPoint(f(0), "P", Val(f(1)), Val(f(2)), Val(f(3)), "", True, "")
+        Next
+        If chains IsNot Nothing Then
+            For Each c In chains
+                Dim f = c.Split(":"c)
+                CreateNewChain(f(0), "", f(1), "", False)
+            Next
+        End If
+        Answer()
+        SDMSProcessor.My.MyProject.Forms.View.mnuFileSaveOBSXYZ_Click(Nothing, EventArgs.Empty)
+        Return sFolder
+    End Function
+
+    ''' <summary>Opens project sName of the jobs folder through Project > Project Manager, as a user does.</summary>
+    Public Sub OpenProject(ByVal sName As String)
+        Answer()
+        Dim manager = SDMSProcessor.My.MyProject.Forms.frmProjectManager
+        manager.Show()
+        Application.DoEvents()
+        Dim tree = manager.trvProject
+        tree.SelectedNode = tree.Nodes("Top").Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = sName)
+        manager.cmdProjectOpen.PerformClick()
+        Application.DoEvents()
+    End Sub
+End Module
