@@ -1,0 +1,24 @@
+Imports System.Reflection
+Imports Microsoft.Win32
+
+Public Class StartTests
+
+    ' The first start makes sdmsp.mdb beside the program and loads the "SDMS Processor" profile from it.
+    ' Closing runs View_FormClosing, which records the shortcuts toolbar in the registry. (Project > Exit then
+    ' ends the process through End, so the test raises the closing event itself.)
+    <Fact>
+    Public Sub FirstStartMakesSettingsAndClosingWritesRegistry()
+        SDMSProcessor.My.MyProject.Forms.View = Nothing
+        Dim sDb = Path.Combine(Path.GetDirectoryName(GetType(View).Assembly.Location), "sdmsp.mdb")
+        File.Delete(sDb)
+        Registry.LocalMachine.DeleteSubKeyTree("Software\SDMS Processor\Defaults", False)
+        Dim main = StartProgram()
+        Assert.True(File.Exists(sDb))
+        Assert.Equal("SDMS Processor", theProcessorSettings.ProfileName)
+        Assert.Equal("SDMS Processor", getSettingsProfile("SDMS Processor").ProfileName)
+        Assert.False(main.mnuProjectClose.Enabled)
+        GetType(Form).GetMethod("OnFormClosing", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(main, {New FormClosingEventArgs(CloseReason.UserClosing, False)})
+        Assert.Equal("False", Registry.LocalMachine.OpenSubKey("Software\SDMS Processor\Defaults").GetValue("ShortcutsVisible"))
+    End Sub
+
+End Class
