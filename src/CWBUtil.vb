@@ -924,14 +924,15 @@ ErrorHandler:
             tChar = Mid(sFullPath, nPos3, 1)
             sExt = tChar & sExt
             If tChar = "." Then nPos1 = nPos3 - 1
-            ' Setting the counter to −1 stops the scan at the first "." or "\" from the right.
-            If tChar = "." Or tChar = "\" Then nPos3 = -1
+            ' Setting the counter to −1 stops the scan at the first "." or "\" from the right; "/"
+            ' (the separator of paths a file dialog gives on Linux) counts as "\" here and below.
+            If tChar = "." Or tChar = "\" Or tChar = "/" Then nPos3 = -1
         Next nPos3
         If nPos1 = lLen Then sExt = ""
         sFile = ""
         For nPos3 = nPos1 To 1 Step -1
             tChar = Mid(sFullPath, nPos3, 1)
-            If tChar = "\" Or tChar = ":" Then
+            If tChar = "\" Or tChar = "/" Or tChar = ":" Then
                 nPos1 = nPos3
                 nPos3 = -1
             Else
@@ -943,7 +944,7 @@ ErrorHandler:
         sDrive = ""
         For nPos3 = nPos1 To 1 Step -1
             tChar = Mid(sFullPath, nPos3, 1)
-            If tChar = "\" Then nPos1 = nPos3 - 1
+            If tChar = "\" Or tChar = "/" Then nPos1 = nPos3 - 1
             If tChar = ":" Then
                 sDrive = Left(sFullPath, nPos3)
                 nPos3 = -1

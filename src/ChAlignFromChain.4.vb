@@ -425,7 +425,8 @@ Partial Public Class ChAlignFromChain
                         SplitPath(txtAlignmentID.Text, sDrive, sDir, sFname, sExtension)
                         SplitPath(sAliFileName, sDrive, sDir, sCurve, sExtension)
 
-                        editfile = sDrive & sDir & sFname & ".har"
+                        ' COMPHA writes the report as <name>.HAR, the case CompileAlignmentFiles reads.
+                        editfile = sDrive & sDir & sFname & ".HAR"
                         If Dir(editfile) = "" Then
                             Me.Cursor = System.Windows.Forms.Cursors.Default
                             MsgBox("The File " & editfile & " does not exist.", MsgBoxStyle.Exclamation)

@@ -62,7 +62,7 @@ Partial Public Class ChAlignFromChain
         End If
 
         'If a .har file already exists, kill it
-        Dim sHarFile As String = sTempDrive + sTempPath + sTempFilNam + ".har"
+        Dim sHarFile As String = sTempDrive + sTempPath + sTempFilNam + ".HAR"
         If My.Computer.FileSystem.FileExists(sHarFile) = True Then
             Kill(sHarFile)
         End If

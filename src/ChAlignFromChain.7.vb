@@ -371,7 +371,7 @@ Done:
             Kill(ali)
         End If
 
-        ali = gsJobPath + "_TmpAli_.har"
+        ali = gsJobPath + "_TmpAli_.HAR"
         If My.Computer.FileSystem.FileExists(ali) Then
             Kill(ali)
         End If

@@ -357,10 +357,9 @@ Public Class ChBestFitLineArc
         skipMsg = 0
 
 
-        ' The first displayed column must be the PointOption combo column; its first item tells
-        ' which fit type it was built for.
-        cmbcolPOCol = _
-            dgvChain.Columns.GetFirstColumn(DataGridViewElementStates.Displayed)
+        ' The first column must be the PointOption combo column; its first item tells which fit
+        ' type it was built for. It is taken by index: while the form loads no column is displayed yet.
+        cmbcolPOCol = dgvChain.Columns(0)
         lblcolPOCS = cmbcolPOCol.Items(0).ToString
 
 
@@ -1196,7 +1195,7 @@ Public Class ChBestFitLineArc
                 If My.Computer.FileSystem.FileExists(sFName) Then
                     Kill(sFName)
                 End If
-                sHARPath = spath & sBase & sExt & ".har"
+                sHARPath = spath & sBase & sExt & ".HAR"
                 If My.Computer.FileSystem.FileExists(sHARPath) Then
                     Kill(sHARPath)
                 End If
@@ -1381,7 +1380,7 @@ Public Class ChBestFitLineArc
         If My.Computer.FileSystem.FileExists(strAliFileName) Then
             Kill(strAliFileName)
         End If
-        sHADirectory = sPath4FileName & sBaseName & sExt4Filename & ".har"
+        sHADirectory = sPath4FileName & sBaseName & sExt4Filename & ".HAR"
         If My.Computer.FileSystem.FileExists(sHADirectory) Then
             Kill(sHADirectory)
         End If
@@ -2764,7 +2763,7 @@ Public Class ChBestFitLineArc
         If My.Computer.FileSystem.FileExists(sFileName) Then
             Kill(sFileName)
         End If
-        sFileName = gsJobPath & "_TmpAli_.har"
+        sFileName = gsJobPath & "_TmpAli_.HAR"
         If My.Computer.FileSystem.FileExists(sFileName) Then
             Kill(sFileName)
         End If

@@ -259,7 +259,9 @@ Partial Module Module1
                     strDescription = ""
                 End If
 
-                PrintLine(nFileEdited, "F 00 " & OBStag(n, 1) & Space(28 - Len(OBStag(n, 1))) & OBSAttribZone(n) & " " & OBStag(n, 0) & strDescription)
+                ' The type fills columns 34-35 even when blank (ReadOBS trims it), so the zone stays
+                ' in the columns ReadOBS reads it from (37-44).
+                PrintLine(nFileEdited, "F 00 " & OBStag(n, 1) & Space(28 - Len(OBStag(n, 1))) & LSet(OBSAttribZone(n), 2) & " " & OBStag(n, 0) & strDescription)
                 PrintLine(nFileEdited, "F 99 " & "FIGURE NUMBER " & OBStag(n, 1))
                 numofelements = ParseString(strAttributes, OBStag(n, 2), "~")
                 For ii = 1 To numofelements

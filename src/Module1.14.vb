@@ -472,6 +472,9 @@ WriteHAGeoFile_Err:
             OBStag(nStart + i, 0) = sFeatureCode
             OBStag(nStart + i, 1) = sChainID
             OBStag(nStart + i, 2) = sTags
+            ' No figure type or description yet, as ReadOBS leaves them for a header without them.
+            OBSAttribZone(nStart + i) = ""
+            OBSDescription(nStart + i) = ""
             ' Colour -1 draws the chain with the current or processor chain settings until
             ' UpdateChainAttributes finds its feature code.
             OBSColor(nStart + i) = -1

@@ -651,6 +651,8 @@ Partial Module Module1
             OBStag(ndx + nNumSegs, 0) = OBStag(ndx, 0)
             OBStag(ndx + nNumSegs, 1) = OBStag(ndx, 1)
             OBStag(ndx + nNumSegs, 2) = OBStag(ndx, 2)
+            OBSAttribZone(ndx + nNumSegs) = OBSAttribZone(ndx)
+            OBSDescription(ndx + nNumSegs) = OBSDescription(ndx)
         Next
         ' OBSsegcnt is kept equal to total_obs_segments; the project count moves only while an
         ' overlay is open.
@@ -665,7 +667,7 @@ Partial Module Module1
 
     Sub RemoveChainSegments(ByRef nStart As Integer, ByRef nNumSegs As Integer)
         'Moves all the data in the OBS arrays OBSint, Display, Color, Linestyle, Lineweight, Use_current,
-        'and OBStag.
+        'OBStag, OBSAttribZone and OBSDescription.
 
         Dim ndx As Short
 
@@ -685,6 +687,8 @@ Partial Module Module1
                 OBStag(ndx, 0) = OBStag(ndx + nNumSegs, 0)
                 OBStag(ndx, 1) = OBStag(ndx + nNumSegs, 1)
                 OBStag(ndx, 2) = OBStag(ndx + nNumSegs, 2)
+                OBSAttribZone(ndx) = OBSAttribZone(ndx + nNumSegs)
+                OBSDescription(ndx) = OBSDescription(ndx + nNumSegs)
             End If
 
         Next

@@ -632,8 +632,9 @@ Errhand:
     '
     Private Sub DrawAllGeometryAnnotation(ByVal win As _3DDraw, ByVal nViewIndex As Integer)
         Dim szFile As String
-        ' gsJobPath is joined to the pattern directly, so it must end with a path separator.
-        szFile = Dir$(gsJobPath & "*.age", FileAttribute.Normal)
+        ' gsJobPath is joined to the pattern directly, so it must end with a path separator. The
+        ' pattern has the case frmChainAnnotate writes (<chain>.AGE).
+        szFile = Dir$(gsJobPath & "*.AGE", FileAttribute.Normal)
         Do While szFile <> ""
             AnnotateGeometry(win, nViewIndex, gsJobPath & Trim(szFile), False, 0)
             ' Dir$() with no argument returns the next match of the last pattern, so a Dir call

@@ -272,7 +272,7 @@ Partial Module Module1
                     OBSDisplay(nChain) = Undo(nLastUndoItem).nDisplay
                     nChain = nChain + 1
                 End While
-            Case "EditPoint"
+            Case "EditPoint", "AttribUpdate"
                 gfXYZNorthing(Undo(nLastUndoItem).nIndex) = Undo(nLastUndoItem).fNorthing
                 gfXYZEasting(Undo(nLastUndoItem).nIndex) = Undo(nLastUndoItem).fEasting
                 gfXYZElevation(Undo(nLastUndoItem).nIndex) = Undo(nLastUndoItem).fElevation

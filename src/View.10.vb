@@ -256,7 +256,7 @@ Partial Public Class View
 		
 		' Dir returns an empty string when the job's .xyz file is absent, and the export stops
 		' here.
-		If Dir(gsJob & ".xyz") = "" Then
+		If Dir(gsJob & ".XYZ") = "" Then
 			MsgBox("You must process your data to .xyz before exporting an SDMS Points file (.NEZ).", MsgBoxStyle.Exclamation)
 			Exit Sub
 		End If
@@ -320,7 +320,7 @@ Partial Public Class View
 			End If
 		End If
 		
-		If Dir(gsJob & ".xyz") = "" Then
+		If Dir(gsJob & ".XYZ") = "" Then
 			MsgBox("You must process your data to .xyz before exporting an SDMS Control File (.CTL).", MsgBoxStyle.Exclamation)
 			Exit Sub
 		End If

@@ -277,7 +277,7 @@ Partial Public Class View
 	
 	Public Sub mnuCommandComputeSOE_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuCommandComputeSOE.Click
 		' This needs at least one .ALI file in the job folder and the job's own .XYZ file.
-		If Dir(gsJobPath & "*.ALI") = "" Or Dir(gsJob & ".XYZ") = "" Then
+		If Dir(gsJobPath & "*.ali") = "" Or Dir(gsJob & ".XYZ") = "" Then
 			MsgBox("An ALI and an XYZ file are needed to compute Station and Offset", MsgBoxStyle.Exclamation)
 		Else
 			Dim newStaOffRpt As New frmStaOffReport
@@ -487,9 +487,9 @@ Partial Public Class View
 	End Sub
 	
 	Public Sub mnuEditSDMSCalculations_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuEditSDMSCalculations.Click
-		' Each form is created once and then reused. Show is called only when the form is hidden,
-		' so repeated clicks do not reshow it.
-		If cogocalcsForm Is Nothing Then cogocalcsForm = New frmCogoCalcs
+		' Each toolbox is its default instance, the one View.SetLastCommand and the tools check, and
+		' is reused. Show is called only when the form is hidden, so repeated clicks do not reshow it.
+		If cogocalcsForm Is Nothing Then cogocalcsForm = frmCogoCalcs
 		
 		If cogocalcsForm.Visible = False Then
 			cogocalcsForm.Show(Me)
@@ -498,7 +498,7 @@ Partial Public Class View
 	End Sub
 	
 	Public Sub mnuEditSDMSEdits_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuEditSDMSEdits.Click
-		If cogoeditsForm Is Nothing Then cogoeditsForm = New frmCogoEdits
+		If cogoeditsForm Is Nothing Then cogoeditsForm = frmCogoEdits
 		
 		If cogoeditsForm.Visible = False Then
 			cogoeditsForm.Show(Me)
@@ -507,7 +507,7 @@ Partial Public Class View
 	End Sub
 	
 	Public Sub mnuEditSDMSChains_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuEditSDMSChains.Click
-		If cogochainForm Is Nothing Then cogochainForm = New frmCogoChains
+		If cogochainForm Is Nothing Then cogochainForm = frmCogoChains
 		
 		If cogochainForm.Visible = False Then
 			cogochainForm.Show(Me)
@@ -650,7 +650,7 @@ Partial Public Class View
 	End Sub
 	
 	Public Sub mnuEditSDMSPoints_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuEditSDMSPoints.Click
-		If cogopointForm Is Nothing Then cogopointForm = New frmCogoPoints
+		If cogopointForm Is Nothing Then cogopointForm = frmCogoPoints
 		
 		If cogopointForm.Visible = False Then
 			cogopointForm.Show(Me)
@@ -681,7 +681,7 @@ Partial Public Class View
 				mnuFileSaveOBSXYZ_Click(mnuFileSaveOBSXYZ, New System.EventArgs())
 			End If
 		End If
-		If Dir(gsJob & ".xyz") = "" Then
+		If Dir(gsJob & ".XYZ") = "" Then
 			MsgBox("You must process your data to .xyz before exporting an SDMS Control File (.CTL).", MsgBoxStyle.Exclamation)
 		Else
 			chfrmExportFilters.SET_ExportFilterType(modExportFilters.ExportType.CTLFile)

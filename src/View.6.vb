@@ -11,7 +11,7 @@ Partial Public Class View
     ''' returns an empty string when the file does not exist.
     ''' </summary>
     Private Sub mnuFileExportEDI_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFileExportEDI.Click
-        If Dir$(gsJob & ".obs") = vbNullString Then
+        If Dir$(gsJob & ".OBS") = vbNullString Then
             MsgBox("No EFBP Observation File (.OBS) exists.  SDMS Edited Project File (.EDI) can not be created.", MsgBoxStyle.Exclamation)
             Exit Sub
         Else
@@ -36,7 +36,7 @@ Partial Public Class View
                 Call mnuFileSaveOBSXYZ_Click(mnuFileSaveOBSXYZ, New System.EventArgs())
             End If
         End If
-        If Dir(gsJob & ".xyz") = vbNullString Then
+        If Dir(gsJob & ".XYZ") = vbNullString Then
             MsgBox("You must process your data to .xyz before exporting an SDMS Calculated file (.CAL).", MsgBoxStyle.Exclamation)
             Exit Sub
         Else
@@ -59,7 +59,7 @@ Partial Public Class View
             End If
         End If
 
-        If VB.Dir(gsJob & ".xyz") = vbNullString Then
+        If VB.Dir(gsJob & ".XYZ") = vbNullString Then
             MsgBox("You must process your data to .xyz before exporting an SDMS Points file (.NEZ).", MsgBoxStyle.Exclamation)
             Exit Sub
         Else
@@ -89,11 +89,11 @@ Partial Public Class View
             End If
         End If
 
-        If Dir(gsJob & ".obs") = vbNullString Then
+        If Dir(gsJob & ".OBS") = vbNullString Then
             MsgBox("You must have an Observation (.obs) File in order to export an SDMS Points and Chains file.", MsgBoxStyle.Exclamation)
             Exit Sub
         Else
-            If Dir(gsJob & ".xyz") = "" Then
+            If Dir(gsJob & ".XYZ") = "" Then
                 MsgBox("You must process your data to .xyz before exporting an SDMS Points and Chains file.", MsgBoxStyle.Exclamation)
                 Exit Sub
             Else
@@ -116,7 +116,7 @@ Partial Public Class View
             End If
         End If
 
-        If VB.Dir(gsJob & ".xyz") = vbNullString Then
+        If VB.Dir(gsJob & ".XYZ") = vbNullString Then
             MsgBox("You must process your data to .xyz before exporting an SDMS Points file (.NEZ).", MsgBoxStyle.Exclamation)
             Exit Sub
         Else

@@ -92,6 +92,7 @@ Partial Public Class View
         mnuEdit.Enabled = False
         mnuRun.Enabled = False
         mnuView.Enabled = False
+        mnuWindow.Enabled = False
         mnuOptionsRedundant.Enabled = False
         mnuOptionsControl.Enabled = False
         mnuOptionsID.Enabled = False
@@ -156,6 +157,8 @@ Partial Public Class View
             gnHADisplay(i) = DISPLAY_NO
         Next
         nNumHA = 0
+        ' The .ali list (ReadALI) is the closed project's too; the next project's reads its own.
+        nNumALI = 0
 
         ' Several counters restart at 1 while nXYZ and nNumHA restart at 0. Keep these start
         ' values as they are.

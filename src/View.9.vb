@@ -271,9 +271,9 @@ Partial Public Class View
             For Cnt = 1 To total_obs_segments
                 If ((gfXYZEasting(OBSint(Cnt, 1)) >= se.X1(i) And gfXYZEasting(OBSint(Cnt, 2)) <= se.X2(i)) Or (gfXYZEasting(OBSint(Cnt, 1)) >= se.X2(i) And gfXYZEasting(OBSint(Cnt, 2)) <= se.X1(i))) Then
                     If ((gfXYZNorthing(OBSint(Cnt, 1)) >= se.Y1(i) And gfXYZNorthing(OBSint(Cnt, 2)) <= se.Y2(i)) Or (gfXYZNorthing(OBSint(Cnt, 1)) >= se.Y2(i) And gfXYZNorthing(OBSint(Cnt, 2)) <= se.Y1(i))) Then
-                        ' Only segments with display 1 are identified. Deleted chains are marked
+                        ' Only segments shown in some view are identified. Deleted chains are marked
                         ' -1.
-                        If OBSDisplay(Cnt) = 1 Then
+                        If OBSDisplay(Cnt) > 0 Then
                             If frmID.Visible = False Then
                                 WindowOnTop(frmID, WOT_Level.WOT_Top)
                                 frmID.Show(Me)
@@ -319,36 +319,36 @@ Partial Public Class View
             CType(tbrTool.Items("SelErase"), ToolStripButton).Checked = 0
             sPriorCommand = "SelErase"
         ElseIf CType(CType(frmCogoPoints.Toolbar.Items("tbrPtEdit"), ToolStripButton).Checked, Boolean) _
-                    And sCommand <> "EditPoint" Then
+                    And sCommand <> "tbrPtEdit" Then
             CType(frmCogoPoints.Toolbar.Items("tbrPtEdit"), ToolStripButton).Checked = 0
             sPriorCommand = "EditPoint"
         ElseIf CType(CType(frmCogoPoints.Toolbar.Items("tbrPtAttrUpd"), ToolStripButton).Checked, Boolean) _
-                    And sCommand <> "EditPoint" Then
+                    And sCommand <> "tbrPtAttrUpd" Then
             CType(frmCogoPoints.Toolbar.Items("tbrPtAttrUpd"), ToolStripButton).Checked = 0
             sPriorCommand = "EditPoint"
         ElseIf CType(CType(frmCogoChains.Toolbar.Items("tbrChEdit"), ToolStripButton).Checked, Boolean) _
-                        And sCommand <> "EditChain" Then
+                        And sCommand <> "tbrChEdit" Then
             CType(frmCogoChains.Toolbar.Items("tbrChEdit"), ToolStripButton).Checked = 0
             sPriorCommand = "EditChain"
         ElseIf CType(CType(frmCogoChains.Toolbar.Items("tbrChModify"), ToolStripButton).Checked, Boolean) _
-                And sCommand <> "ModChain" Then
+                And sCommand <> "tbrChModify" Then
             CType(frmCogoChains.Toolbar.Items("tbrChModify"), ToolStripButton).Checked = 0
             ' Switching away from modify chain also closes its dialog.
-            frmModifyChain.Close()
+            CloseOpenForms(GetType(frmModifyChain))
             sPriorCommand = "ModChain"
         ElseIf CType(CType(frmCogoChains.Toolbar.Items("tbrChAnnot"), ToolStripButton).Checked, Boolean) _
-                        And sCommand <> "AnnotChain" Then
+                        And sCommand <> "tbrChAnnot" Then
             CType(frmCogoChains.Toolbar.Items("tbrChAnnot"), ToolStripButton).Checked = 0
             sPriorCommand = "AnnotChain"
         ElseIf CType(CType(frmCogoChains.Toolbar.Items("tbrChDelete"), ToolStripButton).Checked, Boolean) _
-                        And sCommand <> "DelChain" Then
+                        And sCommand <> "tbrChDelete" Then
             CType(frmCogoChains.Toolbar.Items("tbrChDelete"), ToolStripButton).Checked = 0
             ' The delete tools write their prompts to the status bar, so it is cleared when they
             ' are switched off.
             ClearStatusBar()
             sPriorCommand = "DelChain"
         ElseIf CType(CType(frmCogoPoints.Toolbar.Items("tbrPtDelete"), ToolStripButton).Checked, Boolean) _
-                        And sCommand <> "DelPoint" Then
+                        And sCommand <> "tbrPtDelete" Then
             CType(frmCogoPoints.Toolbar.Items("tbrPtDelete"), ToolStripButton).Checked = 0
             ClearStatusBar()
             sPriorCommand = "DelPoint"
@@ -377,11 +377,11 @@ Partial Public Class View
 
         ' Editors stay open during a zoom so the edit can continue afterwards.
         If sCommand <> "Zoom" And sCommand <> "ZoomWin" And sCommand <> "ZoomIn" And sCommand <> "ZoomOut" Then
-            If sCommand <> "EditPoint" And sCommand <> "EditsEditPoint" Then
-                frmPointEditor.Close()
+            If sCommand <> "tbrPtEdit" And sCommand <> "EditsEditPoint" Then
+                CloseOpenForms(GetType(frmPointEditor))
             End If
-            If sCommand <> "EditChain" And sCommand <> "EditsEditChain" Then
-                frmChainEditor.Close()
+            If sCommand <> "tbrChEdit" And sCommand <> "EditsEditChain" Then
+                CloseOpenForms(GetType(frmChainEditor))
             End If
         End If
         ' These dialogs close on any other command, including a zoom.
@@ -391,8 +391,8 @@ Partial Public Class View
         If sCommand <> "SelErase" Then
             frmSelErase.Close()
         End If
-        If sCommand <> "ModChain" And sCommand <> "EditsModifyChain" Then
-            frmModifyChain.Close()
+        If sCommand <> "tbrChModify" And sCommand <> "EditsModifyChain" Then
+            CloseOpenForms(GetType(frmModifyChain))
         End If
         If sCommand <> "SelDispHA" Then
             frmDisplayHA.Close()
@@ -403,5 +403,12 @@ Partial Public Class View
         ' Always runs, even when the command is a select or digitize tool.
         DeactivateSelect()
         DeactivateDigitize()
+    End Sub
+
+    ''' <summary>The toolboxes make their editors with New, so each open one is closed.</summary>
+    Private Sub CloseOpenForms(ByVal formType As Type)
+        For Each f As Form In New ArrayList(Application.OpenForms)
+            If f.GetType() Is formType Then f.Close()
+        Next
     End Sub
 End Class

@@ -282,7 +282,7 @@ Public Class _3DDraw
     ''' </summary>
     Private Sub _3DDraw_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
-        SendMessage(Me.ParentForm.Handle, USER_CLOSEDWIN, CInt(0), selectList)
+        SendMessage(Me.MdiParent.Handle, USER_CLOSEDWIN, CInt(0), selectList)
 
         ' The pen, brush and Graphics are disposed before the bitmap they draw on.
         gDrawPen.Dispose()
@@ -300,7 +300,7 @@ Public Class _3DDraw
         'This will ensure that the form is dereferenced.
         Dim parentView As View
         ' The MDI parent must be a View, otherwise this cast throws.
-        parentView = CType(Me.ParentForm, View)
+        parentView = CType(Me.MdiParent, View)
         parentView.CloseDrawWin(Me)
 
     End Sub

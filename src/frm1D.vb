@@ -139,8 +139,8 @@ Friend Class frm1D
 		' A short line yields empty slices, leaving those boxes unchecked.
 		If Mid(msource1, 13, 1) = "Y" Then chkNGSClosureTest.CheckState = System.Windows.Forms.CheckState.Checked
 		txtCMC.Text = Mid(msource1, 14, 12)
-		If Mid(msource1, 26, 1) = "Y" Then chkListSIghtDIstances.CheckState = System.Windows.Forms.CheckState.Checked
-		If Mid(msource1, 27, 1) = "Y" Then chkUserDefinedClosure.CheckState = System.Windows.Forms.CheckState.Checked
+		If Mid(msource1, 27, 1) = "Y" Then chkListSIghtDIstances.CheckState = System.Windows.Forms.CheckState.Checked
+		If Mid(msource1, 26, 1) = "Y" Then chkUserDefinedClosure.CheckState = System.Windows.Forms.CheckState.Checked
 		
 	End Sub
 	

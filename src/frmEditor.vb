@@ -157,10 +157,10 @@ Friend Class frmEditor
             theDATfile = Nothing
             Dim theFNum As Short = -1
             Dim theExt As String
-            If Dir(gsJobPath & "temp.job", FileAttribute.Normal) <> "" Then
+            If Dir(gsJobPath & "TEMP.JOB", FileAttribute.Normal) <> "" Then
                 FileNumArray = FreeFile()
-                FileOpen(FileNumArray, gsJobPath & "temp.job", OpenMode.Input)
-                ' Only the second value in temp.job is kept. If temp.job is missing, theCTLfile
+                FileOpen(FileNumArray, gsJobPath & "TEMP.JOB", OpenMode.Input)
+                ' Only the second value in TEMP.JOB is kept. If TEMP.JOB is missing, theCTLfile
                 ' stays Nothing, Right returns an empty string and neither Case matches.
                 Input(FileNumArray, theCTLfile)
                 Input(FileNumArray, theCTLfile)
@@ -173,10 +173,10 @@ Friend Class frmEditor
                 Case ".CTL"
                     theDATfile = theCTLfile
             End Select
-            If Dir(gsJob & "temp.dat", FileAttribute.Normal) <> "" Then
+            If Dir(gsJobPath & "TEMP.DAT", FileAttribute.Normal) <> "" Then
                 FileNumArray = FreeFile()
-                ' When temp.dat exists, its value replaces any DAT file set from temp.job.
-                FileOpen(FileNumArray, gsJob & "temp.dat", OpenMode.Input)
+                ' When TEMP.DAT exists, its value replaces any DAT file set from TEMP.JOB.
+                FileOpen(FileNumArray, gsJobPath & "TEMP.DAT", OpenMode.Input)
                 Input(FileNumArray, theDATfile)
                 FileClose(FileNumArray)
             End If

@@ -151,7 +151,7 @@ Friend Class frmExport
                 Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
                 ' The edited project file is always built from the job's .obs file, whatever
                 ' target is chosen.
-                OBS2EDI_Convert(gsJob & ".obs", txtFiletoCreateorUpdate.Text)
+                OBS2EDI_Convert(gsJob & ".OBS", txtFiletoCreateorUpdate.Text)
                 Me.Cursor = System.Windows.Forms.Cursors.Default
                 MsgBox("SDMS Edited Project File (.EDI) '" & txtFiletoCreateorUpdate.Text & "' created.", MsgBoxStyle.Information)
                 Check_DisplayFiles(txtFiletoCreateorUpdate.Text, "SDMS Edited Project File (.EDI)")

@@ -228,9 +228,9 @@ Public Class frmExportFilters
 
         End If
 
-        ' The form is hidden on both success and failure, so the same instance, its connection and
-        ' tblFilters are reused the next time it is shown.
-        Me.Hide()
+        ' The form is hidden on both success and failure. Setting DialogResult ends ShowDialog (Mono
+        ' leaves the other windows disabled when a modal form is ended by Hide).
+        Me.DialogResult = DialogResult.OK
 
     End Sub
 
@@ -298,7 +298,7 @@ Public Class frmExportFilters
 
     Private Sub cmdExportFiltersCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExportFiltersCancel.Click
 
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
 
     End Sub
 
@@ -443,6 +443,9 @@ Public Class frmExportFilters
         adpFilters = New OleDbDataAdapter(cmdFilters)
 
         adpFilters.Fill(tblFilters)
+        ' The key column gets its own column at index 0 before binding, where binding puts it on
+        ' Windows; Mono's grid would add it last and shift every index used below and in OK.
+        grdExportFilters.Columns.Insert(0, New DataGridViewTextBoxColumn With {.Name = "Number", .DataPropertyName = "Number"})
         grdExportFilters.DataSource = tblFilters
         ' Column 0 of the table is bound but kept out of view.
         grdExportFilters.Columns(0).Visible = False

@@ -188,7 +188,7 @@ CatchButton2_Click:
             MsgBox("Must provide an XML Export Filename")
         Else
 
-            If Me.chkPAC.CheckState >= System.Windows.Forms.CheckState.Indeterminate Then
+            If Me.chkPAC.CheckState >= System.Windows.Forms.CheckState.Checked Then
                 Select Case Me.chkConvertPAC.CheckState
                     Case System.Windows.Forms.CheckState.Unchecked
                         If Len(Me.txtPACFile.Text) = 0 Then
@@ -205,10 +205,10 @@ CatchButton2_Click:
                         sTmpName = sDrv & sPth & sNam
                         ' The order matters: an .obs file is required first, then a processed
                         ' .xyz, before an existing .pac is considered.
-                        If Dir(sTmpName & ".obs") = "" Then
+                        If Dir(sTmpName & ".OBS") = "" Then
                             MsgBox("You must have an Observation (.obs) File in order to export an SDMS Points and Chains file.", MsgBoxStyle.Exclamation)
                             Exit Sub
-                        ElseIf Dir(sTmpName & ".xyz") = "" Then
+                        ElseIf Dir(sTmpName & ".XYZ") = "" Then
                             MsgBox("You must process your data to .xyz before exporting an SDMS Points and Chains file.", MsgBoxStyle.Exclamation)
                             Exit Sub
                         ElseIf Dir(sTmpName & ".pac") <> "" Then
@@ -230,7 +230,7 @@ CatchButton2_Click:
                 End Select
             End If
 
-            If Me.chkALI.CheckState >= System.Windows.Forms.CheckState.Indeterminate Then
+            If Me.chkALI.CheckState >= System.Windows.Forms.CheckState.Checked Then
                 If Len(Me.txtALIDirectory.Text) = 0 Then
                     MsgBox("Must provide a Horizontal Alignment Input Filename")
                     Exit Sub
@@ -253,7 +253,7 @@ CatchButton2_Click:
                 End If
             End If
 
-            If Me.chkPAC.CheckState >= System.Windows.Forms.CheckState.Indeterminate And Me.chkConvertPAC.CheckState >= System.Windows.Forms.CheckState.Indeterminate Then
+            If Me.chkPAC.CheckState >= System.Windows.Forms.CheckState.Checked And Me.chkConvertPAC.CheckState >= System.Windows.Forms.CheckState.Checked Then
                 ' The conversion target is the job folder, not a file name. The resulting file is
                 ' found by listing the folder afterwards.
                 Me.txtPACFile.Text = gsJobPath
@@ -307,13 +307,13 @@ CatchButton2_Click:
             ExportXMLData(iStatus)
             If iStatus = 0 Then
                 Dim alert As String = "The XML File has been created containing: " & vbCrLf & vbCrLf
-                If Me.chkPAC.CheckState >= System.Windows.Forms.CheckState.Indeterminate Then
+                If Me.chkPAC.CheckState >= System.Windows.Forms.CheckState.Checked Then
                     If Dir(Me.txtPACFile.Text) <> "" Then
                         CWBUtil.SplitPath(Me.txtPACFile.Text, sDrv, sPth, sNam, sEx)
                         alert = alert & "PAC:  " & sNam & sEx & vbCrLf & vbCrLf
                     End If
                 End If
-                If Me.chkALI.CheckState >= System.Windows.Forms.CheckState.Indeterminate Then
+                If Me.chkALI.CheckState >= System.Windows.Forms.CheckState.Checked Then
                     alert = alert & "Alignment(s):" & vbCrLf
                     For i = 0 To Me.dgvXml.Rows.Count - 1
                         ' The summary lists every row checked in the grid, whether or not
@@ -444,7 +444,7 @@ CatchButton2_Click:
                 sTmpAngUnit = ""
                 sTmpDirUnit = ""
                 lNumPAC = 0
-                If Me.chkPAC.CheckState >= System.Windows.Forms.CheckState.Indeterminate Then
+                If Me.chkPAC.CheckState >= System.Windows.Forms.CheckState.Checked Then
                     Get_PACInfo(sTmpPrjNam, sTmpPrjDesc, sTmpUnits, sTmpAngUnit, sTmpDirUnit)
                 End If
                 sXMLProjName = sTmpPrjNam
@@ -488,11 +488,11 @@ CatchButton2_Click:
                 ' element they nest inside.
                 XML_Export_HeaderInfo(fileNum)
 
-                If chkPAC.CheckState >= System.Windows.Forms.CheckState.Indeterminate Then
+                If chkPAC.CheckState >= System.Windows.Forms.CheckState.Checked Then
                     XML_Export_PACInfo(fileNum, lStatus)
                 End If
 
-                If chkALI.CheckState >= System.Windows.Forms.CheckState.Indeterminate Then
+                If chkALI.CheckState >= System.Windows.Forms.CheckState.Checked Then
                     XML_Export_ALIInfo(fileNum, lStatus)
                 End If
 
@@ -520,7 +520,7 @@ CatchButton2_Click:
     Private Sub XML_Export_HeaderInfo(ByRef XMLNum As Short)
         Dim sQuot, sJobName, sPrjDate, sPrjTime As String
 
-        If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+        If Me.chkWhitespace.CheckState >= CheckState.Checked Then
             ' Four spaces per nesting level: sSP1 is 4 spaces and sSP8 is 32. In the other branch
             ' all of them are empty.
             sSP1 = "    "
@@ -552,7 +552,7 @@ CatchButton2_Click:
         sPrjTime = Format(TimeOfDay(), "hh:mm:ss")
 
         Print(XMLNum, "<?xml version=" & sQuot & "1.0" & sQuot & "?>")
-        If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+        If Me.chkWhitespace.CheckState >= CheckState.Checked Then
             PrintLine(XMLNum, " ")
         End If
         Print(XMLNum, "<LandXML xmlns=" & sQuot & "http://www.landxml.org/schema/LandXML-1.1" & sQuot & " ")
@@ -564,17 +564,17 @@ CatchButton2_Click:
         Print(XMLNum, "date=" & sQuot & sPrjDate & sQuot & " time=" & sQuot & sPrjTime & sQuot & " readOnly=" & sQuot & "false" & sQuot & " ")
         Print(XMLNum, "language=" & sQuot & "English" & sQuot & ">")
 
-        If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+        If Me.chkWhitespace.CheckState >= CheckState.Checked Then
             PrintLine(XMLNum, " ")
         End If
         ' Name and description are PAC text that already passed XMLCheckString. Double quotes were
         ' replaced there, so they cannot end the attribute early.
         Print(XMLNum, sSP1 & "<Project name=" & sQuot & sXMLProjName & sQuot & " desc=" & sQuot & sXMLProjDesc & sQuot & "/>")
-        If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+        If Me.chkWhitespace.CheckState >= CheckState.Checked Then
             PrintLine(XMLNum, " ")
         End If
         Print(XMLNum, sSP1 & "<Units>")
-        If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+        If Me.chkWhitespace.CheckState >= CheckState.Checked Then
             PrintLine(XMLNum, " ")
         End If
         ' Any value other than METRIC, in any letter case and including 'Unknown', produces the
@@ -584,35 +584,35 @@ CatchButton2_Click:
             ' The unit text is lower-cased, so 'Decimal Degrees' is written as 'decimal degrees'.
             Print(XMLNum, "temperatureUnit=" & sQuot & "celsius" & sQuot & " pressureUnit=" & sQuot & "mmHG" & sQuot & " angularUnit=" & sQuot & LCase(sXMLAngUnit) & sQuot & " ")
             Print(XMLNum, "directionUnit=" & sQuot & LCase(sXMLDirUnit) & sQuot & "/>")
-            If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+            If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                 PrintLine(XMLNum, " ")
             End If
         Else
             Print(XMLNum, sSP2 & "<Imperial linearUnit=" & sQuot & "foot" & sQuot & " areaUnit=" & sQuot & "squareFoot" & sQuot & " volumeUnit=" & sQuot & "cubicYard" & sQuot & " ")
             Print(XMLNum, "temperatureUnit=" & sQuot & "fahrenheit" & sQuot & " pressureUnit=" & sQuot & "inHG" & sQuot & " angularUnit=" & sQuot & LCase(sXMLAngUnit) & sQuot & " ")
             Print(XMLNum, "directionUnit=" & sQuot & LCase(sXMLDirUnit) & sQuot & "/>")
-            If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+            If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                 PrintLine(XMLNum, " ")
             End If
         End If
         Print(XMLNum, sSP1 & "</Units>")
-        If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+        If Me.chkWhitespace.CheckState >= CheckState.Checked Then
             PrintLine(XMLNum, " ")
         End If
 
         ' manufacturerURL is written as a single space.
         Print(XMLNum, sSP1 & "<Application name=" & sQuot & "SDMS Processor" & sQuot & " manufacturer=" & sQuot & "PUBLIC DOMAIN" _
                   & sQuot & " version=" & sQuot & sProdVersion & sQuot & " manufacturerURL=" & sQuot & " " & sQuot & "> ")
-        If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+        If Me.chkWhitespace.CheckState >= CheckState.Checked Then
             PrintLine(XMLNum, " ")
         End If
         Print(XMLNum, sSP2 & "<Author createdBy=" & sQuot & sXMLCreatedBy & sQuot & " createdByEmail=" & sQuot & sXMLEMail & sQuot)
         Print(XMLNum, " company=" & sQuot & sXMLCompany & sQuot & " companyURL=" & sQuot & sXMLCompURL & sQuot & "/>")
-        If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+        If Me.chkWhitespace.CheckState >= CheckState.Checked Then
             PrintLine(XMLNum, " ")
         End If
         Print(XMLNum, sSP1 & "</Application>")
-        If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+        If Me.chkWhitespace.CheckState >= CheckState.Checked Then
             PrintLine(XMLNum, " ")
         End If
 
@@ -749,7 +749,7 @@ CatchButton2_Click:
 
         'Write beginning Points and chains code
         Print(XMLNum, sSP1 & "<CgPoints desc=" & Chr(34) & "SDMS Survey Points" & Chr(34) & ">")
-        If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+        If Me.chkWhitespace.CheckState >= CheckState.Checked Then
             PrintLine(XMLNum, " ")
         End If
 
@@ -989,21 +989,21 @@ CatchButton2_Click:
                 'Print the CgPoint Northing, Easting and Elevation
                 Print(XMLNum, sNor & " " & sEst & " " & sElv)
                 Print(XMLNum, "</CgPoint>")
-                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                     PrintLine(XMLNum, " ")
                 End If
                 'Set the End of CgPoints and the Beginning of Chains
                 If sChnName <> "" Then
                     'End CgPoints and Begin Chains Element
                     Print(XMLNum, sSP1 & "</CgPoints>")
-                    If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                    If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                         PrintLine(XMLNum, " ")
                     End If
 
                     ' The first point that carries a BG: closes CgPoints and opens the Alignments
                     ' element that the AC:CH records are written into.
                     Print(XMLNum, sSP1 & "<Alignments desc=" & Chr(34) & "SDMS Survey Chains - SDMS Standard Style" & Chr(34) & ">")
-                    If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                    If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                         PrintLine(XMLNum, " ")
                     End If
                 End If
@@ -1064,7 +1064,7 @@ CatchButton2_Click:
                 sPntList = " length=" & Chr(34) & "99999.99" & Chr(34)
                 sPntList = sPntList & " staStart=" & Chr(34) & "0" & Chr(34) & ">"
                 Print(XMLNum, sPntList)
-                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                     PrintLine(XMLNum, " ")
                 End If
 
@@ -1073,7 +1073,7 @@ CatchButton2_Click:
                     ' CoordGeom and Chain are written only when the chain has a code or a point
                     ' list. Otherwise the Alignment element is left empty.
                     Print(XMLNum, sSP3 & " <CoordGeom>")
-                    If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                    If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                         PrintLine(XMLNum, " ")
                     End If
                     Print(XMLNum, sSP4 & "<Chain")
@@ -1117,17 +1117,17 @@ CatchButton2_Click:
                         Print(XMLNum, "<!-- CM:" & sCgPntTextAttribs & " -->")
                     End If
                     Print(XMLNum, "</Chain>")
-                    If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                    If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                         PrintLine(XMLNum, " ")
                     End If
 
                     Print(XMLNum, sSP3 & " </CoordGeom>")
-                    If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                    If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                         PrintLine(XMLNum, " ")
                     End If
                 End If
                 Print(XMLNum, sSP2 & "</Alignment>")
-                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                     PrintLine(XMLNum, " ")
                 End If
             ElseIf InStr(sGeom, "CP:") > 0 Then
@@ -1148,12 +1148,12 @@ CatchButton2_Click:
             ' If no BG: was seen, the CgPoints element is still open. Otherwise the Alignments
             ' element opened after the first chain point is the open one.
             Print(XMLNum, sSP1 & "</CgPoints>")
-            If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+            If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                 PrintLine(XMLNum, " ")
             End If
         Else
             Print(XMLNum, sSP1 & "</Alignments>")
-            If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+            If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                 PrintLine(XMLNum, " ")
             End If
 
@@ -1296,7 +1296,7 @@ CatchButton2_Click:
         ALIFileName = New CFileName
         'Loop through all .ALI files
         Print(XMLNum, sSP1 & "<Alignments desc=" & Chr(34) & "SDMS Process - Horizontal Alignments" & Chr(34) & ">")
-        If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+        If Me.chkWhitespace.CheckState >= CheckState.Checked Then
             PrintLine(XMLNum, " ")
         End If
 
@@ -1418,7 +1418,7 @@ CatchButton2_Click:
                 sTmpStr = sTmpStr & " desc=" & Chr(34) & "SDMS Horizontal Alignment" & Chr(34)
                 sTmpStr = sTmpStr & " length=" & Chr(34) & "99999.99" & Chr(34) & " staStart=" & Chr(34) & sPIStaBack & Chr(34) & ">"
                 Print(XMLNum, sSP2 & sTmpStr)
-                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                     PrintLine(XMLNum, " ")
                 End If
 
@@ -1468,7 +1468,7 @@ CatchButton2_Click:
                             sTmpStr = sTmpStr & " staAhead=" & Chr(34) & sPIStaBack & Chr(34) & "/>"
 
                             Print(XMLNum, sSP3 & sTmpStr)
-                            If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                            If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                 PrintLine(XMLNum, " ")
                             End If
                         Else
@@ -1480,7 +1480,7 @@ CatchButton2_Click:
                 Next
 
                 Print(XMLNum, sSP3 & "<AlignPIs>")
-                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                     PrintLine(XMLNum, " ")
                 End If
 
@@ -1519,7 +1519,7 @@ CatchButton2_Click:
                         Next j
                     ElseIf InStr(sALILine, "AC:SS") > 0 Or InStr(sALILine, "AC:OS") > 0 Then           'Make each PI
                         Print(XMLNum, sSP4 & "<AlignPI>")
-                        If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                        If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                             PrintLine(XMLNum, " ")
                         End If
                         For j = iACPrtBeg To iACPtrEnd        'Loop through all of the component lines for this AC:StationLine & Sets Variables for All Stations.
@@ -1606,21 +1606,21 @@ CatchButton2_Click:
                             sTmpStr = sTmpStr & sPIYC & " " & sPIXC & "</PI>"
 
                             Print(XMLNum, sSP5 & sTmpStr)
-                            If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                            If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                 PrintLine(XMLNum, " ")
                             End If
 
                             If sPIStaBack <> "" Then
                                 sTmpStr = "<Station>" & sPIStaBack & "</Station>"
                                 Print(XMLNum, sSP5 & sTmpStr)
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
                             End If
 
                             If sInSpiralLength <> "" Then
                                 Print(XMLNum, sSP5 & "<InSpiral>")
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
                                 ' The in-spiral runs from 0 at the tangent end to the first curve
@@ -1639,34 +1639,34 @@ CatchButton2_Click:
 
                                 Print(XMLNum, sSP6 & sTmpStr)
 
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
                                 Print(XMLNum, sSP7 & "<Start/>")
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
                                 Print(XMLNum, sSP7 & "<PI/>")
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
                                 Print(XMLNum, sSP7 & "<End/>")
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
                                 Print(XMLNum, sSP6 & "</Spiral>")
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
                                 Print(XMLNum, sSP5 & "</InSpiral>")
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
                             End If
 
                             If sCurve1Radius <> "" Then
                                 Print(XMLNum, sSP5 & "<Curve1>")
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
 
@@ -1685,35 +1685,35 @@ CatchButton2_Click:
                                 End If
 
                                 Print(XMLNum, sSP6 & sTmpStr)
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
 
                                 Print(XMLNum, sSP7 & "<Start/>")
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
                                 Print(XMLNum, sSP7 & "<PI/>")
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
                                 Print(XMLNum, sSP7 & "<End/>")
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
                                 Print(XMLNum, sSP6 & "</Curve>")
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
                                 Print(XMLNum, sSP5 & "</Curve1>")
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
                             End If
 
                             If sConnSpiralLength <> "" Then
                                 Print(XMLNum, sSP5 & "<ConnSpiral>")
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
 
@@ -1728,34 +1728,34 @@ CatchButton2_Click:
                                 End If
 
                                 Print(XMLNum, sSP6 & sTmpStr)
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
                                 Print(XMLNum, sSP7 & "<Start/>")
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
                                 Print(XMLNum, sSP7 & "<PI/>")
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
                                 Print(XMLNum, sSP7 & "<End/>")
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
                                 Print(XMLNum, sSP6 & "</Spiral>")
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
                                 Print(XMLNum, sSP5 & "</ConnSpiral>")
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
                             End If
 
                             If sCurve2Radius <> "" Then
                                 Print(XMLNum, sSP5 & "<Curve2>")
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
 
@@ -1774,34 +1774,34 @@ CatchButton2_Click:
                                 End If
 
                                 Print(XMLNum, sSP6 & sTmpStr)
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
                                 Print(XMLNum, sSP7 & "<Start/>")
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
                                 Print(XMLNum, sSP7 & "<PI/>")
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
                                 Print(XMLNum, sSP7 & "<End/>")
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
                                 Print(XMLNum, sSP6 & "</Curve>")
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
                                 Print(XMLNum, sSP5 & "</Curve2>")
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
                             End If
 
                             If sOutSpiralLength <> "" Then
                                 Print(XMLNum, sSP5 & "<OutSpiral>")
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
 
@@ -1828,34 +1828,34 @@ CatchButton2_Click:
                                 End If
 
                                 Print(XMLNum, sSP6 & sTmpStr)
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
 
                                 Print(XMLNum, sSP7 & "<Start/>")
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
                                 Print(XMLNum, sSP7 & "<PI/>")
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
                                 Print(XMLNum, sSP7 & "<End/>")
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
                                 Print(XMLNum, sSP6 & "</Spiral>")
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
                                 Print(XMLNum, sSP5 & "</OutSpiral>")
-                                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                     PrintLine(XMLNum, " ")
                                 End If
                             End If
 
                             Print(XMLNum, sSP4 & "</AlignPI>")
-                            If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                            If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                                 PrintLine(XMLNum, " ")
                             End If
                         End If
@@ -1865,11 +1865,11 @@ CatchButton2_Click:
                 Next
 
                 Print(XMLNum, sSP3 & "</AlignPIs>")
-                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                     PrintLine(XMLNum, " ")
                 End If
                 Print(XMLNum, sSP2 & "</Alignment>")
-                If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+                If Me.chkWhitespace.CheckState >= CheckState.Checked Then
                     PrintLine(XMLNum, " ")
                 End If
 
@@ -1884,7 +1884,7 @@ CheckNextFile1:
         Loop
 
         Print(XMLNum, sSP1 & "</Alignments>")
-        If Me.chkWhitespace.CheckState >= CheckState.Indeterminate Then
+        If Me.chkWhitespace.CheckState >= CheckState.Checked Then
             PrintLine(XMLNum, " ")
         End If
 

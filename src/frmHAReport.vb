@@ -76,7 +76,9 @@ Friend Class frmHAReport
 	Public Sub Load_Aligns()
 		Dim filedir As String
 		cmbAlignments.Items.Clear()
-		filedir = Dir(gsJobPath & "*.ALI")
+		' Same pattern as ReadALI, which lists the files CompileAlignmentFiles compiles for All
+		' (the case counts on Linux).
+		filedir = Dir(gsJobPath & "*.ali")
 		Do While filedir <> ""
 			' Place the entries in a combo box.    
 			cmbAlignments.Items.Add(filedir)

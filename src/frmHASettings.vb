@@ -29,7 +29,9 @@ Friend Class frmHASettings
 	End Sub
 	
 	Private Sub cmdCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCancel.Click
-		' The caller reads DialogResult to tell Cancel from OK.
+		' Callers read DialogResult, or bCmdCancel (frmImportALI, frmImportXML, the transform), to
+		' tell Cancel from OK.
+		bCmdCancel = True
 		Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
 		Me.Close()
 	End Sub

@@ -335,7 +335,7 @@ L0:
         If Dir(gsJob & ".EDI") <> "" Or Dir(gsJob & ".CTL") <> "" Then
             BackupFiles()
             iFnum = FreeFile
-            FileOpen(iFnum, gsJobPath & "\temp.bak", OpenMode.Input)
+            FileOpen(iFnum, gsJobPath & "\TEMP.BAK", OpenMode.Input)
             PreWashAns = LineInput(iFnum)
             FileClose(iFnum)
             PreWashAns = Trim(PreWashAns)

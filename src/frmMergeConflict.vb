@@ -778,12 +778,12 @@ Public Class frmMergeConflict
             Next
         End If
 
-        ' The outcome is recorded in Tag: True here, False after a confirmed cancel. DialogResult
-        ' is not set in this code.
+        ' The outcome is recorded in Tag: True here, False after a confirmed cancel.
         Me.Tag = True
-        ' Hide rather than Close, so the form object and strResolvedHeader stay readable after the
-        ' dialog goes away.
-        Me.Hide()
+        ' Setting DialogResult ends ShowDialog and hides the form without disposing it, so the form
+        ' object and strResolvedHeader stay readable after the dialog goes away (Mono's modal loop
+        ' does not end on Hide).
+        Me.DialogResult = DialogResult.OK
     End Sub
 
     Private Sub cmdMergeConflictCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdMergeConflictCancel.Click
@@ -799,7 +799,7 @@ Public Class frmMergeConflict
             Exit Sub
         Else
             Me.Tag = False
-            Me.Hide()
+            Me.DialogResult = DialogResult.Cancel
         End If
     End Sub
 

@@ -357,6 +357,8 @@ ExitSub:
                     sTempTAG = "~"
                 End If
                 OBStag(i, 2) = segTAG(k, 2) & sTempTAG & "CM:COGO GENERATED CHAIN - COPY CHAIN"
+                OBSAttribZone(i) = OBSAttribZone(nStartSeg + k)
+                OBSDescription(i) = OBSDescription(nStartSeg + k)
                 k = k + 1
             Next i
             ' The recorded index is the first copied segment, taken before total_obs_segments

@@ -220,14 +220,14 @@ Friend Class frmProjectManager
         archcommand = "" 'initialize variable that will hold list of files to be archived
         ' The question is asked only when temp.bak exists. Afterwards i holds the answer and is no
         ' longer 0, which stops later folders from asking again.
-        If Dir(selectedfiles & "temp.bak", FileAttribute.Normal) <> "" Then
+        If Dir(selectedfiles & "TEMP.BAK", FileAttribute.Normal) <> "" Then
             i = MsgBox("Include backup files in archive?", MsgBoxStyle.YesNo, "Include Backups?")
             ' 7 is No. Declining reads the highest backup number from temp.bak into backfiles.
             ' That choice and that count then apply to every folder in this archive.
             If i = 7 Then
                 selected = False
                 backnum = FreeFile()
-                FileOpen(backnum, selectedfiles & "temp.bak", OpenMode.Input)
+                FileOpen(backnum, selectedfiles & "TEMP.BAK", OpenMode.Input)
                 Input(backnum, backfiles)
                 FileClose(backnum)
             End If
@@ -284,12 +284,12 @@ Friend Class frmProjectManager
                 If i = 0 Then
                     ' If the project level had no temp.bak, the question is asked at the first
                     ' segment that has one.
-                    If Dir(selectedfiles & aTree.Text & "\temp.bak", FileAttribute.Normal) <> "" Then
+                    If Dir(selectedfiles & aTree.Text & "\TEMP.BAK", FileAttribute.Normal) <> "" Then
                         i = MsgBox("Include backup files in archive?", MsgBoxStyle.YesNo, "Include Backups?")
                         If i = 7 Then
                             selected = False
                             backnum = FreeFile()
-                            FileOpen(backnum, selectedfiles & aTree.Text & "\temp.bak", OpenMode.Input)
+                            FileOpen(backnum, selectedfiles & aTree.Text & "\TEMP.BAK", OpenMode.Input)
                             Input(backnum, backfiles)
                             FileClose(backnum)
                         End If
@@ -337,12 +337,12 @@ Friend Class frmProjectManager
                     ' reached.
                     aTree = aTree.NextNode
                     If i = 0 Then
-                        If Dir(selectedfiles & aTree.Text & "\temp.bak", FileAttribute.Normal) <> "" Then
+                        If Dir(selectedfiles & aTree.Text & "\TEMP.BAK", FileAttribute.Normal) <> "" Then
                             i = MsgBox("Include backup files in archive?", MsgBoxStyle.YesNo, "Include Backups?")
                             If i = 7 Then
                                 selected = False
                                 backnum = FreeFile()
-                                FileOpen(backnum, selectedfiles & aTree.Text & "\temp.bak", OpenMode.Input)
+                                FileOpen(backnum, selectedfiles & aTree.Text & "\TEMP.BAK", OpenMode.Input)
                                 Input(backnum, backfiles)
                                 FileClose(backnum)
                             End If
@@ -519,7 +519,7 @@ canceldlg:
         End If
 
         'See if backups exist.  Do nothing if not
-        If Dir(infodir & "temp.bak", FileAttribute.Normal) = "" Then
+        If Dir(infodir & "TEMP.BAK", FileAttribute.Normal) = "" Then
             MsgBox("No backup files exist.", MsgBoxStyle.Information, "No Files")
             Exit Sub
         End If
@@ -533,7 +533,7 @@ canceldlg:
         Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
 
         backnum = FreeFile()
-        FileOpen(backnum, infodir & "temp.bak", OpenMode.Input)
+        FileOpen(backnum, infodir & "TEMP.BAK", OpenMode.Input)
         Input(backnum, backfiles)
         FileClose(backnum)
 
@@ -545,8 +545,8 @@ canceldlg:
                 Kill(infodir & "*." & CStr(j))
             End If
         Next j
-        If Dir(infodir & "temp.bak", FileAttribute.Normal) <> "" Then
-            Kill(infodir & "temp.bak")
+        If Dir(infodir & "TEMP.BAK", FileAttribute.Normal) <> "" Then
+            Kill(infodir & "TEMP.BAK")
         End If
 
         Me.Cursor = System.Windows.Forms.Cursors.Default
@@ -608,7 +608,7 @@ canceldlg:
         'The temp.job file holds the default job name.  It is written when a project
         'or segment is created, so this is a double check: create it if it is missing,
         'otherwise read the default job name from it.
-        If Dir("temp.job") = "" Then
+        If Dir("TEMP.JOB") = "" Then
             'create the temp.job file
 
             FileOpen(1, "TEMP.JOB", OpenMode.Output)
@@ -617,7 +617,7 @@ canceldlg:
         Else
             'Open the default job (name of the containing folder)
             grnum = FreeFile()
-            FileOpen(grnum, "temp.job", OpenMode.Input)
+            FileOpen(grnum, "TEMP.JOB", OpenMode.Input)
             ' gsJob is replaced by the bare name stored in temp.job, which resolves against the
             ' current directory set above. When temp.job had to be created, gsJob keeps the full
             ' path built earlier.

@@ -196,8 +196,8 @@ Partial Friend Class frmSettings
 			If msgResponse = MsgBoxResult.Yes Then
 				MkDir(theSettingsProfile.ArchiveFolder)
 			ElseIf msgResponse = MsgBoxResult.No Then 
-				' Tab index 2 holds the folder and file location controls focused below.
-				tabOptions.SelectedIndex = 2
+				' Tab index 4 (Files & Folders) holds the folder and file location controls focused below.
+				tabOptions.SelectedIndex = 4
 				cmbOptionsFolderType.Text = "Archive Folder"
 				txtOptionsFolderLocation.Focus()
                 VerifySettings = False
@@ -210,7 +210,7 @@ Partial Friend Class frmSettings
 			If msgResponse = MsgBoxResult.Yes Then
 				MkDir(theSettingsProfile.JobsFolder)
 			ElseIf msgResponse = MsgBoxResult.No Then 
-				tabOptions.SelectedIndex = 2
+				tabOptions.SelectedIndex = 4
 				cmbOptionsFolderType.Text = "Jobs Folder"
 				txtOptionsFolderLocation.Focus()
                 VerifySettings = False
@@ -223,7 +223,7 @@ Partial Friend Class frmSettings
 			If msgResponse = MsgBoxResult.Yes Then
 				MkDir(theSettingsProfile.ImportFolder)
 			ElseIf msgResponse = MsgBoxResult.No Then 
-				tabOptions.SelectedIndex = 2
+				tabOptions.SelectedIndex = 4
 				cmbOptionsFolderType.Text = "Import Folder"
 				txtOptionsFolderLocation.Focus()
                 VerifySettings = False
@@ -236,7 +236,7 @@ Partial Friend Class frmSettings
 			If msgResponse = MsgBoxResult.Yes Then
 				MkDir(theSettingsProfile.ExportFolder)
 			ElseIf msgResponse = MsgBoxResult.No Then 
-				tabOptions.SelectedIndex = 2
+				tabOptions.SelectedIndex = 4
 				cmbOptionsFolderType.Text = "Export Folder"
 				txtOptionsFolderLocation.Focus()
                 VerifySettings = False
@@ -247,7 +247,7 @@ Partial Friend Class frmSettings
 		' Missing files cannot be created from here, so they always fail verification.
 		If Dir(theSettingsProfile.PrewashFile) = "" Then
 			msgResponse = MsgBox("The File: '" & theSettingsProfile.PrewashFile & "' does not exist.", MsgBoxStyle.Exclamation)
-			tabOptions.SelectedIndex = 2
+			tabOptions.SelectedIndex = 4
 			cmbOptionsFileType.Text = "Verify SDMS Data File Translation/Filter (*.TRN)"
 			txtOptionsFileLocation.Focus()
             VerifySettings = False
@@ -256,7 +256,7 @@ Partial Friend Class frmSettings
 		
 		If Dir(theSettingsProfile.TagsHelpFile) = "" Then
 			msgResponse = MsgBox("The File: '" & theSettingsProfile.TagsHelpFile & "' does not exist.", MsgBoxStyle.Exclamation)
-			tabOptions.SelectedIndex = 2
+			tabOptions.SelectedIndex = 4
 			cmbOptionsFileType.Text = "SDMS Tags Help File (*.HLP)"
 			txtOptionsFileLocation.Focus()
             VerifySettings = False

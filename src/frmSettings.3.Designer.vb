@@ -16,6 +16,7 @@ Partial Class frmSettings
 		Me.tabOptions = New System.Windows.Forms.TabControl
 		Me._tabOptions_TabPage0 = New System.Windows.Forms.TabPage
 		Me.lblOptionsGraphicsHints = New System.Windows.Forms.Label
+		Me.cmdOptions3DSetColors = New System.Windows.Forms.Button
 		Me.fraOptionsGraphicSettings = New System.Windows.Forms.GroupBox
 		Me.cmbMaxFontSize = New System.Windows.Forms.ComboBox
 		Me.cmbMaxFontZoom = New System.Windows.Forms.ComboBox
@@ -259,6 +260,7 @@ Partial Class frmSettings
 		'
 		Me._tabOptions_TabPage0.Controls.Add(Me.lblOptionsGraphicsHints)
 		Me._tabOptions_TabPage0.Controls.Add(Me.fraOptionsGraphicSettings)
+		Me._tabOptions_TabPage0.Controls.Add(Me.cmdOptions3DSetColors)
 		Me._tabOptions_TabPage0.Location = New System.Drawing.Point(4, 40)
 		Me._tabOptions_TabPage0.Margin = New System.Windows.Forms.Padding(2)
 		Me._tabOptions_TabPage0.Name = "_tabOptions_TabPage0"
@@ -280,6 +282,13 @@ Partial Class frmSettings
 		Me.lblOptionsGraphicsHints.Size = New System.Drawing.Size(405, 68)
 		Me.lblOptionsGraphicsHints.TabIndex = 0
 		Me.lblOptionsGraphicsHints.Text = resources.GetString("lblOptionsGraphicsHints.Text")
+		'
+		'cmdOptions3DSetColors
+		'
+		Me.cmdOptions3DSetColors.Location = New System.Drawing.Point(16, 320)
+		Me.cmdOptions3DSetColors.Name = "cmdOptions3DSetColors"
+		Me.cmdOptions3DSetColors.Size = New System.Drawing.Size(160, 24)
+		Me.cmdOptions3DSetColors.Text = "&Elevation Colors..."
 		'
 		'fraOptionsGraphicSettings
 		'

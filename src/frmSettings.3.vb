@@ -166,13 +166,13 @@ Partial Friend Class frmSettings
 	
 	Private Sub chkOptionsHALineStyle_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkOptionsHALineStyle.CheckStateChanged
 		If chkOptionsHALineStyle.CheckState Then
-			cmbOptionsLineType.Enabled = False
+			imgcmbOptionsHALineStyle.Enabled = False
 			tempProcessorSettings.AlignmentLineStyle = CShort(-1)
 		Else
-			cmbOptionsLineType.Enabled = True
-			' The stored style is one less than the image index, so image 3 is stored as 2. Line
-			' weight below stores the index unchanged.
-			tempProcessorSettings.AlignmentLineStyle = CShort(cmbOptionsLineType.SelectedItem.ImageIndex - 1)
+			imgcmbOptionsHALineStyle.Enabled = True
+			' The style is stored as the 0-based image index of the alignment style list, as ShowSettings
+			' reads it; the weight below is stored 1-based.
+			tempProcessorSettings.AlignmentLineStyle = CShort(imgcmbOptionsHALineStyle.SelectedItem.ImageIndex)
 		End If
 		cmdOptionsApply.Enabled = True
 	End Sub
@@ -183,7 +183,7 @@ Partial Friend Class frmSettings
 			tempProcessorSettings.AlignmentLineWeight = CShort(-1)
 		Else
 			imgcmbOptionsHALineWeight.Enabled = True
-			tempProcessorSettings.AlignmentLineWeight = CShort(imgcmbOptionsHALineWeight.SelectedItem.ImageIndex)
+			tempProcessorSettings.AlignmentLineWeight = CShort(imgcmbOptionsHALineWeight.SelectedItem.ImageIndex + 1)
 		End If
 		
 		cmdOptionsApply.Enabled = True

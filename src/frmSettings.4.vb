@@ -341,7 +341,7 @@ err_Renamed:
 		' Apply is disabled after ShowSettings, so change handlers raised while the controls are
 		' being filled do not leave it enabled.
 		cmdOptionsApply.Enabled = False
-		tempElevRanges = theElevRanges
+		tempElevRanges = theElevRanges.Clone()
 		' Point and chain ID profiles can be edited or deleted only while no job is open.
 		If gsJob = "" Then
 			cmdOptionsPointIDProfileEdit.Enabled = True

@@ -119,7 +119,7 @@ Partial Friend Class frmSettings
   End Sub
 
   'UPGRADE_WARNING: Event cmdOptions3DSetColors.Click may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
-  Private Sub cmdOptions3DSetColors_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+  Private Sub cmdOptions3DSetColors_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOptions3DSetColors.Click
     ' Works on tempElevRanges, not on stored settings, and only enables Apply. The dialog result
     ' is compared with MsgBoxResult.Ok, which shares the value 1 with DialogResult.OK, so Cancel
     ' leaves all ten ranges untouched.

@@ -11,6 +11,7 @@ Partial Class frmSettings
 	Public WithEvents Label1 As System.Windows.Forms.Label
     Public WithEvents fraOptionsGraphicSettings As System.Windows.Forms.GroupBox
     Public WithEvents _tabOptions_TabPage0 As System.Windows.Forms.TabPage
+    Public WithEvents cmdOptions3DSetColors As System.Windows.Forms.Button
     Public WithEvents cmdOptionsLineColorBrowse As System.Windows.Forms.Button
     Public WithEvents lblOptionsLineThickness As System.Windows.Forms.Label
     Public WithEvents lblOptionsLineColor As System.Windows.Forms.Label

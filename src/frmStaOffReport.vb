@@ -818,7 +818,6 @@ Public Class frmStaOffReport
         Dim j As Integer
         Dim k As Integer
         Dim l As Integer
-        Dim nPts As Integer
 
         Dim dchainA As Double
         Dim dChainL As Double

@@ -166,6 +166,9 @@ Partial Public Class frmTransformPointsAndAlignments
 			' the destination pair.
 			CalculateRotationAngle(dXX, dYY, dZZ, rotationAngle)
 			CalculateScale(dXX, dYY, dScaleFactor)
+			' Elevations keep their scale and only get the delta elevation (a vertical scale of 0
+			' would set every elevation to the delta).
+			dVerticalScaleFactor = 1
 			
 			' The shift runs from the first origin point to the first destination point.
 			' dOriginPoint2X and dOriginPoint2Y receive the first destination point.

@@ -38,6 +38,13 @@ Partial Public Class frmTransformPointsAndAlignments
 			tmpPoint.X = 0
 			tmpPoint.Y = 0
 			tmpPoint.Z = 0
+			' Stations, radii and spiral lengths are lengths: they take the transform's scale (how
+			' far it carries a unit step), not its shift or turn.
+			Dim unitStep As Point3dF
+			unitStep.X = 1
+			transform.ProductOf(tmpPoint.X, tmpPoint.Y, tmpPoint.Z)
+			transform.ProductOf(unitStep.X, unitStep.Y, unitStep.Z)
+			Dim dLengthScale As Double = Math.Sqrt((unitStep.X - tmpPoint.X) ^ 2 + (unitStep.Y - tmpPoint.Y) ^ 2)
 			
 			For Ndx = 1 To lNumberOfRecords
 				' An XC: value is only held here. It is transformed and written back when the next
@@ -72,15 +79,9 @@ Partial Public Class frmTransformPointsAndAlignments
 					FormatStation(stationTemp, sUnit, sFormat)
 					stationNumVal = Val(stationTemp)
 					
-					' A station is fed in as both X and Y, and only the transformed X is kept.
-					' This way a unit change scales it: for example, station 1000 in US survey
-					' feet becomes 304.8006 in meters.
-					tmpPoint.X = stationNumVal
-					tmpPoint.Y = stationNumVal
-					tmpPoint.Z = 0
-					transform.ProductOf(tmpPoint.X, tmpPoint.Y, tmpPoint.Z)
-
-					stationTemp = VB.Format(tmpPoint.X) '<<<== This should now be the converted station number
+					' A unit change scales it: for example, station 1000 in US survey feet becomes
+					' 304.8006 in meters.
+					stationTemp = VB.Format(stationNumVal * dLengthScale) '<<<== This should now be the converted station number
 					
 					sUnit = "+00"
 					FormatStation(stationTemp, sUnit, sFormat)
@@ -89,13 +90,9 @@ Partial Public Class frmTransformPointsAndAlignments
 					Dim dRadOrSpiral As Double
 					dRadOrSpiral = VB.Mid(sRecords(Ndx), 4)
 
-					' Radii and spiral lengths use the same X/Y trick as stations: with US survey
-					' feet to meters, a radius of 500.0000 is written as 152.4003.
-					tmpPoint.X = dRadOrSpiral
-					tmpPoint.Y = dRadOrSpiral
-					tmpPoint.Z = 0
-					transform.ProductOf(tmpPoint.X, tmpPoint.Y, tmpPoint.Z)
-					dRadOrSpiral = tmpPoint.X
+					' Radii and spiral lengths scale as stations do: with US survey feet to meters,
+					' a radius of 500.0000 is written as 152.4003.
+					dRadOrSpiral = dRadOrSpiral * dLengthScale
 					sRecords(Ndx) = VB.Mid(sRecords(Ndx), 1, 3) & VB.Format(dRadOrSpiral, "##########.0000")
 				End If
 			Next Ndx

@@ -127,8 +127,8 @@ Friend Class frmViewFiles
             End If
             FileName = Dir()
         Loop
-        ' ALL*.ALI
-        FileName = Dir(gsJobPath & "*.ALI")
+        ' ALL*.ali (alignments are written in lower case; the wildcard counts the case on Linux)
+        FileName = Dir(gsJobPath & "*.ali")
         Do Until FileName = ""
             If UCase(FileName) <> UCase(gsTempJob & ".ALI") Then
                 nodefile = nodeAlign.Nodes.Add(FileName, FileName)
@@ -334,13 +334,13 @@ Friend Class frmViewFiles
             rtbFiles.Text = ""
             Call ShowFiles()
         Else
-            If Dir(gsJobPath & "temp.bak", FileAttribute.Normal) = "" Then
+            If Dir(gsJobPath & "TEMP.BAK", FileAttribute.Normal) = "" Then
                 MsgBox(" No Backup Files Exist ", MsgBoxStyle.Information)
             Else
-                ' The first value in temp.bak is the number of backup sets. Copies are named as
+                ' The first value in TEMP.BAK is the number of backup sets. Copies are named as
                 ' the current file plus "." and the set number, as "JOB.PRJ.3". File number 1 must
                 ' not be open elsewhere when this runs.
-                FileOpen(1, gsJobPath & "temp.bak", OpenMode.Input)
+                FileOpen(1, gsJobPath & "TEMP.BAK", OpenMode.Input)
                 Input(1, backupCount)
                 FileClose(1)
                 ' A count of zero or less adds no sets but still marks the menu as checked.

@@ -83,9 +83,11 @@ Module modBackup
       aFileExtensions(13) = ".CTL"
       aFileExtensions(14) = ".EDI"
       aFileExtensions(15) = ".CAL"
-      aFileExtensions(16) = ".ALI"
+      ' Lower case as ReadALI and ReadHA list them ("*.ali", "*.cka"): the wildcard match below
+      ' counts the case on Linux.
+      aFileExtensions(16) = ".ali"
       aFileExtensions(17) = ".PAC"
-      aFileExtensions(18) = ".CKA"
+      aFileExtensions(18) = ".cka"
       aFileExtensions(19) = ".HAR"
 
       ' Backups are numbered by generation, so the third backup of JOB.OBS is JOB.OBS.3.
@@ -98,7 +100,7 @@ Module modBackup
             FileCopy(gsJob & aFileExtensions(i), gsJob & aFileExtensions(i) & "." & CStr(iNumTimes))
          ElseIf (i = 16) Or (i = 18) Or (i = 19) Then
             ' For .ALI, .CKA and .HAR, every matching file in gsJobPath is copied. Earlier copies
-            ' end in a number, so "*.ALI" does not pick them up again.
+            ' end in a number, so "*.ali" does not pick them up again.
             diSource = New System.IO.DirectoryInfo(gsJobPath)
             arrfinfo = diSource.GetFiles("*" & aFileExtensions(i))
             For Each finfo In arrfinfo
@@ -146,9 +148,9 @@ Module modBackup
       aFileExtensions(13) = ".CTL"
       aFileExtensions(14) = ".EDI"
       aFileExtensions(15) = ".CAL"
-      aFileExtensions(16) = ".ALI"
+      aFileExtensions(16) = ".ali"
       aFileExtensions(17) = ".PAC"
-      aFileExtensions(18) = ".CKA"
+      aFileExtensions(18) = ".cka"
       aFileExtensions(19) = ".HAR"
 
       ' When TEMP.BAK is missing the count is 0, so no ".0" copies exist and -1 is written

@@ -654,7 +654,7 @@ Module modCTLEditor
             End If
         Next lLoopIndex
 
-        If lLastAzLine > 0 Then
+        If lLastAzLine >= 0 Then
 
             ' validate azimuth rows.
             For lLoopIndex = 0 To lLastAzLine

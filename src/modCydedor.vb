@@ -470,8 +470,8 @@ Module modCydedor
         'Create Cydedor .job file
         ChDrive(Mid(theJobPath, 1, 1))
         ChDir(theJobPath)
-        If Dir("temp.job") <> "" Then 'Job File Exists, Read it
-            FileOpen(psvFileNum, "temp.job", OpenMode.Input)
+        If Dir("TEMP.JOB") <> "" Then 'Job File Exists, Read it
+            FileOpen(psvFileNum, "TEMP.JOB", OpenMode.Input)
             theJobLine = LineInput(psvFileNum)
             If Not EOF(psvFileNum) Then
                 theJobLine2 = LineInput(psvFileNum)
@@ -482,8 +482,8 @@ Module modCydedor
         End If
 
         'Create Cydedor .dat file
-        If Dir("temp.dat") <> "" Then 'DAT File Exists, Read it
-            FileOpen(psvFileNum, "temp.dat", OpenMode.Input)
+        If Dir("TEMP.DAT") <> "" Then 'DAT File Exists, Read it
+            FileOpen(psvFileNum, "TEMP.DAT", OpenMode.Input)
             theDatLine = LineInput(psvFileNum)
 
             theFileNum(0) = psvFileNum
@@ -494,7 +494,7 @@ Module modCydedor
         LANSATROShell(theAppPath & "\CHK.EXE", modLANSATROShell.NS_WindowType.NS_ShowNormal, "2-D and 3-D Closure Checks", xPixel, yPixel, 640, 125, modLANSATROShell.NS_BackColor.NS_BackWhite)
 
         If Not theJobLine Is Nothing Then
-            FileOpen(psvFileNum, "temp.job", OpenMode.Output)
+            FileOpen(psvFileNum, "TEMP.JOB", OpenMode.Output)
             PrintLine(psvFileNum, theJobLine)
             If Not theJobLine2 = vbNullString Then
                 PrintLine(psvFileNum, theJobLine2)
@@ -505,7 +505,7 @@ Module modCydedor
         End If
 
         If Not theDatLine Is Nothing Then
-            FileOpen(psvFileNum, "temp.dat", OpenMode.Output)
+            FileOpen(psvFileNum, "TEMP.DAT", OpenMode.Output)
             PrintLine(psvFileNum, theDatLine)
 
             theFileNum(0) = psvFileNum
@@ -555,8 +555,8 @@ Module modCydedor
         'Create Cydedor .job file
         ChDrive(Mid(theJobPath, 1, 1))
         ChDir(theJobPath)
-        If Dir("temp.job") <> "" Then 'Job File Exists, Read it
-            FileOpen(psvFileNum, "temp.job", OpenMode.Input)
+        If Dir("TEMP.JOB") <> "" Then 'Job File Exists, Read it
+            FileOpen(psvFileNum, "TEMP.JOB", OpenMode.Input)
             theJobLine = LineInput(psvFileNum)
             If Not EOF(psvFileNum) Then
                 theJobLine2 = LineInput(psvFileNum)
@@ -567,8 +567,8 @@ Module modCydedor
         End If
 
         'Create Cydedor .dat file
-        If Dir("temp.dat") <> "" Then 'DAT File Exists, Read it
-            FileOpen(psvFileNum, "temp.dat", OpenMode.Input)
+        If Dir("TEMP.DAT") <> "" Then 'DAT File Exists, Read it
+            FileOpen(psvFileNum, "TEMP.DAT", OpenMode.Input)
             theDatLine = LineInput(psvFileNum)
 
             theFileNum(0) = psvFileNum
@@ -580,7 +580,7 @@ Module modCydedor
         Kill(theJobPath & "\trans.job") 'Remove job file
 
         If Not theJobLine Is Nothing Then
-            FileOpen(psvFileNum, "temp.job", OpenMode.Output)
+            FileOpen(psvFileNum, "TEMP.JOB", OpenMode.Output)
             PrintLine(psvFileNum, theJobLine)
             If Not theJobLine2 Is Nothing Then
                 PrintLine(psvFileNum, theJobLine2)
@@ -591,7 +591,7 @@ Module modCydedor
         End If
 
         If Not theDatLine Is Nothing Then
-            FileOpen(psvFileNum, "temp.dat", OpenMode.Output)
+            FileOpen(psvFileNum, "TEMP.DAT", OpenMode.Output)
             PrintLine(psvFileNum, theDatLine)
 
             theFileNum(0) = psvFileNum
@@ -812,8 +812,8 @@ Module modCydedor
         'Create Cydedor .job file
         ChDrive(Mid(theJobPath, 1, 1))
         ChDir(theJobPath)
-        If Dir("temp.job") <> "" Then 'Job File Exists, Read it
-            FileOpen(psvFileNum, "temp.job", OpenMode.Input)
+        If Dir("TEMP.JOB") <> "" Then 'Job File Exists, Read it
+            FileOpen(psvFileNum, "TEMP.JOB", OpenMode.Input)
             theJobLine = LineInput(psvFileNum)
             If Not EOF(psvFileNum) Then
                 theJobLine2 = LineInput(psvFileNum)
@@ -824,8 +824,8 @@ Module modCydedor
         End If
 
         'Create Cydedor .dat file
-        If Dir("temp.dat") <> "" Then 'DAT File Exists, Read it
-            FileOpen(psvFileNum, "temp.dat", OpenMode.Input)
+        If Dir("TEMP.DAT") <> "" Then 'DAT File Exists, Read it
+            FileOpen(psvFileNum, "TEMP.DAT", OpenMode.Input)
             theDatLine = LineInput(psvFileNum)
 
             theFileNum(0) = psvFileNum
@@ -836,7 +836,7 @@ Module modCydedor
         LANSATROShell(theAppPath & "\LCHK.EXE", modLANSATROShell.NS_WindowType.NS_ShowNormal, "1-D Closure Checks", xPixel, yPixel, 640, 125, modLANSATROShell.NS_BackColor.NS_BackWhite)
 
         If theJobLine <> "" Then
-            FileOpen(psvFileNum, "temp.job", OpenMode.Output)
+            FileOpen(psvFileNum, "TEMP.JOB", OpenMode.Output)
             PrintLine(psvFileNum, theJobLine)
             If Not theJobLine2 Is Nothing Then
                 PrintLine(psvFileNum, theJobLine2)
@@ -847,7 +847,7 @@ Module modCydedor
         End If
 
         If Not theDatLine Is Nothing Then
-            FileOpen(psvFileNum, "temp.dat", OpenMode.Output)
+            FileOpen(psvFileNum, "TEMP.DAT", OpenMode.Output)
             PrintLine(psvFileNum, theDatLine)
 
             theFileNum(0) = psvFileNum

@@ -1313,9 +1313,10 @@ Public Module modExportFilters
                 ' PR and TK are cut out of the parsed header so each is written once at the top,
                 ' and each must be followed by a line break there. The removal length adds the two
                 ' CRLF characters: "PR:JOB1" followed by CRLF at position 0 removes nine
-                ' characters.
+                ' characters. SDMS_PARSE_ExpandedDesc breaks lines with vbCrLf, which is searched
+                ' for here (Environment.NewLine is a bare LF on Linux).
                 intSDMSTagPos = strProcHeader.IndexOf("PR:")
-                intSDMSTagEndPos = strProcHeader.IndexOf(Environment.NewLine, intSDMSTagPos)
+                intSDMSTagEndPos = strProcHeader.IndexOf(vbCrLf, intSDMSTagPos)
                 strPRTag = strProcHeader.Substring(intSDMSTagPos, intSDMSTagEndPos - intSDMSTagPos)
 
                 ' Remove the PR tag.
@@ -1325,7 +1326,7 @@ Public Module modExportFilters
             ' Extract the Task Record
             If strProjHeader.Contains("TK:") Then
                 intSDMSTagPos = strProcHeader.IndexOf("TK:")
-                intSDMSTagEndPos = strProcHeader.IndexOf(Environment.NewLine, intSDMSTagPos)
+                intSDMSTagEndPos = strProcHeader.IndexOf(vbCrLf, intSDMSTagPos)
                 strTKTag = strProcHeader.Substring(intSDMSTagPos, intSDMSTagEndPos - intSDMSTagPos)
 
                 ' Remove the TK tag.
@@ -1884,18 +1885,18 @@ Public Module modExportFilters
         Select Case intExportType
 
             Case ExportType.CTLFile
-                EXPORT_READ_1D(gsJob + ".1d")
-                EXPORT_READ_2D(gsJob + ".2d")
+                EXPORT_READ_1D(gsJob + ".1D")
+                EXPORT_READ_2D(gsJob + ".2D")
 
                 ' Read data into the Export Array
-                If Not EXPORT_READ_XYZ(gsJob + ".xyz") Then Exit Select
+                If Not EXPORT_READ_XYZ(gsJob + ".XYZ") Then Exit Select
                 ' The CCC reader must follow the XYZ reader, because it looks up and appends to
                 ' the points array that reader filled.
-                If Not EXPORT_READ_CCC(gsJob + ".ccc") Then Exit Select
+                If Not EXPORT_READ_CCC(gsJob + ".CCC") Then Exit Select
                 ' CTL and Delimited need only the header remarks. PAC reads the whole OBS file
                 ' with EXPORT_READ_OBS, which also collects the header, so the two readers must
                 ' not both run for one export or the header is stored twice.
-                If Not EXPORT_READ_OBSHeader(gsJob + ".obs") Then Exit Select
+                If Not EXPORT_READ_OBSHeader(gsJob + ".OBS") Then Exit Select
 
                 ' Convert NGS coords into different zones if desired
                 If Not EXPORT_CONVERT_Coords(bConvertCoords) Then Exit Select
@@ -1913,11 +1914,11 @@ Public Module modExportFilters
 
             Case ExportType.DelimitedFile
                 ' Read data into the Export Array
-                EXPORT_READ_1D(gsJob + ".1d")
-                EXPORT_READ_2D(gsJob + ".2d")
+                EXPORT_READ_1D(gsJob + ".1D")
+                EXPORT_READ_2D(gsJob + ".2D")
                 ' No CCC file is read here, so only XYZ points reach the delimited file.
-                If Not EXPORT_READ_XYZ(gsJob + ".xyz") Then Exit Select
-                If Not EXPORT_READ_OBSHeader(gsJob + ".obs") Then Exit Select
+                If Not EXPORT_READ_XYZ(gsJob + ".XYZ") Then Exit Select
+                If Not EXPORT_READ_OBSHeader(gsJob + ".OBS") Then Exit Select
 
                 ' Convert NGS coords into different zones if desired
                 If bConvertCoords Then
@@ -1938,12 +1939,12 @@ Public Module modExportFilters
             ' PAC reads no CCC file either, so stations known only from the CCC file are not
             ' written; chains come from the OBS file.
             Case ExportType.PACFile
-                EXPORT_READ_1D(gsJob + ".1d")
-                EXPORT_READ_2D(gsJob + ".2d")
+                EXPORT_READ_1D(gsJob + ".1D")
+                EXPORT_READ_2D(gsJob + ".2D")
 
                 ' Read data into the Export Array
-                If Not EXPORT_READ_XYZ(gsJob + ".xyz") Then Exit Select
-                If Not EXPORT_READ_OBS(gsJob + ".obs") Then Exit Select
+                If Not EXPORT_READ_XYZ(gsJob + ".XYZ") Then Exit Select
+                If Not EXPORT_READ_OBS(gsJob + ".OBS") Then Exit Select
 
                 ' Convert NGS coords into different zones if desired
                 If Not EXPORT_CONVERT_Coords(bConvertCoords) Then Exit Select

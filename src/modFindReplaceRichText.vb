@@ -48,11 +48,12 @@ Module modFindReplaceRichText
             Start = rtbEditor.Find(theFindString, Start, RichTextBoxFinds.None)
         End If
 
-        ' RichTextBox.Find returns -1 when nothing matches. Otherwise it selects the match, and
-        ' the next call starts after it.
+        ' RichTextBox.Find returns -1 when nothing matches. Otherwise the match is selected (Mono's
+        ' Find does not select it itself), and the next call starts after it.
         If Start < 0 Then
             FRRT_Find = False
         Else
+            rtbEditor.Select(Start, Len(theFindString))
             rtbEditor.Focus()
             FRRT_Find = True
         End If

@@ -126,11 +126,11 @@ Module modFindReplaceUltraGrid
         ' Any later error jumps to MakeReplacement_Error and leaves the result this Find set.
         FRUG_Replace = FRUG_Find(sSearchString, bMatchCase, bMatchWord)
 
-        'Check if the CELL is the SELECTED CELL
-        If (grdCurrentGrid.Rows(iRow - 1).Cells(CInt(sCurrentField)).Selected = True) Then
+        'Check if the CELL is the SELECTED CELL (only after a hit: a failed Find leaves the last hit selected)
+        If FRUG_Replace AndAlso (grdCurrentGrid.Rows(iRow - 1).Cells(CInt(sCurrentField)).Selected = True) Then
             ' iRow here is Module1.iRow, already one past the matched row, hence iRow - 1.
             iValLen = Len(grdCurrentGrid.Rows(iRow - 1).Cells(CInt(sCurrentField)).Value)
-            sNewValue = Left(grdCurrentGrid.Rows(iRow - 1).Cells(CInt(sCurrentField)).Value, iPos - 1) & sReplaceString & Right(grdCurrentGrid.Rows(iRow - 1).Cells(CInt(sCurrentField)).Value, iValLen - iPos)
+            sNewValue = Left(grdCurrentGrid.Rows(iRow - 1).Cells(CInt(sCurrentField)).Value, iPos - 1) & sReplaceString & Right(grdCurrentGrid.Rows(iRow - 1).Cells(CInt(sCurrentField)).Value, iValLen - iPos - Len(sSearchString) + 1)
             grdCurrentGrid.Rows(iRow - 1).Cells(CInt(sCurrentField)).Value = sNewValue
         End If
 

@@ -1465,8 +1465,12 @@ SKIP:
 			End If
 		Next lngMergeLoop
 
-		' If no file had header lines, strFullHeader is Nothing and Regex.Split throws
-		' ArgumentNullException.
+		' If no file had header lines there is nothing to combine, and the merged file gets only the
+		' header lines the writers add themselves.
+		If strFullHeader Is Nothing Then
+			aMergeProjHeaders = Nothing
+			Return True
+		End If
 		strHeaderBuffer = Regex.Split(strFullHeader, Environment.NewLine)
 		For lngMergeLoop = 0 To strHeaderBuffer.Length - 1
 			For lngMergeInnerLoop = 0 To strHeaderBuffer.Length - 1

@@ -262,9 +262,10 @@ repeatCombo:
 		Dim sTemp As String
 		Dim cSlash As Short
 		
-		' InStrRev gives 0 when there is no backslash, so the whole string is returned. Only "\"
-		' counts as a separator. Example: "C:\data\job.txt" gives "job.txt".
-		cSlash = InStrRev(theFileName, "\")
+		' InStrRev gives 0 when there is no separator, so the whole string is returned. "\" and
+		' "/" (the paths a file dialog gives on Linux) count as separators. Example:
+		' "C:\data\job.txt" gives "job.txt".
+		cSlash = InStrRev(theFileName.Replace("/", "\"), "\")
 		sTemp = Right(theFileName, Len(theFileName) - cSlash)
 		
 		FILE_GET_Title = sTemp
@@ -277,7 +278,7 @@ repeatCombo:
 		Dim sTemp As String
 		Dim cSlash, tLoc As Short
 		
-		cSlash = InStrRev(theFileName, "\")
+		cSlash = InStrRev(theFileName.Replace("/", "\"), "\")
 		tTitle = Right(theFileName, Len(theFileName) - cSlash)
 		
 		' The name is cut at the first dot, not the last, so "job.v2.txt" gives "job". A name with

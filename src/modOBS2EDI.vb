@@ -223,7 +223,7 @@ Module modOBS2EDI
                             Case "00"
                                 If bIsAOffsetChain = False Then
                                     ReDim Preserve aSetups(lngSetupNum)
-                                    aSetups(lngSetupNum).strStation = VB.Mid(strInputLine, 6, 8)
+                                    aSetups(lngSetupNum).strStation = Trim(VB.Mid(strInputLine, 6, 8))
                                     aSetups(lngSetupNum).strGeometry = VB.Mid(strInputLine, 32, 1)
                                     aSetups(lngSetupNum).strFeature = Trim(VB.Mid(strInputLine, 37))
                                     ' A "D" in column 2 marks a deleted setup. DL:ST is written
@@ -310,7 +310,7 @@ Module modOBS2EDI
                                 ' are copied into every following measurement until the next O 00
                                 ' record replaces them.
                                 Case ObservationTypes.StationInfo
-                                    strTempStation = VB.Mid(strInputLine, 6, 8)
+                                    strTempStation = Trim(VB.Mid(strInputLine, 6, 8))
                                     strTempGeometry = VB.Mid(strInputLine, 32, 1)
                                     strTempFeature = Trim(VB.Mid(strInputLine, 37))
                                 Case ObservationTypes.HVD

@@ -8,6 +8,8 @@ Public Class StartTests
     ' ends the process through End, so the test raises the closing event itself.)
     <Fact>
     Public Sub FirstStartMakesSettingsAndClosingWritesRegistry()
+        ' A new main window: the one earlier tests used goes without its terminate code, which ends the process.
+        GetType(View).GetField("IsTerminal", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(SDMSProcessor.My.MyProject.Forms.View, True)
         SDMSProcessor.My.MyProject.Forms.View = Nothing
         Dim sDb = Path.Combine(Path.GetDirectoryName(GetType(View).Assembly.Location), "sdmsp.mdb")
         File.Delete(sDb)

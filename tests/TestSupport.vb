@@ -41,8 +41,13 @@ Public Module TestSupport
         Next
     End Sub
 
+    ''' <summary>The filter My.Application adds at Startup, keeping Mono's own WM_USER messages from the WndProcs.</summary>
+    Private ReadOnly MonoMessages As New MonoUserMessages
+
     ''' <summary>Starts the main window as My.Application does; View_Load makes or reads sdmsp.mdb.</summary>
     Public Function StartProgram() As View
+        Application.RemoveMessageFilter(MonoMessages)
+        Application.AddMessageFilter(MonoMessages)
         Answer()
         Dim main = SDMSProcessor.My.MyProject.Forms.View
         main.Show()
@@ -60,7 +65,7 @@ Public Module TestSupport
 
     ''' <summary>
     ''' Makes project sName in the jobs folder with the given points ("ID,X,Y,Z") and chains
-    ''' ("ID:P1,P2,..."), through AddPoint, CreateNewChain and File > Save OBS/XYZ.
+    ''' ("ID:P1,P2,...") on an empty memory, through AddPoint, CreateNewChain and File > Save OBS/XYZ.
     ''' Returns the project folder. Open it with OpenProject.
     ''' </summary>
     Public Function MakeProject(ByVal sName As String, ByVal points() As String, Optional ByVal chains() As String = Nothing) As String
@@ -70,6 +75,7 @@ Public Module TestSupport
         gsTempJob = sName
         gsJobPath = sFolder & "\"
         gsJob = gsJobPath & sName
+        ClearMemory()
         For Each p In points
             Dim f = p.Split(","c)
             AddPoint(f(0), "P", Val(f(1)), Val(f(2)), Val(f(3)), "", True, "")
@@ -85,6 +91,11 @@ Public Module TestSupport
         Return sFolder
     End Function
 
+    ' Points, chains and alignments in memory are dropped: the counters go back to what ReLoadJob sets.
+    Private Sub ClearMemory()
+        nXYZ = 0 : nPts = 1 : nConIndex = 1 : nOBSIndex = 1 : OBSsegcnt = 1 : total_obs_segments = 0 : nNumHA = 0
+    End Sub
+
     ''' <summary>Opens project sName of the jobs folder through Project > Project Manager, as a user does.</summary>
     Public Sub OpenProject(ByVal sName As String)
         Answer()
@@ -95,5 +106,6 @@ Public Module TestSupport
         tree.SelectedNode = tree.Nodes("Top").Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = sName)
         manager.cmdProjectOpen.PerformClick()
         Application.DoEvents()
+        SDMSProcessor.My.MyProject.Forms.frmProjectManager = Nothing
     End Sub
 End Module

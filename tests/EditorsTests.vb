@@ -1,0 +1,423 @@
+Imports System.Drawing
+
+''' <summary>
+''' Issue 18: the SDMS text and control file editors, the feature table, alphanumeric IDs, Tools > Options,
+''' the report and project file viewers and find/replace, run through their menus and forms.
+''' </summary>
+Public Class EditorsTests
+
+    ' Runs act on form T once it is shown (for the modal dialogs the code opens).
+    Private Shared Sub OnShown(Of T As Form)(ByVal act As Action(Of T))
+        Dim tm As New Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub()
+                                Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                                If f Is Nothing OrElse Not f.Visible Then Exit Sub
+                                tm.Dispose()
+                                act(f)
+                            End Sub
+        tm.Start()
+    End Sub
+
+    ' A new project sName with two points, opened through the Project Manager; returns its folder.
+    Private Shared Function OpenNewProject(ByVal main As View, ByVal sName As String) As String
+        NewJobsFolder()
+        Dim sFolder = MakeProject(sName, {"1,100,200,10", "2,150,250,11"})
+        OpenProject(sName)
+        Return sFolder
+    End Function
+
+    Private Shared Function FindReplaceForm() As frmFindReplace
+        Return Application.OpenForms.OfType(Of frmFindReplace)().Last()
+    End Function
+
+    ' Edit > Project File (EDI): replace through the Replace dialog, record view, save, close. The closing
+    ' translation is started with the control file named in TEMP.JOB (the SDMSTRAN stand-in computes nothing).
+    <Fact>
+    Public Sub EditEdiFileReplaceRecordViewSaveAndTranslate()
+        Dim main = StartProgram()
+        Dim sFolder = OpenNewProject(main, "EDJOB")
+        File.WriteAllLines(Path.Combine(sFolder, "EDJOB.EDI"), {"TK:EDJOB", "AC:OS", "OC:1", "PN:2"})
+        File.WriteAllLines(Path.Combine(sFolder, "TEMP.JOB"), {"EDJOB", "EDJOB.CTL"})
+        main.mnuEditEDI_Click(Nothing, EventArgs.Empty)
+        Dim ed = SDMSProcessor.My.MyProject.Forms.frmEditor
+        Assert.True(ed.Visible)
+        Assert.False(main.mnuEdit.Enabled)
+
+        ed.mnuEditorEditReplace_Click(Nothing, EventArgs.Empty)
+        Dim fr = FindReplaceForm()
+        fr.txtFRFind.Text = "PN:2"
+        fr.txtFRReplace.Text = "PN:3"
+        Answer()
+        fr.cmdFRReplaceAll.PerformClick()
+        Assert.Equal("Replaced 'PN:2' with 'PN:3' 1 time(s).", Messages.Last())
+        fr.Close()
+
+        ed.mnuEditorViewReport_Click(Nothing, EventArgs.Empty)
+        Assert.Contains("AC:OS  OC:1  PN:3", ed.rtbEditor.Text)
+        ed.mnuEditorFileSave_Click(Nothing, EventArgs.Empty)
+        Assert.Equal({"TK:EDJOB", "AC:OS", "OC:1", "PN:3"}, File.ReadAllLines(Path.Combine(sFolder, "EDJOB.EDI")))
+
+        Answer()
+        ed.Close()
+        Application.DoEvents()
+        Assert.Contains("Your edits have been saved.  You may need to run EFBP to apply the edits to the current project or segment.", Messages)
+        Assert.True(main.mnuEdit.Enabled)
+        Assert.Equal({"EDJOB", "EDJOB.EDI"}, File.ReadAllLines(Path.Combine(sFolder, "TEMP.JOB")))
+        Assert.Equal("EDJOB.CTL", File.ReadAllText(Path.Combine(sFolder, "TEMP.DAT")).Trim())
+    End Sub
+
+    ' Edit > CAL with no CAL file is refused; an alignment file picked in frmEditHA and closed unchanged
+    ' leaves neither this session's backups nor its count in TEMP.BAK.
+    <Fact>
+    Public Sub EditorRefusesMissingFileAndDropsBackupsWhenUnchanged()
+        Dim main = StartProgram()
+        Dim sFolder = OpenNewProject(main, "EHJOB")
+        main.mnuEditCAL_Click(Nothing, EventArgs.Empty)
+        Assert.Contains("does not exist", Messages.Last())
+        Assert.True(main.mnuEdit.Enabled)
+
+        File.WriteAllLines(Path.Combine(sFolder, "road.ali"), {"AL:ROAD", "PN:1"})
+        Dim nBefore = CInt(File.ReadAllText(Path.Combine(sFolder, "TEMP.BAK")))
+        OnShown(Of frmEditHA)(Sub(f) f.cmdOK.PerformClick())
+        main.mnuEditSdmsAli_Click(Nothing, EventArgs.Empty)
+        Dim ed = SDMSProcessor.My.MyProject.Forms.frmEditor
+        Assert.Equal({"AL:ROAD", "PN:1"}, ed.rtbEditor.Lines.Where(Function(l) l <> "").ToArray())
+        Assert.True(File.Exists(Path.Combine(sFolder, "EHJOB.OBS." & (nBefore + 1))))
+        ed.Close()
+        Application.DoEvents()
+        Assert.False(File.Exists(Path.Combine(sFolder, "EHJOB.OBS." & (nBefore + 1))))
+        Assert.Equal(nBefore, CInt(File.ReadAllText(Path.Combine(sFolder, "TEMP.BAK"))))
+    End Sub
+
+    ' Edit > SDMS Control File: a cell edited in the grid is saved when the editor is closed (Yes), the
+    ' header is kept and the file is handed to the translator.
+    <Fact>
+    Public Sub SdmsControlFileEditedInGridIsWrittenBack()
+        Dim main = StartProgram()
+        Dim sFolder = OpenNewProject(main, "CTJOB")
+        Dim sCtl = Path.Combine(sFolder, "CTJOB.CTL")
+        File.WriteAllLines(sCtl, {"AC:PR", "PR:CTJOB", "HD:83", "AC:SS", "PN:CP1", "YC:5000.1234", "XC:2000.5", "ZC:100.25", "FE:MON"})
+        main.mnuEditSdmsCon_Click(Nothing, EventArgs.Empty)
+        Dim grid = ctlForm.dgvCTLPoints
+        Assert.Equal("83", ctlForm.txtCTLEditHorDatum.Text)
+        Assert.Equal("MON", grid.Rows(0).Cells("Feature").Value)
+
+        grid.CurrentCell = grid.Rows(0).Cells("Northing")
+        grid.BeginEdit(True)
+        grid.EditingControl.Text = "5000.5"
+        grid.EndEdit()
+        Answer("Yes")
+        ctlForm.Close()
+        Application.DoEvents()
+        Dim lines = File.ReadAllLines(sCtl)
+        Assert.Contains("HD:83", lines)
+        Assert.Contains("YC:5000.5000", lines)
+        Assert.Contains("FE:MON", lines)
+        Assert.EndsWith("CTJOB.CTL", File.ReadAllLines(Path.Combine(sFolder, "TEMP.JOB"))(1))
+        Assert.True(main.mnuEdit.Enabled)
+        Assert.Null(ctlForm)
+    End Sub
+
+    ' Edit > EFBP Control File: stations and azimuths read from the fixed columns are written back with the
+    ' one-letter azimuth type; a lone azimuth without its To point is refused.
+    <Fact>
+    Public Sub EfbpControlFileKeepsAzimuthAndRefusesIncompleteOne()
+        Dim main = StartProgram()
+        Dim sFolder = OpenNewProject(main, "CCJOB")
+        Dim sCcc = Path.Combine(sFolder, "CCJOB.CCC")
+        Dim g02 = "G 02 " & "2000.5000".PadLeft(13) & "5000.1234".PadLeft(13) & " " & "100.250".PadLeft(10) & " " & "0.0010".PadLeft(8) & " " & "0.0020".PadLeft(8) & " " & "0.0030".PadLeft(8)
+        File.WriteAllLines(sCcc, {"G 00 CCJOB", "G 01 CP1      REF1".PadRight(61) & "1234 83F88", g02, "G 03 CP2".PadRight(31) & "45.1230".PadLeft(11) & "    1.00  G"})
+        main.mnuEditCTL_Click(Nothing, EventArgs.Empty)
+        Assert.Equal("5000.1234", ctlForm.dgvCTLPoints.Rows(0).Cells("Northing").Value)
+        Assert.Equal("1234", ctlForm.txtCTLEditZone.Text)
+        Assert.Equal("Grid", ctlForm.cmbCTLEditSetAzType.Text)
+        ctlForm.cmdCTLEditOK.PerformClick()
+        Dim lines = File.ReadAllLines(sCcc)
+        Assert.Equal(g02, lines(2))
+        Assert.Equal("G 03 CP2".PadRight(31) & "45.1230".PadLeft(11) & "    1.00  G", lines(3))
+
+        ctlForm.tabControlEditor.SelectedIndex = 1
+        ctlForm.dgvCTLAzimuth.Rows.Clear()
+        Answer("CP1")
+        ctlForm.cmdCTLEditNewAzimuth.PerformClick()
+        ctlForm.cmdCTLEditOK.PerformClick()
+        Assert.Contains("Azimuth requires a To Point ID.", Messages)
+        Assert.Equal(lines, File.ReadAllLines(sCcc))
+        Answer()
+        ctlForm.Close()
+    End Sub
+
+    ' Find and replace on a column of the control point grid (right-click menu of a column header).
+    <Fact>
+    Public Sub ControlGridFindAndReplaceAll()
+        Dim main = StartProgram()
+        Dim sFolder = OpenNewProject(main, "FRJOB")
+        File.WriteAllLines(Path.Combine(sFolder, "FRJOB.CTL"), {"AC:PR", "PR:FRJOB", "AC:SS", "PN:CP1", "YC:1", "XC:1", "ZC:1", "AC:SS", "PN:CP2", "YC:2", "XC:2", "ZC:2"})
+        main.mnuEditSdmsCon_Click(Nothing, EventArgs.Empty)
+        Dim grid = ctlForm.dgvCTLPoints
+        ' The column header click that picks the column for the popup menu.
+        GetType(frmCTLEditor).GetMethod("dgvCTLPoints_ColumnHeaderMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctlForm, {grid, New DataGridViewCellMouseEventArgs(0, -1, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))})
+        ctlForm.mnuFindFields.PerformClick()
+        Dim fr = FindReplaceForm()
+        fr.txtFRFind.Text = "cp2"
+        fr.cmdFRFind.PerformClick()
+        Assert.True(grid.Rows(1).Cells(0).Selected)
+        fr.Close()
+
+        ctlForm.mnuReplaceFields.PerformClick()
+        fr = FindReplaceForm()
+        fr.txtFRFind.Text = "CP"
+        fr.txtFRReplace.Text = "BM"
+        Answer()
+        fr.cmdFRReplaceAll.PerformClick()
+        Assert.Equal("Replaced 'CP' with 'BM' 2 time(s).", Messages.Last())
+        Assert.Equal({"BM1", "BM2"}, grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)).ToArray())
+        fr.Close()
+        Answer()
+        ctlForm.Close()
+    End Sub
+
+    ' Edit > SDMS Feature Table stays behind its password; behind it, frmFeatureEditor adds, edits and
+    ' deletes a chain feature in sdmsfeat.ini.
+    <Fact>
+    Public Sub FeatureTableBehindPasswordAddsEditsAndDeletes()
+        Dim main = StartProgram()
+        OpenNewProject(main, "FEJOB")
+        OnShown(Of frmPasswordEntry)(Sub(f)
+                                         f.txtPassword.Text = "not the password"
+                                         f.cmdOK.PerformClick()
+                                     End Sub)
+        main.mnuEditFeatureTable_Click(Nothing, EventArgs.Empty)
+        Assert.Equal("Incorrect Password.  Please try again.", Messages.Last())
+        Assert.False(SDMSProcessor.My.MyProject.Forms.frmFeatureEditor.Visible)
+
+        Dim fe = SDMSProcessor.My.MyProject.Forms.frmFeatureEditor
+        fe.Show(main)
+        fe.chkNewFeature.Checked = True
+        fe.cmbFeatureType.SelectedIndex = 1
+        fe.txtNewFeature.Text = "CURB"
+        fe.txtFeatureDescription.Text = "Curb line"
+        fe.cmbFeatureClass.SelectedIndex = 1
+        fe.cmdSaveFeature.PerformClick()
+        Assert.Equal("Curb line", CWBUtil.GetIniString(sSDMSFileName, "CURB C", "LongDescription"))
+        Assert.Equal("G", CWBUtil.GetIniString(sSDMSFileName, "CURB C", "FeatureCodeClass"))
+        Assert.Equal("0", CWBUtil.GetIniString(sSDMSFileName, "CURB C", "ChainLineStyle"))
+
+        fe.cmbFeature.SelectedIndex = fe.cmbFeature.Items.IndexOf("CURB C - Curb line")
+        fe.txtFeatureDescription.Text = "Curb edge"
+        fe.cmdSaveFeature.PerformClick()
+        Assert.Equal("Curb edge", CWBUtil.GetIniString(sSDMSFileName, "CURB C", "LongDescription"))
+
+        Answer("OK")
+        fe.cmdDeleteFeature.PerformClick()
+        Assert.Equal("", CWBUtil.GetIniString(sSDMSFileName, "CURB C", "LongDescription"))
+        Assert.DoesNotContain("CURB C - Curb edge", fe.cmbFeature.Items.Cast(Of String)())
+        fe.Close()
+    End Sub
+
+    ' An alphanumeric point profile made in Options (no project open), chosen for the open project, and
+    ' Edit > Alphanumeric Point IDs: a number already used is moved on to the next free one, and the
+    ' number set is the next ID the COGO point tools offer.
+    <Fact>
+    Public Sub AlphanumericPointIdsSetTheNextIdOfTheCogoTools()
+        Dim main = StartProgram()
+        If gsJob <> "" Then
+            Answer("Yes")
+            main.mnuProjectClose_Click(Nothing, EventArgs.Empty)
+        End If
+        Dim sProfile = "P" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        main.mnuOptionsConfigure_Click(Nothing, EventArgs.Empty)
+        Dim fs = Application.OpenForms.OfType(Of frmSettings)().Last()
+        fs.tabOptions.SelectedIndex = 5
+        OnShown(Of AlphaProfiles)(Sub(f)
+                                      f.dgvProfile.Rows.Clear()
+                                      f.dgvProfile.Rows.Add("CP", 5)
+                                      Answer(sProfile)
+                                      f.btnSaveAs.PerformClick()
+                                      f.btnClose.PerformClick()
+                                  End Sub)
+        fs.cmdOptionsPointIDProfileEdit.PerformClick()
+        Assert.Contains(sProfile, fs.cmbOptionsPointProfiles.Items.Cast(Of String)())
+        fs.cmdOptionsCancel.PerformClick()
+
+        NewJobsFolder()
+        MakeProject("ALJOB", {"CP5,100,200,10", "CP7,120,200,10"})
+        OpenProject("ALJOB")
+        main.mnuOptionsConfigure_Click(Nothing, EventArgs.Empty)
+        fs = Application.OpenForms.OfType(Of frmSettings)().Last()
+        fs.cmbOptionsPointProfiles.SelectedItem = sProfile
+        Dim sJobs = theProcessorSettings.JobsFolder
+        For i = 0 To 3
+            fs.cmbOptionsFolderType.SelectedIndex = i
+            fs.txtOptionsFolderLocation.Text = sJobs
+        Next
+        fs.cmdOptionsOK.PerformClick()
+        Assert.Equal(6, GetNextPointNumber("CP"))
+
+        OnShown(Of AlphaEdit)(Sub(f)
+                                  Dim grid = f.dgvProfile
+                                  grid.CurrentCell = grid.Rows(0).Cells(1)
+                                  grid.BeginEdit(True)
+                                  grid.EditingControl.Text = "7"
+                                  Answer("OK")
+                                  grid.EndEdit()
+                                  f.btnOK.PerformClick()
+                              End Sub)
+        main.AlphanumericPointIDsToolStripMenuItem.PerformClick()
+        Assert.Contains("Point with this number already exists.  Select OK to Find the next available number.", Messages)
+        Assert.Equal(8, GetNextPointNumber("CP"))
+        Using tool As New PtLocation
+            tool.Show()
+            Dim idBox = tool.Controls.Find("UsrctlPointID1", True).OfType(Of usrctlPointID)().First()
+            Assert.Equal("CP", idBox.cboAlpha.Text)
+            Assert.Equal("8", idBox.txtNumeric.Text)
+        End Using
+        main.mnuOptionsConfigure_Click(Nothing, EventArgs.Empty)
+        fs = Application.OpenForms.OfType(Of frmSettings)().Last()
+        fs.cmbOptionsPointProfiles.SelectedIndex = 0
+        fs.cmdOptionsOK.PerformClick()
+        Assert.Equal(-1, theCurrentPointAlphaProfile)
+    End Sub
+
+    ' Tools > Options: the text size, an elevation range and its colour (Elevation Colors dialog) and the
+    ' alignment line weight are stored by Apply and shown again when Options is reopened.
+    <Fact>
+    Public Sub OptionsApplyStoresSettingsAndElevationColours()
+        Dim main = StartProgram()
+        Dim sJobs = NewJobsFolder()
+        main.mnuOptionsConfigure_Click(Nothing, EventArgs.Empty)
+        Dim fs = Application.OpenForms.OfType(Of frmSettings)().Last()
+        For i = 0 To 3
+            fs.cmbOptionsFolderType.SelectedIndex = i
+            fs.txtOptionsFolderLocation.Text = sJobs
+        Next
+        fs.txtOptionsTextSize.Text = "7"
+        fs.chkOptionsHALineWeight.Checked = True
+        fs.imgcmbOptionsHALineWeight.SelectedIndex = 2
+        fs.chkOptionsHALineWeight.Checked = False
+        OnShown(Of frmSetElevColorGradation)(Sub(f)
+                                                 f.UsrctlRangeColor1.chkRange.Checked = True
+                                                 f.UsrctlRangeColor1.txtLow.Text = "10"
+                                                 f.UsrctlRangeColor1.txtHigh.Text = "20"
+                                                 f.UsrctlRangeColor1.btnColor.BackColor = Color.Red
+                                                 f.cmdOptionsOK.PerformClick()
+                                             End Sub)
+        fs.cmdOptions3DSetColors.PerformClick()
+        fs.cmdOptionsApply.PerformClick()
+        Assert.False(fs.cmdOptionsApply.Enabled)
+        Dim stored = getSettingsProfile("SDMS Processor")
+        Assert.Equal(7, CInt(stored.TextSize))
+        Assert.Equal(sJobs, stored.JobsFolder)
+        Assert.Equal(3, CInt(stored.AlignmentLineWeight))
+        Assert.Equal(10, getElevRanges(1).RangeLow)
+        Assert.Equal(20, getElevRanges(1).RangeHigh)
+        Assert.Equal(CStr(ColorTranslator.ToOle(Color.Red)), getElevRanges(1).RangeColor)
+        fs.cmdOptionsCancel.PerformClick()
+
+        main.mnuOptionsConfigure_Click(Nothing, EventArgs.Empty)
+        fs = Application.OpenForms.OfType(Of frmSettings)().Last()
+        Assert.Equal("7", fs.txtOptionsTextSize.Text)
+        Assert.Equal(2, fs.imgcmbOptionsHALineWeight.SelectedIndex)
+        fs.cmdOptionsCancel.PerformClick()
+    End Sub
+
+    ' Options refuses a prewash file that is not there: nothing is stored and the Files & Folders tab is shown.
+    <Fact>
+    Public Sub OptionsRefuseMissingPrewashFile()
+        Dim main = StartProgram()
+        Dim sJobs = NewJobsFolder()
+        main.mnuOptionsConfigure_Click(Nothing, EventArgs.Empty)
+        Dim fs = Application.OpenForms.OfType(Of frmSettings)().Last()
+        For i = 0 To 3
+            fs.cmbOptionsFolderType.SelectedIndex = i
+            fs.txtOptionsFolderLocation.Text = sJobs
+        Next
+        fs.cmbOptionsFileType.SelectedIndex = 0
+        fs.txtOptionsFileLocation.Text = Path.Combine(sJobs, "missing.trn")
+        Answer()
+        fs.cmdOptionsApply.PerformClick()
+        Assert.Contains("missing.trn' does not exist.", Messages.Last())
+        Assert.Equal(4, fs.tabOptions.SelectedIndex)
+        Assert.NotEqual(sJobs, getSettingsProfile("SDMS Processor").JobsFolder)
+        fs.cmdOptionsCancel.PerformClick()
+    End Sub
+
+    ' Options > Miscellaneous: an EFBP profile saved under a new name in frmEFBPProfileEditor is listed and
+    ' then deleted; Files & Folders > Edit opens the prewash file in frmTextEditor, which saves it.
+    <Fact>
+    Public Sub OptionsEditEfbpProfilesAndPrewashFile()
+        Dim main = StartProgram()
+        main.mnuOptionsConfigure_Click(Nothing, EventArgs.Empty)
+        Dim fs = Application.OpenForms.OfType(Of frmSettings)().Last()
+        fs.tabOptions.SelectedIndex = 5
+        Dim sProfile = "Crew" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        OnShown(Of frmEFBPProfileEditor)(Sub(f)
+                                             Answer(sProfile)
+                                             f.cmdEFBPEditSaveAs.PerformClick()
+                                             f.cmdEFBEditCancel.PerformClick()
+                                         End Sub)
+        fs.cmdOptionsEFBPProfileEdit.PerformClick()
+        Assert.Contains(sProfile, fs.cmbOptionsEFBPProfiles.Items.Cast(Of String)())
+        fs.cmbOptionsEFBPProfiles.SelectedItem = sProfile
+        fs.cmdOptionsEFBPProfileDelete.PerformClick()
+        Assert.DoesNotContain(sProfile, fs.cmbOptionsEFBPProfiles.Items.Cast(Of String)())
+
+        fs.tabOptions.SelectedIndex = 4
+        fs.cmbOptionsFileType.SelectedIndex = 0
+        Dim sPrewash = fs.txtOptionsFileLocation.Text
+        Dim sText = File.ReadAllText(sPrewash)
+        fs.cmdOptionsFileEdit.PerformClick()
+        Dim ed = Application.OpenForms.OfType(Of frmTextEditor)().Last()
+        ed.rtbTextEditor.Text = "; checked"
+        ed.mnuFileSave_Click(Nothing, EventArgs.Empty)
+        Assert.Equal("; checked", File.ReadAllText(sPrewash).TrimEnd())
+        File.WriteAllText(sPrewash, sText)
+        ed.Close()
+        fs.cmdOptionsCancel.PerformClick()
+    End Sub
+
+    ' Tools > View Reports shows the job's reports by tab; Tools > View All Project Files lists the job
+    ' files and backups, shows a file with its caption and in record view, and finds text from its
+    ' right-click menu.
+    <Fact>
+    Public Sub ReportsAndProjectFilesAreShown()
+        Dim main = StartProgram()
+        Dim sFolder = OpenNewProject(main, "VFJOB")
+        File.WriteAllText(Path.Combine(sFolder, "VFJOB.GEN"), "GENERAL REPORT")
+        File.WriteAllLines(Path.Combine(sFolder, "VFJOB.EDI"), {"TK:VFJOB", "AC:OS", "OC:1", "PN:2"})
+        File.WriteAllLines(Path.Combine(sFolder, "road.ali"), {"AL:ROAD"})
+        BACKUP_BackupFiles()
+        main.mnuToolsReports_Click(Nothing, EventArgs.Empty)
+        Dim rep = SDMSProcessor.My.MyProject.Forms.frmReports
+        Assert.EndsWith("GENERAL REPORT", rep.rtbReports.Text)
+        rep.sstReports.SelectedIndex = 1
+        Assert.Equal("No Adjustment Summary Report Available", rep.rtbReports.Text)
+        rep.Close()
+
+        main.mnuToolsFiles_Click(Nothing, EventArgs.Empty)
+        Assert.False(main.mnuToolsFiles.Enabled)
+        Dim vf = Application.OpenForms.OfType(Of frmViewFiles)().Last()
+        Dim node = vf.trvFiles.Nodes.Find("VFJOB.EDI", True).Single()
+        Assert.Equal("SDMS Files", node.Parent.Text)
+        Assert.Equal("Alignment Files", vf.trvFiles.Nodes.Find("road.ali", True).Single().Parent.Text)
+        GetType(frmViewFiles).GetMethod("trvFiles_NodeMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(vf, {vf.trvFiles, New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0)})
+        Assert.Contains("SDMS Edited Project File", vf.rtbFiles.Text)
+        Assert.EndsWith("PN:2", vf.rtbFiles.Text.TrimEnd())
+        vf.mnuAllFilesViewReport_Click(Nothing, EventArgs.Empty)
+        Assert.Contains("AC:OS  OC:1  PN:2", vf.rtbFiles.Text)
+
+        vf.mnuFindIt.PerformClick()
+        Dim fr = FindReplaceForm()
+        fr.txtFRFind.Text = "OC:1"
+        fr.cmdFRFind.PerformClick()
+        Assert.Equal("OC:1", vf.rtbFiles.SelectedText)
+        fr.Close()
+
+        vf.mnuAllFilesViewBackup_Click(Nothing, EventArgs.Empty)
+        Assert.Equal("Backup #2", vf.trvFiles.Nodes.Find("VFJOB.EDI.2", True).Single().Parent.Parent.Text)
+        vf.Close()
+        Application.DoEvents()
+        Assert.True(main.mnuToolsFiles.Enabled)
+    End Sub
+
+End Class

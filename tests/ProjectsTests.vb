@@ -1,0 +1,325 @@
+Public Class ProjectsTests
+
+    Private Shared Sub Pump(Optional n As Integer = 5)
+        For i = 1 To n : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
+    End Sub
+
+    ' Runs act on the first visible form of type T (and the given type name) once it shows, e.g. inside a
+    ' ShowDialog the code makes.
+    Private Shared Sub WhenShown(Of T As Form)(act As Action(Of T), Optional typeName As String = Nothing)
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso (typeName Is Nothing OrElse x.GetType().Name = typeName))
+                                If f Is Nothing Then Return
+                                tm.Dispose()
+                                act(f)
+                            End Sub
+        tm.Start()
+    End Sub
+
+    ' Answers the next file dialog with sFile (the print dialog with Nothing) and its OK button, again
+    ' until it closes.
+    Private Shared Sub ChooseFile(sFile As String)
+        Dim tm As New Timer With {.Interval = 200}
+        Dim seen = False
+        AddHandler tm.Tick, Sub()
+                                Dim f = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.GetType().Name = "DialogForm")
+                                If f Is Nothing Then
+                                    If seen Then tm.Dispose()
+                                    Return
+                                End If
+                                seen = True
+                                Dim combo = f.Controls.OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                                If sFile IsNot Nothing Then combo.Text = sFile
+                                For Each lv In f.Controls.OfType(Of ListView)() : lv.SelectedItems.Clear() : Next
+                                f.Controls.OfType(Of Button)().First(Function(b) {"Save", "Open", "OK"}.Contains(b.Text)).PerformClick()
+                            End Sub
+        tm.Start()
+    End Sub
+
+    ' Makes the given projects on disk, each closed after it is made, and opens the first through the manager.
+    Private Shared Function OpenNew(ParamArray names() As String) As View
+        Dim main = StartProgram()
+        NewJobsFolder()
+        For i = names.Length - 1 To 0 Step -1
+            Dim x = 1000 - 50 * i
+            MakeProject(names(i), {"1," & x & ",2000,10", "2," & x + 100 & ",2000,11", "3," & x + 100 & ",2100,12"}, {"1:1,2,3"})
+            Answer("Yes")
+            main.mnuProjectClose_Click(Nothing, EventArgs.Empty)
+        Next
+        OpenProject(names(0))
+        Pump()
+        Return main
+    End Function
+
+    Private Shared Function DrawnCount(main As View) As Integer
+        Return main.Item(1).CWBGetDisplayList().Count
+    End Function
+
+    ' Project > Project Manager: a missing jobs folder is reported and the manager closes; an empty name is
+    ' refused; Create makes the project, Add its segment, each with a TEMP.JOB of the upper-case name; Open
+    ' reads the segment and opens View 1 on it.
+    <Fact>
+    Public Sub ManagerCreatesProjectAndSegmentAndOpensIt()
+        Dim main = StartProgram()
+        Dim jobs = NewJobsFolder()
+        theProcessorSettings.JobsFolder = jobs & "_missing"
+        Answer()
+        main.mnuProjectManager.PerformClick()
+        SDMSProcessor.My.MyProject.Forms.frmProjectManager = Nothing
+        Assert.Equal("Unable to Open Jobs Folder: " & jobs & "_missing.  Please reset to valid path.", Messages.Last())
+        theProcessorSettings.JobsFolder = jobs
+        WhenShown(Of frmProjectManager)(Sub(m)
+                                            m.cmdNewProject.PerformClick()
+                                            m.txtNewProject.Text = "MGR"
+                                            m.cmdNewProject.PerformClick()
+                                            m.txtNewSegment.Text = "Seg1"
+                                            m.cmdNewSegment.PerformClick()
+                                            m.cmdProjectOpen.PerformClick()
+                                        End Sub)
+        Answer()
+        main.mnuProjectManager.PerformClick()
+        SDMSProcessor.My.MyProject.Forms.frmProjectManager = Nothing
+        Assert.Contains("Please enter a new Project Name.", Messages)
+        Assert.Equal("MGR", File.ReadAllText(Path.Combine(jobs, "MGR", "TEMP.JOB")).Trim())
+        Assert.Equal("SEG1", File.ReadAllText(Path.Combine(jobs, "MGR", "Seg1", "TEMP.JOB")).Trim())
+        Assert.False(bIsAProject)
+        Assert.Equal(jobs & "\MGR", gsJobParentPath)
+        Assert.Equal("SEG1", gsJob)
+        Assert.True(main.mnuProjectClose.Enabled)
+        Assert.NotNull(main.Item(1))
+        Answer("Yes")
+        main.mnuProjectClose.PerformClick()
+    End Sub
+
+    ' Opening a project with points and a chain reads them and draws them in View 1; the toolbar's ProjMan
+    ' then closes it, when told Yes, before the manager shows.
+    <Fact>
+    Public Sub OpenDrawsProjectInViewOne()
+        Dim main = OpenNew("OPN")
+        Assert.Equal("OPN", gsTempJob)
+        Assert.Equal(3, nXYZ)
+        Assert.True(DrawnCount(main) >= 4)
+        Assert.Equal("SDMS Processor " & gsJobPath, main.Text)
+        Answer("Yes", "Yes")
+        WhenShown(Of frmProjectManager)(Sub(m) m.cmdProjectClose.PerformClick())
+        main.ProjMan.PerformClick()
+        SDMSProcessor.My.MyProject.Forms.frmProjectManager = Nothing
+        Assert.Equal("", gsJob)
+        Assert.Null(main.Item(1))
+    End Sub
+
+    ' Archive leaves the backups out when told No, Delete removes the project folder, Unarchive (7Z.EXE)
+    ' brings the files back into the jobs folder.
+    <Fact>
+    Public Sub ArchiveDeleteUnarchive()
+        Dim main = OpenNew("ARC")
+        AddPoint("9", "P", 1200, 2200, 13, "", True, "")
+        Answer("Yes", "Yes")
+        main.mnuProjectClose.PerformClick()
+        Dim sDir = Path.Combine(theProcessorSettings.JobsFolder, "ARC")
+        Assert.True(File.Exists(Path.Combine(sDir, "ARC.XYZ.2")))
+        Dim xyz = File.ReadAllText(Path.Combine(sDir, "ARC.XYZ"))
+        Dim zip = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "arc_" & Guid.NewGuid().ToString("N"))).FullName, "ARC.ZIP")
+        Dim m = SDMSProcessor.My.MyProject.Forms.frmProjectManager
+        m.Show() : Pump()
+        Dim tree = m.trvProject
+        tree.SelectedNode = tree.Nodes("Top").Nodes(0)
+        ChooseFile(zip)
+        Answer("No")
+        m.cmdProjectArchive.PerformClick()
+        Pump()
+        Assert.True(File.Exists(zip))
+        Answer("Yes")
+        m.cmdProjectDelete.PerformClick()
+        Assert.False(Directory.Exists(sDir))
+        Assert.Equal(0, tree.Nodes("Top").Nodes.Count)
+        ChooseFile(zip)
+        m.cmdProjectUnarchive.PerformClick()
+        Pump()
+        Assert.Equal(xyz, File.ReadAllText(Path.Combine(sDir, "ARC.XYZ")))
+        Assert.True(File.Exists(Path.Combine(sDir, "ARC.SEE")))
+        Assert.False(File.Exists(Path.Combine(sDir, "ARC.XYZ.2")))
+        Assert.False(File.Exists(Path.Combine(sDir, "TEMP.BAK")))
+        Assert.Equal("ARC", tree.Nodes("Top").Nodes(0).Text)
+        m.Close()
+        Directory.Delete(Path.GetDirectoryName(zip), True)
+    End Sub
+
+    ' Purge deletes the numbered backups and TEMP.BAK; a second Purge finds none.
+    <Fact>
+    Public Sub PurgeBackups()
+        Dim main = OpenNew("PRG")
+        AddPoint("9", "P", 1200, 2200, 13, "", True, "")
+        Answer()
+        main.mnuFileSaveOBSXYZ.PerformClick()
+        Answer("Yes")
+        main.mnuProjectClose.PerformClick()
+        Dim sDir = Path.Combine(theProcessorSettings.JobsFolder, "PRG")
+        Assert.True(File.Exists(Path.Combine(sDir, "PRG.OBS.2")))
+        Dim m = SDMSProcessor.My.MyProject.Forms.frmProjectManager
+        m.Show() : Pump()
+        m.trvProject.SelectedNode = m.trvProject.Nodes("Top").Nodes(0)
+        Answer("Yes")
+        m.cmdProjectDeleteBackup.PerformClick()
+        Assert.Empty(Directory.GetFiles(sDir, "PRG.*.2"))
+        Assert.False(File.Exists(Path.Combine(sDir, "TEMP.BAK")))
+        Assert.True(File.Exists(Path.Combine(sDir, "PRG.XYZ")))
+        Answer()
+        m.cmdProjectDeleteBackup.PerformClick()
+        Assert.Equal("No backup files exist.", Messages.Last())
+        m.Close()
+    End Sub
+
+    ' Project > Close with a pending edit: Yes saves (backup, .XYZ/.OBS), .SEE and .DSP are written, the
+    ' draw window closes and the menus are as at start.
+    <Fact>
+    Public Sub CloseSavesAndResets()
+        Dim main = OpenNew("CLS")
+        Dim sDir = gsJobPath
+        AddPoint("9", "P", 1200, 2200, 13, "", True, "")
+        Answer("Yes", "Yes")
+        main.mnuProjectClose.PerformClick()
+        Assert.Contains("1200", File.ReadAllText(Path.Combine(sDir, "CLS.XYZ")))
+        Assert.DoesNotContain("1200", File.ReadAllText(Path.Combine(sDir, "CLS.XYZ.2")))
+        Assert.True(File.Exists(Path.Combine(sDir, "CLS.SEE")))
+        Assert.True(File.Exists(Path.Combine(sDir, "CLS.DSP")))
+        Assert.Equal("", gsJob)
+        Assert.Null(main.Item(1))
+        Assert.False(main.mnuProjectClose.Enabled)
+        Assert.False(main.mnuEdit.Enabled)
+        Assert.False(main.mnuView.Enabled)
+        Assert.False(main.mnuWindow.Enabled)
+        Assert.True(main.mnuProjectManager.Enabled)
+        Assert.Equal("SDMS Processor", main.Text)
+    End Sub
+
+    ' Close answering No to saving leaves the files as they were.
+    <Fact>
+    Public Sub CloseWithoutSavingKeepsFiles()
+        Dim main = OpenNew("NOS")
+        Dim sXyz = Path.Combine(gsJobPath, "NOS.XYZ")
+        Dim before = File.ReadAllText(sXyz)
+        AddPoint("9", "P", 1200, 2200, 13, "", True, "")
+        Answer("Yes", "No")
+        main.mnuProjectClose.PerformClick()
+        Assert.Equal(before, File.ReadAllText(sXyz))
+        Assert.False(File.Exists(sXyz & ".2"))
+    End Sub
+
+    ' File > Save OBS/XYZ: without edits nothing is saved; after an edit the old files are backed up under
+    ' the next number, the new point is written and the undo list is cleared.
+    <Fact>
+    Public Sub SaveWritesBackupsAndClearsUndo()
+        Dim main = OpenNew("SAV")
+        Answer()
+        main.mnuFileSaveOBSXYZ.PerformClick()
+        Assert.Equal("No edits have been made.  Files will not be saved.", Messages.Last())
+        AddPoint("9", "P", 1200, 2200, 13, "", True, "")
+        Assert.True(main.mnuEditUndo.Enabled)
+        Answer()
+        main.mnuFileSaveOBSXYZ.PerformClick()
+        Assert.Contains("1200", File.ReadAllText(Path.Combine(gsJobPath, "SAV.XYZ")))
+        Assert.DoesNotContain("1200", File.ReadAllText(Path.Combine(gsJobPath, "SAV.XYZ.2")))
+        Assert.Equal("2", File.ReadAllText(Path.Combine(gsJobPath, "TEMP.BAK")).Trim())
+        Assert.False(main.mnuEditUndo.Enabled)
+        Assert.False(gbSaveXYZFile)
+        Answer("Yes")
+        main.mnuProjectClose.PerformClick()
+    End Sub
+
+    ' Toolbar EditUndo and Edit > Undo take back the last two added points, in turn, and redraw View 1.
+    <Fact>
+    Public Sub UndoTakesBackLastEdits()
+        Dim main = OpenNew("UND")
+        Dim n0 = DrawnCount(main)
+        Dim p1 = AddPoint("8", "P", 1200, 2200, 13, "", True, "")
+        Dim p2 = AddPoint("9", "P", 1300, 2200, 13, "", True, "")
+        Assert.True(DrawnCount(main) > n0)
+        main.EditUndo.PerformClick()
+        Assert.Equal(-1, CInt(gsXYZDisplay(p2)))
+        Assert.True(gsXYZDisplay(p1) > 0)
+        main.mnuEditUndo.PerformClick()
+        Assert.Equal(-1, CInt(gsXYZDisplay(p1)))
+        Assert.Equal(n0, DrawnCount(main))
+        Assert.False(main.mnuEditUndo.Enabled)
+        Answer("Yes", "No")
+        main.mnuProjectClose.PerformClick()
+    End Sub
+
+    ' View > Overlay: project OVB and then an ASCII PN,Y,X file are drawn over the open project OVA.
+    <Fact>
+    Public Sub OverlayProjectAndAscii()
+        Dim main = OpenNew("OVA", "OVB")
+        Dim n0 = DrawnCount(main)
+        WhenShown(Of frmOverlayProj)(Sub(f)
+                                         f.trvOverProj.SelectedNode = f.trvOverProj.Nodes("Top").Nodes.Cast(Of TreeNode)().First(Function(x) x.Text = "OVB")
+                                         f.cmdOverProjAdd.PerformClick()
+                                         f.cmdOverProjOK.PerformClick()
+                                     End Sub)
+        main.mnuOverlayProj.PerformClick()
+        SDMSProcessor.My.MyProject.Forms.frmOverlayProj = Nothing
+        Assert.Equal(6, nXYZ)
+        Assert.True(DrawnCount(main) > n0)
+        Dim csv = Path.Combine(theProcessorSettings.JobsFolder, "over.txt")
+        File.WriteAllLines(csv, {"A1,2500.5,1500.25", "A2,2600,1600"})
+        WhenShown(Of frmOverlayASCII)(Sub(f)
+                                          ChooseFile(csv)
+                                          f.cmdOverlayASCIIAdd.PerformClick()
+                                          f.cmdOverlayASCIIOK.PerformClick()
+                                      End Sub)
+        main.mnuOverlayASCII.PerformClick()
+        SDMSProcessor.My.MyProject.Forms.frmOverlayASCII = Nothing
+        Dim a1 = Array.IndexOf(gsXYZName, "A1")
+        Assert.Equal(8, nXYZ)
+        Assert.Equal(2500.5, gfXYZNorthing(a1))
+        Assert.Equal(1500.25, gfXYZEasting(a1))
+        Assert.Equal(1, numasciiover)
+        Assert.Equal(1, numprojover)
+        Answer("Yes")
+        main.mnuProjectClose.PerformClick()
+    End Sub
+
+    ' Project > Printer Setup, then Project > Print: the active view comes out of the stand-in printer
+    ' (cups-pdf) as a PDF holding its picture.
+    <Fact>
+    Public Sub PrintActiveView()
+        Dim main = OpenNew("PRN")
+        Dim since = Date.Now, nMsg = Messages.Count
+        ChooseFile(Nothing)
+        main.mnuProjectPrintSetup.PerformClick()
+        Assert.Equal(nMsg, Messages.Count)
+        Pump(20)
+        Answer()
+        main.mnuProjectPrint.PerformClick()
+        Assert.Equal("Printing Complete.", Messages.Last())
+        Dim pdfDir = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")
+        Dim pdf As FileInfo = Nothing
+        For i = 1 To 100
+            If Directory.Exists(pdfDir) Then pdf = New DirectoryInfo(pdfDir).GetFiles("*.pdf").Where(Function(x) x.LastWriteTime >= since.AddSeconds(-1)).FirstOrDefault()
+            If pdf IsNot Nothing Then Exit For
+            Threading.Thread.Sleep(200)
+        Next
+        Assert.NotNull(pdf)
+        Assert.Contains("/Image", File.ReadAllText(pdf.FullName))
+        Answer("Yes")
+        main.mnuProjectClose.PerformClick()
+    End Sub
+
+    ' Project > Exit with a project open and an edit pending: Yes saves it, and the window closes. (Its
+    ' Dispose then ends the process through End; the window is marked as terminated so the test run goes on.)
+    <Fact>
+    Public Sub ExitWithProjectOpenSaves()
+        Dim main = OpenNew("EXT")
+        Dim sDir = gsJobPath
+        AddPoint("9", "P", 1200, 2200, 13, "", True, "")
+        GetType(View).GetField("IsTerminal", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(main, True)
+        Answer("Yes")
+        main.mnuProjectExit.PerformClick()
+        Assert.True(main.IsDisposed)
+        Assert.Contains("1200", File.ReadAllText(Path.Combine(sDir, "EXT.XYZ")))
+        Assert.True(File.Exists(Path.Combine(sDir, "EXT.SEE")))
+        Assert.Equal("", gsJob)
+    End Sub
+
+End Class
