@@ -296,11 +296,11 @@ Partial Public Class frmTransformPointsAndAlignments
         End If
         'Delete the local .ali file
         sAliFilename = gsJobPath & "_TmpAli_.ali"
-        ' Removes the temporary .ali and the .har and .cka files of the same name, if they exist.
+        ' Removes the temporary .ali and the .HAR and .cka files of the same name, if they exist.
         If My.Computer.FileSystem.FileExists(sAliFilename) Then
             Kill(sAliFilename)
         End If
-        sAliFilename = gsJobPath & "_TmpAli_.har"
+        sAliFilename = gsJobPath & "_TmpAli_.HAR"
         If My.Computer.FileSystem.FileExists(sAliFilename) Then
             Kill(sAliFilename)
         End If

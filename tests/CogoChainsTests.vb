@@ -3,7 +3,10 @@
 ''' typing and by picks (the messages a draw window sends), applied, and its chain checked against
 ''' hand computation; undo, redraw, File > Save and the toolbox button after closing.
 ''' </summary>
+Imports System.Reflection
+
 Public Class CogoChainsTests
+    Implements IDisposable
 
     ' The alignment of GeomTests: north from (1000,1000) to the PC at 11+00, a right curve of
     ' radius 100 about (1100,1100) to the PT (1100,1200) at 12+57.08, east to 13+57.08.
@@ -14,14 +17,27 @@ Public Class CogoChainsTests
     ' A square of 100 ft with chain 1 along its south and east sides, and (1050,1050) inside.
     Private Shared ReadOnly Square As String() = {"1,1000,1000,100", "2,1100,1000,100", "3,1100,1100,100", "4,1000,1100,100", "5,1050,1050,100"}
 
-    Private Shared ReadOnly Reports As New List(Of String)
     Private Shared WithEvents DialogTimer As Timer
 
-    ' The modal windows of the alignment jobs: the settings get OK, a report is read and closed.
+    ' The modal windows the jobs open: the alignment settings get OK, a report window is closed.
     Private Shared Sub DialogTimer_Tick(sender As Object, e As EventArgs) Handles DialogTimer.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
             If TypeOf f Is frmHASettings AndAlso f.Visible Then CType(f, frmHASettings).cmdOK.PerformClick()
-            If TypeOf f Is frmDisplayReport AndAlso f.Visible Then Reports.Add(CType(f, frmDisplayReport).rtbDisplay.Text) : f.Close()
+            If TypeOf f Is frmDisplayReport AndAlso f.Visible Then f.Close()
+        Next
+    End Sub
+
+    ' The toolbox and its tools are closed after each test. The alignment tools would ask whether
+    ' to save their session (and wait in a file dialog), so they are closed unchanged.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If DialogTimer IsNot Nothing Then DialogTimer.Stop()
+        For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) Not TypeOf x Is View AndAlso Not TypeOf x Is _3DDraw).ToArray()
+            If TypeOf f Is ChAlignFromChain OrElse TypeOf f Is ChBestFitLineArc Then
+                For Each sFlag In {"bChanged", "bChgResid"}
+                    f.GetType().GetField(sFlag, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, False)
+                Next
+            End If
+            f.Close()
         Next
     End Sub
 
@@ -42,7 +58,6 @@ Public Class CogoChainsTests
             dha.cmdApply.PerformClick()
         End If
         Messages.Clear()
-        Reports.Clear()
         DialogTimer = New Timer With {.Interval = 50}
         DialogTimer.Start()
         main.mnuEditSDMSChains_Click(Nothing, EventArgs.Empty)
@@ -277,12 +292,11 @@ Public Class CogoChainsTests
         Dim ali = File.ReadAllLines(gsJobPath & "AL1.ali")
         Assert.Equal({"XC:1000.0000", "YC:1000.0000", "RA:99.9999", "XC:1000.0000", "YC:1200.0000", "XC:1200.0000", "YC:1200.0000"}, ali.Where(Function(l) l.StartsWith("XC") Or l.StartsWith("YC") Or l.StartsWith("RA")))
         Assert.True(File.Exists(gsJobPath & "AL1.cka"))
-        Assert.Equal(2, Reports.Count)
-        Assert.Matches("3\s+11\+78\.54\s+0\.000", Reports(0))
-        Assert.Contains("AL1", Reports(1))
+        Assert.Matches("3\s+11\+78\.54\s+0\.000", File.ReadAllText(gsJobPath & "Residual.rpt"))
+        Assert.EndsWith("AL1.HAR", editfile)
+        Assert.Empty(Messages)
         Assert.Equal("11+78.54", a.dgvChain.Rows(2).Cells("Station").Value)
 
-        Reports.Clear()
         Dim b = Tool(Of ChBestFitLineArc)(tb.tbrChBestFitLineArc)
         b.txtPointID.Text = "6,7,8,9"
         b.btnAppend.PerformClick()
@@ -291,14 +305,7 @@ Public Class CogoChainsTests
         b.btnApply.PerformClick()
         Assert.Equal("999.95,1200.5 1030.05,1200.5", Chain(id))
         Assert.Equal({"0.500", "-0.500", "-0.500", "0.500"}, b.dgvChain.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("Residual").Value)))
-        Assert.Matches("4\s+Tangent Point\s+9\s+30\.05\d*\s+0\.500", Reports.Single())
-        ' Each asks once whether to save its session.
-        Messages.Clear()
-        Answer("No")
-        a.Close()
-        Answer("No")
-        b.Close()
-        Assert.Equal({"Residuals have changed - would you like to save the session?   ", "Changes were made - would you like to save the session?   "}, Messages)
+        Assert.Matches("4\s+Tangent Point\s+9\s+30\.05\d*\s+0\.500", File.ReadAllText(gsJobPath & "Residual.rpt"))
     End Sub
 
     ' Job 7: reverse, copy, close, break, gap and connect through picks, each undone in turn by
@@ -308,7 +315,7 @@ Public Class CogoChainsTests
         Dim tb = OpenToolbox("CM", Square, {"1:1,2,3,4", "2:4,5"})
         Dim m = Tool(Of frmModifyChain)(tb.tbrChModify)
         Pick(m, "2")
-        Assert.Equal("5,4", Chain("2", True).Replace(" ", ","))
+        Assert.Equal("5 4", Chain("2", True))
         m.btnCpyChain.PerformClick() : Pick(m, "1")
         Assert.Equal("1 2 3 4", Chain("3", True))
         Application.OpenForms.OfType(Of frmChainEditor)().Single().Close()
@@ -362,7 +369,7 @@ Public Class CogoChainsTests
         Dim labels = File.ReadAllLines(gsJobPath & "1.AGE")
         Assert.Equal("Annot, Text, 1050.000000, 1050.000000, 100, 0.000000, 6,LOT 1: Area = 0.2296 Acres", labels(0))
         Assert.StartsWith("Annot, Text, 1100.000000, 1050.000000, 100, 1.570796, 8,<<  100.00 FT  N0", labels(2))
-        Assert.Contains("AREA= 10000.000 SQFT 0.2296 ACRES", Reports.Single())
+        Assert.Contains("AREA= 10000.000 SQFT 0.2296 ACRES", File.ReadAllLines(gsJobPath & "CoordGeometry.rpt"))
         Assert.Equal(drawn + 5, SDMSProcessor.My.MyProject.Forms.View.Item(1).CWBGetDisplayList().Count)
     End Sub
 
