@@ -282,7 +282,7 @@ Public Class _3DDraw
     ''' </summary>
     Private Sub _3DDraw_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
-        SendMessage(Me.MdiParent.Handle, USER_CLOSEDWIN, CInt(0), selectList)
+        SendMessage(View.Handle, USER_CLOSEDWIN, CInt(0), selectList)
 
         ' The pen, brush and Graphics are disposed before the bitmap they draw on.
         gDrawPen.Dispose()
@@ -299,8 +299,8 @@ Public Class _3DDraw
 
         'This will ensure that the form is dereferenced.
         Dim parentView As View
-        ' The MDI parent must be a View, otherwise this cast throws.
-        parentView = CType(Me.MdiParent, View)
+        ' The window's View is the default instance; Mono may have cleared MdiParent by now.
+        parentView = View
         parentView.CloseDrawWin(Me)
 
     End Sub
