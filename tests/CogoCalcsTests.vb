@@ -55,15 +55,6 @@ Public Class CogoCalcsTests
         Return Application.OpenForms.OfType(Of T)().Last()
     End Function
 
-    ' A click in View 1 at (x, y) through the drawing's own pick: tentative, then accepted on the release.
-    Private Sub Click(ByVal x As Double, ByVal y As Double)
-        Dim win = main.Item(1)
-        Dim sx, sy, sz As Long
-        win.CWBRealToScreen(x, y, 0, sx, sy, sz)
-        win.CWBSelectByPoint(True, CInt(sx), CInt(sy), 0)
-        GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(win.DrawArea, New Object() {New MouseEventArgs(MouseButtons.Left, 1, CInt(sx), CInt(sy), 0)})
-        Application.DoEvents()
-    End Sub
 
     ' Focusing a pick box (after another one) raises its Enter, which starts picking in the drawing.
     Private Shared Sub Enter(ByVal other As Control, ByVal box As Control)
@@ -82,8 +73,8 @@ Public Class CogoCalcsTests
         Dim tb = Calcs()
         Dim bd = Tool(Of CalcBearDist2Pts)(tb.calcBearDistTwoPts)
         Enter(bd.UsrctlRefPointXYZ2.UsrctlSelectPointID1.txtPointID, bd.UsrctlRefPointXYZ1.UsrctlSelectPointID1.txtPointID)
-        Click(1000, 2000)
-        Click(1030, 2040)
+        ClickInView(1000, 2000)
+        ClickInView(1030, 2040)
         Assert.Equal("Distance: 50.000, Bearing: N36°52'11.63""E, Slope Dist: 64.031, Vert Angle: 38°39'35.31""", bd.txtOutput.Text)
         bd.btnClose.PerformClick()
         Assert.False(tb.calcBearDistTwoPts.Checked)
@@ -97,8 +88,8 @@ Public Class CogoCalcsTests
 
         Dim a2 = Tool(Of CalcAngleBetween2Lines)(tb.calcAngleTwoLines)
         Enter(a2.UsrctlSelectLineID2.txtLineID, a2.UsrctlSelectLineID1.txtLineID)
-        Click(1015, 2020)
-        Click(1100, 2075)
+        ClickInView(1015, 2020)
+        ClickInView(1100, 2075)
         Assert.Equal("Angle: 36°52'11.63"", Conjugate: 323°07'48.37""", a2.txtOutput.Text)
 
         Dim so = Tool(Of CalcStationOffset)(tb.calcStaOff)
@@ -203,12 +194,12 @@ Public Class CogoCalcsTests
         ed.EditsDeletePoint.PerformClick()
         Assert.Equal("Select Point to Delete", main.StatusBar1.Items(0).Text)
         Answer("OK")
-        Click(1030, 2040)
+        ClickInView(1030, 2040)
         Assert.Equal(-1, gsXYZDisplay(FindPointIndex("2")))
 
         ed.EditsDeleteChain.PerformClick()
         Answer("OK")
-        Click(1100, 2075)
+        ClickInView(1100, 2075)
         Assert.Equal(-1, OBSDisplay(FindChainIndex("B")))
         Assert.True(gbSaveXYZFile And gbSaveOBSFile)
     End Sub

@@ -73,16 +73,6 @@ Public Class CogoPointsTests
         tm.Start()
     End Sub
 
-    ' A click in View 1 at (x, y): in select mode the element there is picked (tentative, then
-    ' accepted on the release); in digitize mode the spot is sent.
-    Private Sub Click(ByVal x As Double, ByVal y As Double)
-        Dim win = main.Item(1)
-        Dim sx, sy, sz As Long
-        win.CWBRealToScreen(x, y, 0, sx, sy, sz)
-        win.CWBSelectByPoint(True, CInt(sx), CInt(sy), 0)
-        GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(win.DrawArea, New Object() {New MouseEventArgs(MouseButtons.Left, 1, CInt(sx), CInt(sy), 0)})
-        Application.DoEvents()
-    End Sub
 
     Private Sub AssertPoint(ByVal sID As String, ByVal x As Double, ByVal y As Double, ByVal z As Double)
         Dim n = FindPointIndex(sID)
@@ -261,9 +251,9 @@ Public Class CogoPointsTests
         Dim r = 100 * Math.Sqrt(0.5)
         Dim t2 = Tool(Of PtTangTwoArcs)("tbrPtchTangentTwoArcs")
         t2.UsrctlSelectArcID1.txtArcID.Focus()
-        Click(1300 - r, 2000 + r)
+        ClickInView(1300 - r, 2000 + r)
         t2.UsrctlSelectArcID2.txtArcID.Focus()
-        Click(1700 + r, 2000 + r)
+        ClickInView(1700 + r, 2000 + r)
         Assert.Equal({"3", "4"}, {t2.UsrctlSelectArcID1.txtArcID.Text, t2.UsrctlSelectArcID2.txtArcID.Text})
         Dim sId = t2.UsrctlPointID1.txtPointID.Text, sId2 = t2.UsrctlPointID2.txtPointID.Text
         t2.btnApply.PerformClick()
@@ -272,7 +262,7 @@ Public Class CogoPointsTests
 
         Dim tf = Tool(Of PtTangOffArc)("tbrPtchTangentArcPointOffArc")
         tf.UsrctlSelectArcID1.txtArcID.Focus()
-        Click(1300 + r, 2000 + r)
+        ClickInView(1300 + r, 2000 + r)
         tf.UsrctlRefPointXYZ1.rdoDigitizeCoords.Checked = True
         tf.UsrctlRefPointXYZ1.txtEasting.Text = "1400"
         tf.UsrctlRefPointXYZ1.txtNorthing.Text = "2300"
@@ -282,7 +272,7 @@ Public Class CogoPointsTests
 
         Dim tn = Tool(Of PtTangOnArc)("tbrPtchTangentArcPointOnArc")
         tn.UsrctlSelectArcID1.txtArcID.Focus()
-        Click(1300 - r, 2000 + r)
+        ClickInView(1300 - r, 2000 + r)
         tn.UsrctlRefPointXY1.rdoDigitizeCoords.Checked = True
         tn.UsrctlRefPointXY1.txtEasting.Text = "1300"
         tn.UsrctlRefPointXY1.txtNorthing.Text = "2100"
@@ -302,7 +292,7 @@ Public Class CogoPointsTests
         Assert.Equal("10+00.00", so.UsrctlAlignSta1.txtStation.Text)
         so.txtOffset.Focus()
         so.UsrctlAlignSta1.txtStation.Focus()
-        Click(1075, 2100)
+        ClickInView(1075, 2100)
         Assert.InRange(Val(Replace(so.UsrctlAlignSta1.txtStation.Text, "+", "")), 1197, 1203)
         so.UsrctlAlignSta1.txtStation.Text = "11+50.00"
         so.txtOffset.Text = "10"
@@ -318,7 +308,7 @@ Public Class CogoPointsTests
     Public Sub EditDeleteAndUpdatePoints()
         OpenJob("ED")
         Dim ed = Tool(Of frmPointEditor)("tbrPtEdit")
-        Click(1100, 2000)
+        ClickInView(1100, 2000)
         Assert.Equal("2", ed.txtPointNumber.Text)
         ed.txtElevation.Text = "22.5"
         ed.btnApply.PerformClick()
@@ -341,7 +331,7 @@ Public Class CogoPointsTests
 
         Toolbox().Toolbar.Items("tbrPtDelete").PerformClick()
         Answer("OK")
-        Click(1100, 2100)
+        ClickInView(1100, 2100)
         Dim n3 = FindPointIndex("3")
         Assert.Equal(-1, CInt(gsXYZDisplay(n3)))
         main.mnuEditUndo.PerformClick()

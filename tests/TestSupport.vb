@@ -108,4 +108,17 @@ Public Module TestSupport
         Application.DoEvents()
         SDMSProcessor.My.MyProject.Forms.frmProjectManager = Nothing
     End Sub
+
+    ''' <summary>
+    ''' A click in View 1 at (x, y) through the drawing's own pick: in select mode the element there is
+    ''' picked (tentative, then accepted on the release); in digitize mode the spot is sent.
+    ''' </summary>
+    Public Sub ClickInView(ByVal x As Double, ByVal y As Double)
+        Dim win = SDMSProcessor.My.MyProject.Forms.View.Item(1)
+        Dim sx, sy, sz As Long
+        win.CWBRealToScreen(x, y, 0, sx, sy, sz)
+        win.CWBSelectByPoint(True, CInt(sx), CInt(sy), 0)
+        GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(win.DrawArea, New Object() {New MouseEventArgs(MouseButtons.Left, 1, CInt(sx), CInt(sy), 0)})
+        Application.DoEvents()
+    End Sub
 End Module
