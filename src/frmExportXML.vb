@@ -1131,7 +1131,22 @@ CatchButton2_Click:
                     PrintLine(XMLNum, " ")
                 End If
             ElseIf InStr(sGeom, "CP:") > 0 Then
-                iFieldSize = Len(PACData(j)) - 2
+                ' File > Export > PAC writes BG: after the points' CP: line: it closes CgPoints and
+                ' opens Alignments, as a BG: in a point record does.
+                For j = iACptrBeg To iACptrEnd
+                    If InStr(PACData(j), "BG:") > 0 Then
+                        iFieldSize = Len(PACData(j)) - 2
+                        sChnName = Mid(PACData(j), 4, iFieldSize)
+                        Print(XMLNum, sSP1 & "</CgPoints>")
+                        If Me.chkWhitespace.CheckState >= CheckState.Checked Then
+                            PrintLine(XMLNum, " ")
+                        End If
+                        Print(XMLNum, sSP1 & "<Alignments desc=" & Chr(34) & "SDMS Survey Chains - SDMS Standard Style" & Chr(34) & ">")
+                        If Me.chkWhitespace.CheckState >= CheckState.Checked Then
+                            PrintLine(XMLNum, " ")
+                        End If
+                    End If
+                Next
             Else
                 'Hold all other PAC lines which are not recognized above.
                 iNumXMLChn = iNumXMLChn + 1

@@ -373,14 +373,14 @@ L0:
             If Dir(gsJob & ".EDI." & PreWashAns) <> "" And importProject Then
                 ' The job's own EDI was just renamed away by the backup, so re-importing it needs
                 ' the copy restored from the backup first.
-                If UCase(txtImportProjectFile.Text) = UCase(gsJob & ".EDI") Then
+                If UCase(txtImportProjectFile.Text) = UCase(gsJobPath & gsTempJob & ".EDI") Then
                     FileCopy(gsJob & ".EDI." & PreWashAns, gsJob & ".EDI")
                     response = False
                 End If
             End If
 
             If Dir(gsJob & ".CTL." & PreWashAns) <> "" And importControl Then
-                If UCase(txtImportControlFile.Text) = UCase(gsJob & ".CTL") Then
+                If UCase(txtImportControlFile.Text) = UCase(gsJobPath & gsTempJob & ".CTL") Then
                     FileCopy(gsJob & ".CTL." & PreWashAns, gsJob & ".CTL")
                     mResponse = False
                 End If

@@ -44,6 +44,7 @@ ErrHandler:
         Dim sPath As String
         Dim sFile As String
         Dim sExten As String
+        Dim sAliFile As String
         Dim sphony As String
         Dim j As Short
         Dim bStopBuildingAlignment As Boolean
@@ -63,6 +64,10 @@ ErrHandler:
             Exit Sub
         End If
         Cursor = System.Windows.Forms.Cursors.WaitCursor
+        ' The project copy is named as the program names its own alignment files, <name>.ali, which
+        ' is what the *.ali searches find where names are case-sensitive.
+        CWBUtil.SplitPath(txtImportAlignmentFile.Text, sDrive, sPath, sFile, sExten)
+        sAliFile = sFile & ".ali"
 
         'This determines if a translator is needed or not.
         'cmbAliIndex Holds the list of index numbers
@@ -83,9 +88,9 @@ ErrHandler:
             'Save the original alignment in case we need to reference it later.
             FileCopy(txtImportAlignmentFile.Text, gsJobPath & FILE_GET_Title(txtImportAlignmentFile.Text) & ".ORG")
             'Only copy if the file isn't already there.(ie: If we imported a .ali file)
-            If UCase$(gsJob & strFileName) <> UCase$(gsJobPath & FILE_GET_Title(txtImportAlignmentFile.Text)) Then
+            If UCase$(gsJob & strFileName) <> UCase$(gsJobPath & sAliFile) Then
                 'Save the alignment to the applications Job directory.
-                FileCopy(gsJob & strFileName, gsJobPath & FILE_GET_Title(txtImportAlignmentFile.Text))
+                FileCopy(gsJob & strFileName, gsJobPath & sAliFile)
                 ' The translator output is removed only after it has been copied into the project
                 ' folder. If the names match, it stays as the project copy.
                 Kill(gsJob & strFileName)
@@ -96,10 +101,10 @@ ErrHandler:
             'Save the original alignment in case we need to reference it later.
             FileCopy(txtImportAlignmentFile.Text, gsJobPath & FILE_GET_Title(txtImportAlignmentFile.Text) & ".ORG")
             ' Case-insensitive, so a file already in the project folder is not copied onto itself.
-            If UCase$(txtImportAlignmentFile.Text) <> UCase$(gsJobPath & FILE_GET_Title(txtImportAlignmentFile.Text)) Then
+            If UCase$(txtImportAlignmentFile.Text) <> UCase$(gsJobPath & sAliFile) Then
                 'The alignment file was not in the project Path.
                 'Save the alignment to the project directory.
-                FileCopy(txtImportAlignmentFile.Text, gsJobPath & FILE_GET_Title(txtImportAlignmentFile.Text))
+                FileCopy(txtImportAlignmentFile.Text, gsJobPath & sAliFile)
             End If
         End If
 
@@ -118,7 +123,7 @@ ErrHandler:
                 bImportAlignment = False
             End If
             'Note that we are using the name of the file being imported as the Job Name.
-            CWBUtil.CompileAlignmentFiles(FILE_GET_Title(txtImportAlignmentFile.Text), bImportAlignment, bStopBuildingAlignment)
+            CWBUtil.CompileAlignmentFiles(sAliFile, bImportAlignment, bStopBuildingAlignment)
             ReadHA(gsJobPath)
             ' CheckState is used as a number here: Checked (1) And True (-1) gives 1, which counts
             ' as True.

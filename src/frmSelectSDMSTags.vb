@@ -72,9 +72,9 @@ Public Class frmSelectSDMSTags
     Private Sub cmdSelSDMSTagsCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSelSDMSTagsCancel.Click
         'Set Owner (Form spawning this form) Tag to null then hide the form
         Me.Owner.Tag = Nothing
-        ' Hiding keeps the form and its open connection alive. Both are released only in
-        ' FormClosing.
-        Me.Hide()
+        ' Setting DialogResult ends ShowDialog (Mono leaves the owner disabled when a modal form is
+        ' ended by Hide).
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 
     Private Sub cmdSelSDMSTagsOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSelSDMSTagsOK.Click
@@ -94,7 +94,7 @@ Public Class frmSelectSDMSTags
         Me.Owner.Tag = grdSelSDMSTags.SelectedRows(0).Cells(0).Value.ToString
 
         'Hide the form
-        Me.Hide()
+        Me.DialogResult = DialogResult.OK
 
     End Sub
 

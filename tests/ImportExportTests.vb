@@ -1,3 +1,4 @@
+Imports System.Reflection
 Imports Microsoft.Win32
 Imports System.Xml.Linq
 
@@ -91,6 +92,21 @@ Public Class ImportExportTests
         Assert.True(File.Exists(Path.Combine(sDir, "IMP.EDI." & sGen)) And File.Exists(Path.Combine(sDir, "IMP.EDI")))
     End Sub
 
+    ' The boxes come filled with the job's own .EDI and .CTL, which the backup renames away: the import
+    ' restores them before reading them.
+    <Fact>
+    Public Sub ReimportTheJobsOwnProjectAndControlFiles()
+        Dim main = StartProgram()
+        Dim sDir = Path.Combine(NewProject(main, "OWN"), "OWN")
+        File.WriteAllLines(Path.Combine(sDir, "OWN.EDI"), {"AC:PR", "PR:OWN", "AC:OS", "PN:1"})
+        File.WriteAllLines(Path.Combine(sDir, "OWN.CTL"), {"AC:PR", "AC:OS", "PN:9"})
+        main.mnuFileImportProjectControl.PerformClick()
+        SDMSProcessor.My.MyProject.Forms.frmImport.cmdImportOK.PerformClick()
+        Assert.Equal({"AC:PR", "PR:OWN", "AC:OS", "PN:1"}, File.ReadAllLines(Path.Combine(sDir, "OWN.EDI")))
+        Assert.Equal({"AC:PR", "AC:OS", "PN:9"}, File.ReadAllLines(Path.Combine(sDir, "OWN.CTL")))
+        Assert.StartsWith("The files you have imported have been backed up", Messages.Last())
+    End Sub
+
     ' File > SDMS Translator and a foreign project type, both found through HKLM\Software\SDMS Translator.
     <Fact>
     Public Sub TranslatorFromRegistryPath()
@@ -138,9 +154,14 @@ Public Class ImportExportTests
         f.chkDisplayALI.Checked = True
         WhenShown(Of frmHASettings)(Sub(h) h.cmdOK.PerformClick())
         f.cmdImportOK.PerformClick()
-        Assert.True(File.Exists(Path.Combine(sDir, "ROAD1.ALI")) And File.Exists(Path.Combine(sDir, "ROAD1.ALI.ORG")))
+        Assert.True(File.Exists(Path.Combine(sDir, "ROAD1.ali")) And File.Exists(Path.Combine(sDir, "ROAD1.ALI.ORG")))
         Assert.Contains("Align,PI,", File.ReadAllText(Path.Combine(sDir, "ROAD1.cka")))
         Assert.Equal({"ROAD1.cka", "2"}, {gsHAName(1), CStr(gnHADisplay(1))})
+        ' The copy is named as the program's own alignment files are, so File > Compile Alignments lists it.
+        main.mnuFileHAReport.PerformClick()
+        SDMSProcessor.My.MyProject.Forms.frmHAReport.rbAlignment.Checked = True
+        Assert.Equal({"ROAD1.ali"}, SDMSProcessor.My.MyProject.Forms.frmHAReport.cmbAlignments.Items.Cast(Of String)())
+        SDMSProcessor.My.MyProject.Forms.frmHAReport.Close()
     End Sub
 
     ' Cancel in the alignment settings must skip compiling: frmHASettings now reports it in bCmdCancel.
@@ -154,7 +175,7 @@ Public Class ImportExportTests
         f.txtImportAlignmentFile.Text = Path.Combine(sJobs, "ROAD1.ALI")
         WhenShown(Of frmHASettings)(Sub(h) h.cmdCancel.PerformClick())
         f.cmdImportOK.PerformClick()
-        Assert.True(File.Exists(Path.Combine(sJobs, "ALC", "ROAD1.ALI")))
+        Assert.True(File.Exists(Path.Combine(sJobs, "ALC", "ROAD1.ali")))
         Assert.False(File.Exists(Path.Combine(sJobs, "ALC", "ROAD1.cka")))
     End Sub
 
@@ -224,6 +245,30 @@ Public Class ImportExportTests
         Dim ali = File.ReadAllLines(Path.Combine(sDir, "ROAD1.ali"))
         Assert.Equal({"XC:1300.0000", "YC:1000.0000", "RA:100"}, ali.Skip(10).Take(3))
         Assert.Contains("Align,Curve,1200.0000,1000.0000,1300.0000,1100.0000", File.ReadAllText(Path.Combine(sDir, "ROAD1.cka")))
+    End Sub
+
+    ' File > Export > PAC writes the points' CP: line before BG:; the chains still go out as chains.
+    <Fact>
+    Public Sub TransXMLExportOfAnExportedPAC()
+        Dim main = StartProgram()
+        Dim sJobs = NewProject(main, "XPC", {"1,1000,2000,10", "2,1100,2000,11"}, {"7:1,2"})
+        Dim sPac = Path.Combine(sJobs, "XPC.pac"), sXml = Path.Combine(sJobs, "XPC.xml")
+        WhenShown(Of frmExportFilters)(Sub(x)
+                                           x.txtExportFiltersFile.Text = sPac
+                                           x.cmdExportFiltersOK.PerformClick()
+                                       End Sub)
+        main.mnuFileExportPAC.PerformClick()
+        main.mnuFileExportToXML.PerformClick()
+        Dim f = SDMSProcessor.My.MyProject.Forms.frmExportXML
+        f.chkPAC.Checked = True : f.chkConvertPAC.Checked = False : f.txtPACFile.Text = sPac : f.txtXMLFile.Text = sXml
+        WhenShown(Of frmExportXMLHdrInfo)(Sub(h)
+                                               h.cmbUnits.Text = "Imperial" : h.cmbAngUnit.Text = "Decimal Degrees" : h.cmbDirUnit.Text = "Decimal Degrees"
+                                               h.cmdOK.PerformClick()
+                                           End Sub)
+        f.OK.PerformClick()
+        Dim ns As XNamespace = "http://www.landxml.org/schema/LandXML-1.1"
+        Dim chain = XDocument.Load(sXml).Descendants(ns + "Alignments").Descendants(ns + "Alignment").Single()
+        Assert.Equal({"7", "1 2"}, {chain.Attribute("name").Value, chain.Descendants(ns + "Chain").Single().Value.Trim()})
     End Sub
 
     ' OBS2EDI_Convert is the program's own code: each field of the .EDI is checked against the .OBS columns.
@@ -313,6 +358,32 @@ Public Class ImportExportTests
         Assert.Equal({"PN:1", "PN:3"}, pac.Where(Function(l) l.StartsWith("PN:")))
         Assert.Equal({"FG:7", "PL:1,2,3"}, pac.SkipWhile(Function(l) l <> "AC:CH").Skip(2).Take(2))
         Assert.Equal({"1,1000.0000,2000.0000,10.0000,,", "3,1100.0000,2100.0000,12.0000,,"}, File.ReadAllLines(Path.Combine(sJobs, "mnuFileExportDelimited")))
+    End Sub
+
+    ' The tag chosen in the Select Tag dialog fills the filter row, and the filters window is usable again.
+    <Fact>
+    Public Sub ExportFiltersUsableAfterChoosingATag()
+        Dim main = StartProgram()
+        NewProject(main, "TAG")
+        Dim sTag As String = Nothing, bUsable As Boolean
+        WhenShown(Of frmExportFilters)(Sub(x)
+                                           x.cmdExportFiltersAdd.PerformClick()
+                                           Dim r = x.grdExportFilters.Rows(x.grdExportFilters.Rows.Count - 1)
+                                           r.Cells("TypeColumn").Value = "Point"
+                                           WhenShown(Of frmSelectSDMSTags)(Sub(t)
+                                                                               t.grdSelSDMSTags.Rows(0).Selected = True
+                                                                               t.cmdSelSDMSTagsOK.PerformClick()
+                                                                           End Sub)
+                                           ' A click on the Tag cell makes it the current cell, then raises CellClick.
+                                           x.grdExportFilters.CurrentCell = r.Cells("TagColumn")
+                                           GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(x.grdExportFilters, New Object() {New DataGridViewCellEventArgs(r.Cells("TagColumn").ColumnIndex, r.Index)})
+                                           sTag = CStr(r.Cells("TagColumn").Value) : bUsable = x.Enabled
+                                           ' Ended as Cancel does: the Cancel button of a disabled window does nothing.
+                                           x.DialogResult = DialogResult.Cancel
+                                       End Sub)
+        main.mnuFileExportCTL.PerformClick()
+        Assert.False(String.IsNullOrEmpty(sTag))
+        Assert.True(bUsable)
     End Sub
 
     ' Append is the program's own code; Merge joins through MERGE, whose stand-in only joins the files.
