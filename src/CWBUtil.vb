@@ -490,11 +490,12 @@ Module CWBUtil
         ' and the ending point
         tax = DXC - dX1
         tr2 = DYC - dY1
-        ' When tax is 0, Double division gives infinity and Atan returns ±π/2 without an error.
+        ' Atan gives the line through the point and the centre within ±π/2 (when tax is 0, ±π/2
+        ' toward the centre); for a point left of the centre, or straight above or below it, the
+        ' direction from the centre is half a turn on.
         dStart = Math.Atan(tr2 / tax)
 
-        If (dStart < 0.0# And (dX1 < DXC And dY1 >= DYC)) _
-        Or (dX1 < DXC And dY1 < DYC) Then
+        If dX1 <= DXC Then
             dStart = dStart + DPIC
         End If
 
@@ -513,8 +514,7 @@ Module CWBUtil
         tr2 = DYC - dY3
         dEnd = Math.Atan(tr2 / tax)
 
-        If (dEnd < 0.0# And (dX3 < DXC And dY3 >= DYC)) _
-        Or (dX3 < DXC And dY3 < DYC) Then
+        If dX3 <= DXC Then
             dEnd = dEnd + DPIC
         End If
 

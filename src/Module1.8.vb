@@ -327,10 +327,9 @@ Partial Module Module1
 
                 LoadCurrentAlphaPrefix("Chains")
 
-                If Not EOF(liFileNum) Then sTemp = LineInput(liFileNum)
-
                 ' The chains section has no closing tag and runs to the end of the file.
                 Do While Not EOF(liFileNum)
+                    sTemp = LineInput(liFileNum)
                     iPos = InStr(1, sTemp, ",", CompareMethod.Binary)
                     If iPos > 0 Then
                         sTemp2 = Mid(sTemp, 1, iPos - 1)
@@ -342,7 +341,6 @@ Partial Module Module1
                             Exit For
                         End If
                     Next i
-                    If Not EOF(liFileNum) Then sTemp = LineInput(liFileNum)
                 Loop
             End If
 

@@ -1146,8 +1146,9 @@ Public Class _3DDraw
         ' Now all angles are between 0 and 2 PI
         ' Determine if sweep type is minor arc (0) or major arc (1)
         nSweepType = 0
-        ' Exactly π counts as a minor arc (type 0). Only a sweep strictly greater than π is major.
-        If dSweepAngle > PI Then
+        ' A half turn (to 1e-9) counts as a minor arc counter-clockwise and as a major arc
+        ' clockwise, as StrokeArc draws a half turn counter-clockwise unless it is major.
+        If dSweepAngle > PI + 0.000000001 Or (nClockwise <> 0 And dSweepAngle > PI - 0.000000001) Then
             nSweepType = 1
         End If
     End Sub

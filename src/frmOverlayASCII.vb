@@ -63,9 +63,11 @@ ErrHandler:
 			
 			k = InStrRev(projover(i), "\")
 			
-			' k is the last backslash, and Mid takes it plus up to 8 following characters, so
+			' The base is the job name in the folder's TEMP.JOB, as Open takes it. Without one, k is
+			' the last backslash, and Mid takes it plus up to 8 following characters, so
 			' "C:\J\AB12" gives the base "C:\J\AB12\AB12".
 			cGerFile = projover(i) & Mid(projover(i), k, 9)
+			If Dir(projover(i) & "\TEMP.JOB") <> "" Then cGerFile = projover(i) & "\" & IO.File.ReadAllLines(projover(i) & "\TEMP.JOB")(0)
 			
 			
 			If Dir(cGerFile & ".XYZ") <> "" Then

@@ -55,9 +55,11 @@ Friend Class frmOverlayProj
             projover(numprojover) = lstOverProj.Items(i)
             numprojover = numprojover + 1
 
-            ' The base name repeats the last folder name, cut to 8 characters: "Jobs\Site1" gives
+            ' The base name is the job name in the folder's TEMP.JOB, as Open takes it; without one
+            ' it repeats the last folder name, cut to 8 characters: "Jobs\Site1" gives
             ' "Jobs\Site1\Site1".
             projFile = lstOverProj.Items(i) & Mid(lstOverProj.Items(i), pos, 9)
+            If Dir(lstOverProj.Items(i) & "\TEMP.JOB") <> "" Then projFile = lstOverProj.Items(i) & "\" & IO.File.ReadAllLines(lstOverProj.Items(i) & "\TEMP.JOB")(0)
             If Dir(projFile & ".XYZ") <> "" Then
                 XYZIn = projFile
                 ReadXYZ(XYZIn)

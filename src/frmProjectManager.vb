@@ -692,12 +692,11 @@ canceldlg:
         'Version "3" marks a view file with the full set of settings
         gProcessorVersion = "3"
 
-        ' The view file is found by the folder name in gsTempJob, not by the name read from
-        ' temp.job.
-        If Dir(gsTempJob & ".SEE") <> "" Then
+        ' The view file is found by the job name, as Close writes it.
+        If Dir(gsJob & ".SEE") <> "" Then
             seenum = FreeFile()
             'Read the saved view configurations
-            FileOpen(seenum, gsTempJob & ".SEE", OpenMode.Input)
+            FileOpen(seenum, gsJob & ".SEE", OpenMode.Input)
             C = 0
             Do
                 ' The view file has a fixed layout: four saved views of 14 lines each, read as

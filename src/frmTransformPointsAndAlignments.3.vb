@@ -371,6 +371,7 @@ Partial Public Class frmTransformPointsAndAlignments
 			
 			For n = 1 To nXYZ
 				
+				If cmbTransformationMethod.Text = ABSOLUTE_TEXT Or cmbTransformationMethod.Text = RELATIVE_TEXT And gfXYZElevation(n) < 0 Then gfXYZElevation(n) = 0
 				ptDat.X = gfXYZEasting(n)
 				ptDat.Y = gfXYZNorthing(n)
 				ptDat.Z = gfXYZElevation(n)
@@ -487,6 +488,7 @@ Partial Public Class frmTransformPointsAndAlignments
 				For n = 1 To nXYZ
 					
 					If gsXYZFE(n) = sNewString Then
+						If cmbTransformationMethod.Text = ABSOLUTE_TEXT Or cmbTransformationMethod.Text = RELATIVE_TEXT And gfXYZElevation(n) < 0 Then gfXYZElevation(n) = 0
 						ptDat.X = gfXYZEasting(n)
 						ptDat.Y = gfXYZNorthing(n)
 						ptDat.Z = gfXYZElevation(n)

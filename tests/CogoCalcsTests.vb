@@ -127,6 +127,27 @@ Public Class CogoCalcsTests
         Assert.True(File.Exists(gsJobPath & "STAOFFBoundary.AGE"))
     End Sub
 
+    ' ROAD ending at N 2165.687 (12+65.687) shows 12+65.69 as its end station; the report takes the
+    ' stations it shows and finds all four points between offsets -80 and 60.
+    <Fact>
+    Public Sub StationOffsetReportTakesItsShownStations()
+        File.WriteAllLines(gsJobPath & "ROAD.ali", {"AC:PR", "UL:F", "TY:PI", "AC:OS", "SI:PI", "ST:10+00.00", "XC:1050.0000", "YC:1900.0000",
+            "AC:OS", "SI:PI", "XC:1050.0000", "YC:2165.6870"})
+        main.mnuFileHAReport_Click(Nothing, EventArgs.Empty)
+        Application.OpenForms.OfType(Of frmHAReport)().Last().cmdApply.PerformClick()
+        Dim sr = Tool(Of frmStaOffReport)(Calcs().StaOffRept)
+        Assert.Equal("12+65.69", sr.UsrctlAlignStaRng1.txtEndSta.Text)
+        sr.cboLftInputType.SelectedIndex = 1
+        sr.cboRgtInputType.SelectedIndex = 1
+        sr.txtLftDistance.Text = "-80"
+        sr.txtRgtDistance.Text = "60"
+        Dim nShown = Messages.Count
+        Answer()
+        sr.btnApply.PerformClick()
+        Assert.Empty(Messages.Skip(nShown))
+        Assert.Equal("Number of points found:  4", sr.txtNpts.Text)
+    End Sub
+
     ' Two Points 1,3 onto 2,4: turn atan2(110,70) = 57.53° left, scale 130.384/100, so x' = 0.7x -
     ' 1.1y, y' = 1.1x + 0.7y from 1, placed on 2; elevations + 5. ROAD's PIs (50,-100) and (50,200)
     ' from 1 go to (1175,2025) and (845,2235); its begin station scales to 13+03.8405. The files are
@@ -156,6 +177,19 @@ Public Class CogoCalcsTests
         Dim sGen = File.ReadAllText(gsJobPath & "TEMP.BAK").Trim()
         Assert.Contains("YC:1900.0000", File.ReadAllLines(gsJobPath & "ROAD.ali." & sGen))
         Assert.True(File.Exists(gsJobPath & "ROAD.cka." & sGen) And File.Exists(gsJobPath & "CC.XYZ." & sGen))
+    End Sub
+
+    ' Absolute Elevation 50 on All Points sets the elevations 100, 140, 90 and 95 to 50, as it
+    ' does By Point Name.
+    <Fact>
+    Public Sub AbsoluteElevationSetsAllPoints()
+        Dim t = Tool(Of frmTransformPointsAndAlignments)(Calcs().trnfrmPointsAndAlignments)
+        t.cmbPoints.Text = "All Points"
+        t.cmbAlignmentTypes.Text = "None"
+        t.cmbTransformationMethod.Text = "Absolute Elevation"
+        t.txtDeltaElevation.Text = "50"
+        t.btnApply.PerformClick()
+        Assert.Equal({50.0, 50.0, 50.0, 50.0}, {"1", "2", "3", "4"}.Select(Function(p) gfXYZElevation(FindPointIndex(p))))
     End Sub
 
     ' Custom: origin point 1 onto (1100,2100), turned 90° clockwise, scaled 2: 2 (30,40 from 1)

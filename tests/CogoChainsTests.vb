@@ -249,6 +249,25 @@ Public Class CogoChainsTests
         Assert.Empty(Messages)
     End Sub
 
+    ' Arc Between Two Lines of radius 30 in the south-east corner of a 200 by 150 rectangle: the
+    ' quarter circle about (5170,5030) from (5170,5000), below its centre, to (5200,5030). View 1
+    ' draws it as the short arc, inside the corner.
+    <Fact>
+    Public Sub ArcBetweenTwoLinesIsDrawnTheShortWay()
+        Dim tb = OpenToolbox("CQ", {"1,5000,5000,100", "2,5200,5000,100", "3,5200,5150,100", "4,5000,5150,100", "5,5100,5060,100"}, {"1:1,2,3,4,1"})
+        Dim c = Tool(Of ChArcBetween2Lines)(tb.tbrChArcTangentTwoChains)
+        c.UsrctlCurvature1.txtRadiusValue.Text = "30"
+        c.UsrctlRefPointXY1.UsrctlSelectPointID1.txtPointID.Text = "5"
+        PickSeg(c, c.UsrctlChainSeg1.UsrctlSelectLineID1.chkEnterActive, "1", 5000, 5000, 5200, 5000)
+        PickSeg(c, c.UsrctlChainSeg2.UsrctlSelectLineID1.chkEnterActive, "1", 5200, 5000, 5200, 5150)
+        Dim id = c.UsrctlChainID1.txtChainID.Text
+        c.btnApply.PerformClick()
+        Assert.Equal("5170,5000 5191.2132,5008.7868 5200,5030", Chain(id))
+        Dim arc = SDMSProcessor.My.MyProject.Forms.View.Item(1).CWBGetDisplayList().Cast(Of GraphicsElement)().Single(Function(el) el.GetGEChainID() = id AndAlso el.GetGEType() = GraphicsElement.grPOLYLINE)
+        Dim pts = CType(GetType(GraphicsElement).GetField("geRealPoints", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(arc), Point3dF())
+        Assert.True(pts.All(Function(p) p.X > 5169.999 And p.Y < 5030.001), "The arc is drawn outside the corner.")
+    End Sub
+
     ' Job 5: ROAD1 as a chain (the curve's mid point at 45 degrees), and 10 to 20 right of it
     ' from 10+50 to 11+00.
     <Fact>

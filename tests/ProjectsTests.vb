@@ -322,4 +322,94 @@ Public Class ProjectsTests
         Assert.Equal("", gsJob)
     End Sub
 
+    ' A chain ID profile with CH from 1 (Tools > Options, no project open), chosen for project ALC, whose
+    ' next chain is set to CH4 (Edit > Alphanumeric Chain IDs): closed and opened again, it goes on at CH4.
+    <Fact>
+    Public Sub AlphanumericChainNumberIsKeptWhenReopened()
+        Dim main = StartProgram()
+        Dim sProfile = "C" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        main.mnuOptionsConfigure_Click(Nothing, EventArgs.Empty)
+        Dim fs = Application.OpenForms.OfType(Of frmSettings)().Last()
+        fs.tabOptions.SelectedIndex = 5
+        WhenShown(Of AlphaProfiles)(Sub(f)
+                                        f.dgvProfile.Rows.Clear()
+                                        f.dgvProfile.Rows.Add("CH", 1)
+                                        Answer(sProfile)
+                                        f.btnSaveAs.PerformClick()
+                                        f.btnClose.PerformClick()
+                                    End Sub)
+        fs.cmdOptionsChainIDProfileEdit.PerformClick()
+        fs.cmdOptionsCancel.PerformClick()
+        OpenNew("ALC")
+        main.mnuOptionsConfigure_Click(Nothing, EventArgs.Empty)
+        fs = Application.OpenForms.OfType(Of frmSettings)().Last()
+        fs.cmbOptionsChainProfiles.SelectedItem = sProfile
+        For i = 0 To 3
+            fs.cmbOptionsFolderType.SelectedIndex = i
+            fs.txtOptionsFolderLocation.Text = theProcessorSettings.JobsFolder
+        Next
+        fs.cmdOptionsOK.PerformClick()
+        WhenShown(Of AlphaEdit)(Sub(f)
+                                    f.dgvProfile.CurrentCell = f.dgvProfile.Rows(0).Cells(1)
+                                    f.dgvProfile.BeginEdit(True)
+                                    f.dgvProfile.EditingControl.Text = "4"
+                                    f.dgvProfile.EndEdit()
+                                    f.btnOK.PerformClick()
+                                End Sub)
+        main.AlphanumericChainIDsToolStripMenuItem.PerformClick()
+        Answer("Yes")
+        main.mnuProjectClose.PerformClick()
+        OpenProject("ALC")
+        Assert.Equal(4, GetNextChainNumber("CH"))
+        Answer("Yes")
+        main.mnuProjectClose.PerformClick()
+    End Sub
+
+    ' Project "low" made by the Project Manager has TEMP.JOB LOW and files LOW.*. Closed after a saved edit,
+    ' its view settings mark the edits saved, so opening it again turns Edit > Project File off; and View >
+    ' Overlay > Project/Segment adds its three points to project OVA, and View > Overlay > ASCII keeps them.
+    <Fact>
+    Public Sub LowerCaseProjectKeepsViewSettingsAndOverlays()
+        Dim main = StartProgram()
+        NewJobsFolder()
+        WhenShown(Of frmProjectManager)(Sub(m)
+                                            m.cmdNewProject.PerformClick()
+                                            m.txtNewProject.Text = "low"
+                                            m.cmdNewProject.PerformClick()
+                                            m.cmdProjectOpen.PerformClick()
+                                        End Sub)
+        Answer()
+        main.mnuProjectManager.PerformClick()
+        SDMSProcessor.My.MyProject.Forms.frmProjectManager = Nothing
+        Assert.Equal("LOW", gsJob)
+        AddPoint("1", "P", 1000, 2000, 10, "", True, "")
+        AddPoint("2", "P", 1100, 2000, 11, "", True, "")
+        AddPoint("3", "P", 1100, 2100, 12, "", True, "")
+        CreateNewChain("1", "", "1,2,3", "", True)
+        Answer("Yes", "Yes")
+        main.mnuProjectClose.PerformClick()
+        OpenProject("low")
+        Assert.False(main.mnuEditEDI.Enabled)
+        Answer("Yes")
+        main.mnuProjectClose.PerformClick()
+        MakeProject("OVA", {"1,950,2000,10", "2,1050,2000,11", "3,1050,2100,12"}, {"1:1,2,3"})
+        Answer("Yes")
+        main.mnuProjectClose_Click(Nothing, EventArgs.Empty)
+        OpenProject("OVA")
+        WhenShown(Of frmOverlayProj)(Sub(f)
+                                         f.trvOverProj.SelectedNode = f.trvOverProj.Nodes("Top").Nodes.Cast(Of TreeNode)().First(Function(x) x.Text = "low")
+                                         f.cmdOverProjAdd.PerformClick()
+                                         f.cmdOverProjOK.PerformClick()
+                                     End Sub)
+        main.mnuOverlayProj.PerformClick()
+        SDMSProcessor.My.MyProject.Forms.frmOverlayProj = Nothing
+        Assert.Equal(6, nXYZ)
+        WhenShown(Of frmOverlayASCII)(Sub(f) f.cmdOverlayASCIIOK.PerformClick())
+        main.mnuOverlayASCII.PerformClick()
+        SDMSProcessor.My.MyProject.Forms.frmOverlayASCII = Nothing
+        Assert.Equal(6, nXYZ)
+        Answer("Yes")
+        main.mnuProjectClose.PerformClick()
+    End Sub
+
 End Class

@@ -196,6 +196,15 @@ Module SDMSGeom
         Next
     End Function
 
+    ''' <summary>
+    ''' A distance s along an alignment of length dLen, from a station as its callers show it, to
+    ''' the decimals of sDec: one within that rounding (and TOL) past an end is that end.
+    ''' </summary>
+    Private Function AtShownEnd(ByVal s As Double, ByVal dLen As Double, ByVal sDec As String) As Double
+        Dim dRound As Double = 0.5 / 10 ^ (Len(sDec) - 1) + TOL
+        Return If(s < 0 And s > -dRound, 0, If(s > dLen And s < dLen + dRound, dLen, s))
+    End Function
+
     ''' <summary>The point at distance s along the whole chain, offset to the right, and its elevation.</summary>
     Private Sub ChainPoint(ByVal els As List(Of GeoElem), ByVal s As Double, ByVal off As Double, ByRef x As Double, ByRef y As Double, ByRef z As Double)
         For k As Integer = 0 To els.Count - 1
@@ -373,8 +382,9 @@ Module SDMSGeom
     Public Function ptatStationOffset(ByRef dX As Double, ByRef dY As Double, ByRef dZ As Double, ByRef nID As Short, ByRef dSta As Double, ByRef dOff As Double, ByRef lLenFil As Short, ByRef szFilename As String, ByRef lLenAliFil As Short, ByRef szAliFilename As String, ByRef lLenMsg As Short, ByRef sRetMsg As String) As Integer
         Dim dSta0 As Double, sPlus As String = "", sDec As String = ""
         Dim els As List(Of GeoElem) = ReadCka(szAliFilename, dSta0, sPlus, sDec)
-        If els.Count = 0 Or dSta < dSta0 - TOL Or dSta > dSta0 + LenTo(els, els.Count) + TOL Then Return Reply(sRetMsg, lLenMsg, "Station is outside the alignment limits")
-        ChainPoint(els, dSta - dSta0, dOff, dX, dY, dZ)
+        Dim s As Double = AtShownEnd(dSta - dSta0, LenTo(els, els.Count), sDec)
+        If els.Count = 0 Or s < -TOL Or s > LenTo(els, els.Count) + TOL Then Return Reply(sRetMsg, lLenMsg, "Station is outside the alignment limits")
+        ChainPoint(els, s, dOff, dX, dY, dZ)
         Return 0
     End Function
 
@@ -385,7 +395,7 @@ Module SDMSGeom
     Public Function ChainFromAlignment(ByRef dBegSta As Double, ByRef dEndSta As Double, ByRef dBegOff As Double, ByRef dEndOff As Double, ByRef nID As Short, ByRef lLenAliFil As Short, ByRef szAliFilename As String, ByRef lLenOutFil As Short, ByRef szOutFilename As String, ByRef lLenMsg As Short, ByRef sRetMsg As String) As Integer
         Dim dSta0, s0 As Double, sPlus As String = "", sDec As String = "", src As New List(Of GeoElem), pcs As New List(Of GeoElem)
         Dim els As List(Of GeoElem) = ReadCka(szAliFilename, dSta0, sPlus, sDec)
-        Dim b As Double = If(dBegSta < 0, 0, dBegSta - dSta0), e As Double = If(dEndSta < 0, LenTo(els, els.Count), dEndSta - dSta0)
+        Dim b As Double = AtShownEnd(If(dBegSta < 0, 0, dBegSta - dSta0), LenTo(els, els.Count), sDec), e As Double = AtShownEnd(If(dEndSta < 0, LenTo(els, els.Count), dEndSta - dSta0), LenTo(els, els.Count), sDec)
         If els.Count = 0 Or b < -TOL Or e > LenTo(els, els.Count) + TOL Or e - b < TOL Then Return Reply(sRetMsg, lLenMsg, "Station is outside the alignment limits")
         Dim o1 As Double = dBegOff, dTaper As Double = (dEndOff - dBegOff) / (e - b)
         For Each el As GeoElem In els
