@@ -30,7 +30,7 @@ Public Class CogoPointsTests
         CreateNewChain("3", "", "6,7,8", "", False)
         CreateNewChain("4", "", "9,10,11", "", False)
         ' File > Compile Alignments (All, settings OK), then View > Display Horizontal Alignments (All).
-        OnShown(Of frmHASettings)(Sub(f) f.cmdOK.PerformClick())
+        WhenShown(Of frmHASettings)(Sub(f) f.cmdOK.PerformClick())
         Answer("OK")
         main.mnuFileHAReport_Click(Nothing, EventArgs.Empty)
         Dim har = SDMSProcessor.My.MyProject.Forms.frmHAReport
@@ -60,18 +60,6 @@ Public Class CogoPointsTests
     Private Function Checked(ByVal sButton As String) As Boolean
         Return CType(Toolbox().Toolbar.Items(sButton), ToolStripButton).Checked
     End Function
-
-    ' Acts on a modal window once it shows.
-    Private Sub OnShown(Of T As Form)(ByVal act As Action(Of T))
-        Dim tm As New Timer With {.Interval = 50}
-        AddHandler tm.Tick, Sub()
-                                Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault()
-                                If f Is Nothing OrElse Not f.Visible Then Return
-                                tm.Stop()
-                                act(f)
-                            End Sub
-        tm.Start()
-    End Sub
 
 
     Private Sub AssertPoint(ByVal sID As String, ByVal x As Double, ByVal y As Double, ByVal z As Double)
@@ -157,17 +145,17 @@ Public Class CogoPointsTests
         ds.txtDistance2.Text = "80"
         sId = ds.UsrctlPointID1.txtPointID.Text
         Dim shown As New List(Of String)
-        OnShown(Of MultSolutions)(Sub(f)
-                                      shown.Add(f.lblEast1.Text & "," & f.lblNorth1.Text & " " & f.lblEast2.Text & "," & f.lblNorth2.Text)
-                                      f.btnCancel.PerformClick()
-                                  End Sub)
+        WhenShown(Of MultSolutions)(Sub(f)
+                                        shown.Add(f.lblEast1.Text & "," & f.lblNorth1.Text & " " & f.lblEast2.Text & "," & f.lblNorth2.Text)
+                                        f.btnCancel.PerformClick()
+                                    End Sub)
         ds.btnApply.PerformClick()
         Assert.Equal({"1036.0000,2048.0000 1036.0000,1952.0000"}, shown)
         Assert.Equal(-1, FindPointIndex(sId))
-        OnShown(Of MultSolutions)(Sub(f)
-                                      f.rdoSolution2.Checked = True
-                                      f.btnOK.PerformClick()
-                                  End Sub)
+        WhenShown(Of MultSolutions)(Sub(f)
+                                        f.rdoSolution2.Checked = True
+                                        f.btnOK.PerformClick()
+                                    End Sub)
         ds.btnApply.PerformClick()
         AssertPoint(sId, 1036, 1952, -99999)
     End Sub
@@ -315,10 +303,10 @@ Public Class CogoPointsTests
         Dim n = FindPointIndex("2")
         Assert.Equal(22.5, gfXYZElevation(n), 3)
         Assert.EndsWith("~CM:COGO EDITED POINT", gsXYZPD(n))
-        OnShown(Of frmEditTags)(Sub(f)
-                                    f.dgvTags.Rows.Add("OW", "SMITH")
-                                    f.cmdSave.PerformClick()
-                                End Sub)
+        WhenShown(Of frmEditTags)(Sub(f)
+                                      f.dgvTags.Rows.Add("OW", "SMITH")
+                                      f.cmdSave.PerformClick()
+                                  End Sub)
         ed.cmdEditTags.PerformClick()
         Assert.EndsWith("~OW:SMITH", gsXYZPD(n))
         main.mnuEditUndo.PerformClick()

@@ -6,18 +6,6 @@ Imports System.Drawing
 ''' </summary>
 Public Class EditorsTests
 
-    ' Runs act on form T once it is shown (for the modal dialogs the code opens).
-    Private Shared Sub OnShown(Of T As Form)(ByVal act As Action(Of T))
-        Dim tm As New Timer With {.Interval = 50}
-        AddHandler tm.Tick, Sub()
-                                Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault()
-                                If f Is Nothing OrElse Not f.Visible Then Exit Sub
-                                tm.Dispose()
-                                act(f)
-                            End Sub
-        tm.Start()
-    End Sub
-
     ' A new project sName with two points, opened through the Project Manager; returns its folder.
     Private Shared Function OpenNewProject(ByVal main As View, ByVal sName As String) As String
         NewJobsFolder()
@@ -78,7 +66,7 @@ Public Class EditorsTests
 
         File.WriteAllLines(Path.Combine(sFolder, "road.ali"), {"AL:ROAD", "PN:1"})
         Dim nBefore = CInt(File.ReadAllText(Path.Combine(sFolder, "TEMP.BAK")))
-        OnShown(Of frmEditHA)(Sub(f) f.cmdOK.PerformClick())
+        WhenShown(Of frmEditHA)(Sub(f) f.cmdOK.PerformClick())
         main.mnuEditSdmsAli_Click(Nothing, EventArgs.Empty)
         Dim ed = SDMSProcessor.My.MyProject.Forms.frmEditor
         Assert.Equal({"AL:ROAD", "PN:1"}, ed.rtbEditor.Lines.Where(Function(l) l <> "").ToArray())
@@ -183,10 +171,10 @@ Public Class EditorsTests
     Public Sub FeatureTableBehindPasswordAddsEditsAndDeletes()
         Dim main = StartProgram()
         OpenNewProject(main, "FEJOB")
-        OnShown(Of frmPasswordEntry)(Sub(f)
-                                         f.txtPassword.Text = "not the password"
-                                         f.cmdOK.PerformClick()
-                                     End Sub)
+        WhenShown(Of frmPasswordEntry)(Sub(f)
+                                           f.txtPassword.Text = "not the password"
+                                           f.cmdOK.PerformClick()
+                                       End Sub)
         main.mnuEditFeatureTable_Click(Nothing, EventArgs.Empty)
         Assert.Equal("Incorrect Password.  Please try again.", Messages.Last())
         Assert.False(SDMSProcessor.My.MyProject.Forms.frmFeatureEditor.Visible)
@@ -229,13 +217,13 @@ Public Class EditorsTests
         main.mnuOptionsConfigure_Click(Nothing, EventArgs.Empty)
         Dim fs = Application.OpenForms.OfType(Of frmSettings)().Last()
         fs.tabOptions.SelectedIndex = 5
-        OnShown(Of AlphaProfiles)(Sub(f)
-                                      f.dgvProfile.Rows.Clear()
-                                      f.dgvProfile.Rows.Add("CP", 5)
-                                      Answer(sProfile)
-                                      f.btnSaveAs.PerformClick()
-                                      f.btnClose.PerformClick()
-                                  End Sub)
+        WhenShown(Of AlphaProfiles)(Sub(f)
+                                        f.dgvProfile.Rows.Clear()
+                                        f.dgvProfile.Rows.Add("CP", 5)
+                                        Answer(sProfile)
+                                        f.btnSaveAs.PerformClick()
+                                        f.btnClose.PerformClick()
+                                    End Sub)
         fs.cmdOptionsPointIDProfileEdit.PerformClick()
         Assert.Contains(sProfile, fs.cmbOptionsPointProfiles.Items.Cast(Of String)())
         fs.cmdOptionsCancel.PerformClick()
@@ -254,15 +242,15 @@ Public Class EditorsTests
         fs.cmdOptionsOK.PerformClick()
         Assert.Equal(6, GetNextPointNumber("CP"))
 
-        OnShown(Of AlphaEdit)(Sub(f)
-                                  Dim grid = f.dgvProfile
-                                  grid.CurrentCell = grid.Rows(0).Cells(1)
-                                  grid.BeginEdit(True)
-                                  grid.EditingControl.Text = "7"
-                                  Answer("OK")
-                                  grid.EndEdit()
-                                  f.btnOK.PerformClick()
-                              End Sub)
+        WhenShown(Of AlphaEdit)(Sub(f)
+                                    Dim grid = f.dgvProfile
+                                    grid.CurrentCell = grid.Rows(0).Cells(1)
+                                    grid.BeginEdit(True)
+                                    grid.EditingControl.Text = "7"
+                                    Answer("OK")
+                                    grid.EndEdit()
+                                    f.btnOK.PerformClick()
+                                End Sub)
         main.AlphanumericPointIDsToolStripMenuItem.PerformClick()
         Assert.Contains("Point with this number already exists.  Select OK to Find the next available number.", Messages)
         Assert.Equal(8, GetNextPointNumber("CP"))
@@ -295,13 +283,13 @@ Public Class EditorsTests
         fs.chkOptionsHALineWeight.Checked = True
         fs.imgcmbOptionsHALineWeight.SelectedIndex = 2
         fs.chkOptionsHALineWeight.Checked = False
-        OnShown(Of frmSetElevColorGradation)(Sub(f)
-                                                 f.UsrctlRangeColor1.chkRange.Checked = True
-                                                 f.UsrctlRangeColor1.txtLow.Text = "10"
-                                                 f.UsrctlRangeColor1.txtHigh.Text = "20"
-                                                 f.UsrctlRangeColor1.btnColor.BackColor = Color.Red
-                                                 f.cmdOptionsOK.PerformClick()
-                                             End Sub)
+        WhenShown(Of frmSetElevColorGradation)(Sub(f)
+                                                   f.UsrctlRangeColor1.chkRange.Checked = True
+                                                   f.UsrctlRangeColor1.txtLow.Text = "10"
+                                                   f.UsrctlRangeColor1.txtHigh.Text = "20"
+                                                   f.UsrctlRangeColor1.btnColor.BackColor = Color.Red
+                                                   f.cmdOptionsOK.PerformClick()
+                                               End Sub)
         fs.cmdOptions3DSetColors.PerformClick()
         fs.cmdOptionsApply.PerformClick()
         Assert.False(fs.cmdOptionsApply.Enabled)
@@ -351,11 +339,11 @@ Public Class EditorsTests
         Dim fs = Application.OpenForms.OfType(Of frmSettings)().Last()
         fs.tabOptions.SelectedIndex = 5
         Dim sProfile = "Crew" & Guid.NewGuid().ToString("N").Substring(0, 6)
-        OnShown(Of frmEFBPProfileEditor)(Sub(f)
-                                             Answer(sProfile)
-                                             f.cmdEFBPEditSaveAs.PerformClick()
-                                             f.cmdEFBEditCancel.PerformClick()
-                                         End Sub)
+        WhenShown(Of frmEFBPProfileEditor)(Sub(f)
+                                               Answer(sProfile)
+                                               f.cmdEFBPEditSaveAs.PerformClick()
+                                               f.cmdEFBEditCancel.PerformClick()
+                                           End Sub)
         fs.cmdOptionsEFBPProfileEdit.PerformClick()
         Assert.Contains(sProfile, fs.cmbOptionsEFBPProfiles.Items.Cast(Of String)())
         fs.cmbOptionsEFBPProfiles.SelectedItem = sProfile

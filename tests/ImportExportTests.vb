@@ -16,18 +16,6 @@ Public Class ImportExportTests
         For i = 1 To 10 : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
     End Sub
 
-    ''' <summary>Runs act on the next visible form of type T, such as a modal dialog the code opens.</summary>
-    Private Shared Sub WhenShown(Of T As Form)(ByVal act As Action(Of T))
-        Dim tm As New Timer With {.Interval = 50}
-        AddHandler tm.Tick, Sub()
-                                Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
-                                If f Is Nothing Then Exit Sub
-                                tm.Dispose()
-                                act(f)
-                            End Sub
-        tm.Start()
-    End Sub
-
     ''' <summary>The texts of the editors open now (closing them).</summary>
     Private Shared Function EditorTexts() As List(Of String)
         Dim l As New List(Of String)

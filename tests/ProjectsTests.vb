@@ -4,39 +4,6 @@ Public Class ProjectsTests
         For i = 1 To n : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
     End Sub
 
-    ' Runs act on the first visible form of type T (and the given type name) once it shows, e.g. inside a
-    ' ShowDialog the code makes.
-    Private Shared Sub WhenShown(Of T As Form)(act As Action(Of T), Optional typeName As String = Nothing)
-        Dim tm As New Timer With {.Interval = 100}
-        AddHandler tm.Tick, Sub()
-                                Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso (typeName Is Nothing OrElse x.GetType().Name = typeName))
-                                If f Is Nothing Then Return
-                                tm.Dispose()
-                                act(f)
-                            End Sub
-        tm.Start()
-    End Sub
-
-    ' Answers the next file dialog with sFile (the print dialog with Nothing) and its OK button, again
-    ' until it closes.
-    Private Shared Sub ChooseFile(sFile As String)
-        Dim tm As New Timer With {.Interval = 200}
-        Dim seen = False
-        AddHandler tm.Tick, Sub()
-                                Dim f = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.GetType().Name = "DialogForm")
-                                If f Is Nothing Then
-                                    If seen Then tm.Dispose()
-                                    Return
-                                End If
-                                seen = True
-                                Dim combo = f.Controls.OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
-                                If sFile IsNot Nothing Then combo.Text = sFile
-                                For Each lv In f.Controls.OfType(Of ListView)() : lv.SelectedItems.Clear() : Next
-                                f.Controls.OfType(Of Button)().First(Function(b) {"Save", "Open", "OK"}.Contains(b.Text)).PerformClick()
-                            End Sub
-        tm.Start()
-    End Sub
-
     ' Makes the given projects on disk, each closed after it is made, and opens the first through the manager.
     Private Shared Function OpenNew(ParamArray names() As String) As View
         Dim main = StartProgram()
@@ -293,13 +260,7 @@ Public Class ProjectsTests
         Answer()
         main.mnuProjectPrint.PerformClick()
         Assert.Equal("Printing Complete.", Messages.Last())
-        Dim pdfDir = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")
-        Dim pdf As FileInfo = Nothing
-        For i = 1 To 100
-            If Directory.Exists(pdfDir) Then pdf = New DirectoryInfo(pdfDir).GetFiles("*.pdf").Where(Function(x) x.LastWriteTime >= since.AddSeconds(-1)).FirstOrDefault()
-            If pdf IsNot Nothing Then Exit For
-            Threading.Thread.Sleep(200)
-        Next
+        Dim pdf = PrintedPdf(since.AddSeconds(-1))
         Assert.NotNull(pdf)
         Assert.Contains("/Image", File.ReadAllText(pdf.FullName))
         Answer("Yes")

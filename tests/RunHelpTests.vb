@@ -15,14 +15,7 @@ Public Class RunHelpTests
 
     ' Once a visible form named sName is open (a modal dialog the code shows next), runs a on it.
     Private Shared Sub WhenShown(ByVal sName As String, ByVal a As Action(Of Object))
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               Dim f = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Name = sName AndAlso x.Visible)
-                               If f Is Nothing Then Exit Sub
-                               t.Dispose()
-                               a(f)
-                           End Sub
-        t.Start()
+        TestSupport.WhenShown(Of Form)(Sub(f) a(f), sName)
     End Sub
 
     ' The control files the program writes for a companion are deleted once it has run: a hard link

@@ -1,5 +1,7 @@
 Imports System.Reflection
 
+<Assembly: WaitsChecked>
+
 ''' <summary>
 ''' Test support: starts the main window as My.Application does, answers the message and input boxes
 ''' the code shows, and makes a project on disk through the program's own code.
@@ -39,6 +41,78 @@ Public Module TestSupport
             Dim button = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) reply Is Nothing OrElse b.Text.Replace("&", "") = reply)
             If button IsNot Nothing Then button.PerformClick()
         Next
+    End Sub
+
+    ''' <summary>Seconds a window waiter (WhenShown, ChooseFile) waits before it gives up.</summary>
+    Private Const WaitSeconds As Integer = 30
+    ''' <summary>The running test's waiters whose window has not come yet, and what those that gave up waited for.</summary>
+    Friend ReadOnly Waiting As New Dictionary(Of Timer, String)
+    Friend ReadOnly GaveUp As New List(Of String)
+
+    ''' <summary>
+    ''' Runs act on the first visible form of type T (named sName, if given) once it shows, e.g. inside a
+    ''' ShowDialog the code makes.
+    ''' </summary>
+    Public Sub WhenShown(Of T As Form)(ByVal act As Action(Of T), Optional ByVal sName As String = Nothing)
+        Await(Function() Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso (sName Is Nothing OrElse x.Name = sName)), Sub(f) act(f), If(sName, GetType(T).Name))
+    End Sub
+
+    ''' <summary>
+    ''' Answers the next file dialog with sFile and its Save or Open button (the next print dialog, sFile
+    ''' Nothing, with OK). Mono's file dialog takes no name while it looks in a folder that does not exist
+    ''' (a last folder gone, or the Desktop of a home without one), so it is first turned to the file's
+    ''' folder, as a choice in its "Look in" does.
+    ''' </summary>
+    Public Sub ChooseFile(ByVal sFile As String)
+        Await(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.GetType().Name = "DialogForm"),
+              Sub(f)
+                  If sFile IsNot Nothing Then
+                      Dim view As Object = f.Controls.Cast(Of Control)().First(Function(c) c.GetType().Name = "MWFFileView")
+                      view.ChangeDirectory(Nothing, Path.GetDirectoryName(sFile))
+                      f.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = sFile
+                  End If
+                  f.Controls.OfType(Of Button)().First(Function(b) {"Save", "Open", "OK"}.Contains(b.Text)).PerformClick()
+              End Sub, If(sFile Is Nothing, "the print dialog", "the file dialog for " & sFile))
+    End Sub
+
+    ''' <summary>
+    ''' The first PDF written (to its end) since the given time by the stand-in printer (cups-pdf), waited for
+    ''' up to 20 s, or Nothing. cups-pdf writes into PDF in the printing user's home folder of the password database,
+    ''' whatever HOME says.
+    ''' </summary>
+    Public Function PrintedPdf(ByVal since As Date) As FileInfo
+        Dim getent = Process.Start(New ProcessStartInfo("sh", "-c ""getent passwd $(id -u) | cut -d: -f6""") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim pdfDir = Path.Combine(getent.StandardOutput.ReadToEnd().Trim(), "PDF")
+        Dim pdf As FileInfo = Nothing
+        For i = 1 To 100
+            If Directory.Exists(pdfDir) Then pdf = New DirectoryInfo(pdfDir).GetFiles("*.pdf").FirstOrDefault(Function(x) x.LastWriteTime >= since AndAlso File.ReadAllText(x.FullName).Contains("%%EOF"))
+            If pdf IsNot Nothing Then Exit For
+            Threading.Thread.Sleep(200)
+        Next
+        Return pdf
+    End Function
+
+    ' Runs act on the form find gives, once there is one. Past WaitSeconds with none come, or with the one
+    ' acted on still open and modal, the waiter gives up: the modal windows are closed and WaitsChecked fails
+    ' the test.
+    Private Sub Await(ByVal find As Func(Of Form), ByVal act As Action(Of Form), ByVal sWhat As String)
+        Dim limit = Date.Now.AddSeconds(WaitSeconds), f As Form = Nothing
+        Dim tm As New Timer With {.Interval = 50}
+        Waiting.Add(tm, sWhat)
+        AddHandler tm.Tick, Sub()
+                                If f Is Nothing Then
+                                    f = find()
+                                    If f IsNot Nothing Then Waiting.Remove(tm) : act(f) : Return
+                                ElseIf Not f.Visible OrElse Not f.Modal Then
+                                    tm.Dispose() : Return
+                                End If
+                                If Date.Now < limit Then Return
+                                tm.Dispose()
+                                Waiting.Remove(tm)
+                                GaveUp.Add(sWhat & If(f Is Nothing, " did not show", " was still open") & " after " & WaitSeconds & " s")
+                                For Each m In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToArray() : m.Close() : Next
+                            End Sub
+        tm.Start()
     End Sub
 
     ''' <summary>The filter My.Application adds at Startup, keeping Mono's own WM_USER messages from the WndProcs.</summary>
@@ -122,3 +196,22 @@ Public Module TestSupport
         Application.DoEvents()
     End Sub
 End Module
+
+''' <summary>
+''' Fails a test whose window waiter gave up, or whose window never showed (its waiter is stopped), so
+''' that no test hangs on a window or leaves a waiter to the next.
+''' </summary>
+Public Class WaitsCheckedAttribute
+    Inherits Xunit.Sdk.BeforeAfterTestAttribute
+
+    Public Overrides Sub After(ByVal methodUnderTest As MethodInfo)
+        For Each w In Waiting.ToArray()
+            w.Key.Dispose()
+            GaveUp.Add(w.Value & " did not show before the test ended")
+        Next
+        Waiting.Clear()
+        Dim sFailed = String.Join("; ", GaveUp)
+        GaveUp.Clear()
+        If sFailed <> "" Then Throw New TimeoutException(sFailed)
+    End Sub
+End Class

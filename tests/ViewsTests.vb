@@ -59,18 +59,6 @@ Public Class ViewsTests
         Assert.InRange(p.Y, win.DrawArea.Height \ 2 - 1, win.DrawArea.Height \ 2 + 1)
     End Sub
 
-    ' Runs act on the next modal form of type T that opens (the program waits in its ShowDialog).
-    Private Shared Sub OnDialog(Of T As Form)(act As Action(Of T))
-        Dim tmr As New Timer With {.Interval = 50}
-        AddHandler tmr.Tick, Sub()
-                                 Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
-                                 If f Is Nothing Then Return
-                                 tmr.Dispose()
-                                 act(f)
-                             End Sub
-        tmr.Start()
-    End Sub
-
     ' Job 1: toolbar view2 opens View 2 with View 1's drawing; activation tells View which view is active
     ' (&H406); Window > Tile lays them side by side; closing View 2 by its box frees the slot and unchecks
     ' its button, and Window > View 2 opens it again as it was.
@@ -148,11 +136,11 @@ Public Class ViewsTests
         w.cmbRenderMode.SelectedItem = "Render Const"
         w.btnRender.PerformClick()
         Assert.NotEqual(before, Pixels(w))
-        OnDialog(Of frmRotation)(Sub(f)
-                                     f.cboView.SelectedItem = "Front"
-                                     OnDialog(Of frmRotation)(Sub(g) g.Cancel_Button.PerformClick())
-                                     f.OK_Button.PerformClick()
-                                 End Sub)
+        WhenShown(Of frmRotation)(Sub(f)
+                                      f.cboView.SelectedItem = "Front"
+                                      WhenShown(Of frmRotation)(Sub(g) g.Cancel_Button.PerformClick())
+                                      f.OK_Button.PerformClick()
+                                  End Sub)
         w.btnRotation.PerformClick() : Pump()
         Assert.Equal(ScreenOf(w, 1000, 2000), ScreenOf(w, 1000, 2100))
         Assert.Equal("View 1 - Front", w.Text)
@@ -160,14 +148,7 @@ Public Class ViewsTests
         Dim since = Date.Now.AddSeconds(-1)
         Answer("OK")
         w.btnPrint.PerformClick()
-        Dim pdfDir = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")
-        Dim pdf As FileInfo = Nothing
-        For i = 1 To 100
-            If Directory.Exists(pdfDir) Then pdf = New DirectoryInfo(pdfDir).GetFiles("*.pdf").FirstOrDefault(Function(x) x.LastWriteTime >= since)
-            If pdf IsNot Nothing Then Exit For
-            Threading.Thread.Sleep(200)
-        Next
-        Assert.Contains("/Image", File.ReadAllText(pdf.FullName))
+        Assert.Contains("/Image", File.ReadAllText(PrintedPdf(since).FullName))
     End Sub
 
     ' Job 3: Go To Point (toolbar GotoPt) asks for the name, shows its coordinates and highlights it
@@ -260,10 +241,10 @@ Public Class ViewsTests
         ha.chkAnnotation.Checked = True
         ha.chkDisplayReport.Checked = True
         Dim report As String = Nothing
-        OnDialog(Of frmDisplayReport)(Sub(f)
-                                          report = f.rtbDisplay.Text
-                                          f.Close()
-                                      End Sub)
+        WhenShown(Of frmDisplayReport)(Sub(f)
+                                           report = f.rtbDisplay.Text
+                                           f.Close()
+                                       End Sub)
         ha.cmdApply.PerformClick() : Pump()
         Assert.Equal(255, gnHADisplay(1))
         Dim withHA = w.CWBGetDisplayList().Count
@@ -309,12 +290,12 @@ Public Class ViewsTests
         main.CurrentSettings.PerformClick() : Pump()
         Dim cs = SDMSProcessor.My.MyProject.Forms.frmCurSetting
         cs.cmbCurrentLineWeight.SelectedIndex = 2
-        OnDialog(Of frmGlobalMult)(Sub(f)
-                                       f.cmbPointMultiplier.SelectedItem = "3"
-                                       f.cmbTextMultiplier.SelectedItem = "2"
-                                       f.cmdApply.PerformClick()
-                                       f.cmdClose.PerformClick()
-                                   End Sub)
+        WhenShown(Of frmGlobalMult)(Sub(f)
+                                        f.cmbPointMultiplier.SelectedItem = "3"
+                                        f.cmbTextMultiplier.SelectedItem = "2"
+                                        f.cmdApply.PerformClick()
+                                        f.cmdClose.PerformClick()
+                                    End Sub)
         cs.cmdGlobalMultiplier.PerformClick()
         Assert.Equal(3S, gPointMult)
         Dim see = gsJob & ".SEE"
@@ -342,13 +323,13 @@ Public Class ViewsTests
         Dim outFile = Path.Combine(theProcessorSettings.JobsFolder, "VW", "shortcut.txt")
         main.mnuViewShortcuts.PerformClick() : Pump()
         Dim bar = Application.OpenForms.OfType(Of frmShortcutToolbar)().Single()
-        OnDialog(Of frmShortcutEditor)(Sub(f)
-                                           Answer("Echo")
-                                           f.cmdSCutEditNew.PerformClick()
-                                           f.txtSCutEditProg.Text = "/bin/sh"
-                                           f.txtSCutEditCmd.Text = "-c ""echo [Job Name] > '" & outFile & "'"""
-                                           f.cmdSCutEditOK.PerformClick()
-                                       End Sub)
+        WhenShown(Of frmShortcutEditor)(Sub(f)
+                                            Answer("Echo")
+                                            f.cmdSCutEditNew.PerformClick()
+                                            f.txtSCutEditProg.Text = "/bin/sh"
+                                            f.txtSCutEditCmd.Text = "-c ""echo [Job Name] > '" & outFile & "'"""
+                                            f.cmdSCutEditOK.PerformClick()
+                                        End Sub)
         bar.cmdShortcutEditor.PerformClick() : Pump()
         Assert.Equal("/bin/sh", Registry.LocalMachine.OpenSubKey("Software\SDMS Processor\Shortcuts\0").GetValue("Program"))
         bar.Controls.OfType(Of Button)().Single(Function(b) b.Text = "Echo").PerformClick()
