@@ -393,9 +393,9 @@ Error_Renamed:
         Dim helpPath As String = System.IO.Path.GetFullPath(System.IO.Path.Combine(My.Application.Info.DirectoryPath, ".\SDMS_Online_Help\SDMSProc.htm"))
 
         Try
-            ' Process.Start opens the page with whatever program is registered for it. Any failure
-            ' is caught and shown with the path.
-            System.Diagnostics.Process.Start(helpPath)
+            ' The desktop's opener (xdg-open) shows the page in the viewer the desktop has for it. Any
+            ' failure is caught and shown with the path.
+            System.Diagnostics.Process.Start("xdg-open", """" & helpPath & """")
         Catch
             MessageBox.Show("Could not open file:  " + helpPath)
         End Try
@@ -425,7 +425,7 @@ Error_Renamed:
         Dim helpPath As String = System.IO.Path.GetFullPath(System.IO.Path.Combine(My.Application.Info.DirectoryPath, ".\SDMS_Online_Help\SDMSProc.htm"))
 
         Try
-            System.Diagnostics.Process.Start(helpPath)
+            System.Diagnostics.Process.Start("xdg-open", """" & helpPath & """")
         Catch
             MessageBox.Show("Could not open file:  " + helpPath)
         End Try

@@ -199,18 +199,38 @@ Public Class RunHelpTests
         Assert.Empty(Application.OpenForms.OfType(Of frmStaOffReport)())
     End Sub
 
-    ' Contents opens the page shipped beside the program; Tutorial goes through the HtmlHelp stand-in.
-    ' Mono 6.8 cannot start the opener for a document (its Process.Start fails with "Access denied"),
-    ' so there the code shows its own message naming the page.
+    ' Contents and Index hand the page shipped beside the program to the desktop's opener, Tutorial the
+    ' shipped tutorial; without the tutorial there, nothing is handed over. A stand-in xdg-open first on
+    ' PATH writes down what it is given.
     <Fact>
-    Public Sub HelpContentsOpensTheShippedPage()
+    Public Sub HelpItemsHandTheShippedPagesToTheOpener()
+        Dim sBin As String = Path.Combine(Path.GetTempPath(), "opener_" & Guid.NewGuid().ToString("N").Substring(0, 8))
+        Dim sLog As String = Path.Combine(sBin, "opened.txt")
+        Directory.CreateDirectory(sBin)
+        File.WriteAllText(Path.Combine(sBin, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" >> """ & sLog & """" & vbLf)
+        Process.Start("chmod", "+x """ & Path.Combine(sBin, "xdg-open") & """").WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", sBin & ":" & Environment.GetEnvironmentVariable("PATH"))
         Dim main = StartProgram()
         Messages.Clear()
+        Dim sDir As String = SDMSProcessor.My.MyProject.Application.Info.DirectoryPath
+        Dim sPage As String = Path.Combine(sDir, "SDMS_Online_Help", "SDMSProc.htm"), sTut As String = Path.Combine(sDir, "Help", "SDMSTut.chm")
+        File.Move(sTut, sTut & ".away")
+        Try
+            main.mnuHelpTutorial.PerformClick()
+        Finally
+            File.Move(sTut & ".away", sTut)
+        End Try
         main.mnuHelpContents.PerformClick()
+        main.mnuHelpIndex.PerformClick()
         main.mnuHelpTutorial.PerformClick()
-        Dim sPage As String = Path.Combine(SDMSProcessor.My.MyProject.Application.Info.DirectoryPath, "SDMS_Online_Help", "SDMSProc.htm")
+        For i As Integer = 1 To 100
+            If File.Exists(sLog) AndAlso File.ReadAllLines(sLog).Length >= 3 Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Threading.Thread.Sleep(500)
+        Assert.Equal({sTut, sPage, sPage}, If(File.Exists(sLog), File.ReadAllLines(sLog), {}).OrderBy(Function(s) s))
         Assert.Contains("<title>SDMS Processor Help</title>", File.ReadAllText(sPage))
-        Assert.True(Messages.Count = 0 OrElse Messages.Single() = "Could not open file:  " & sPage, String.Join("|", Messages))
+        Assert.Empty(Messages)
     End Sub
 
     <Fact>
