@@ -10,7 +10,7 @@ cp "$pkgs"/xunit.runner.console/2.9.3/tools/net48/* "$out"/
 log=$(mktemp)
 passed=0 failed=0
 for class in $(sed -n 's/^Public Class \([A-Za-z]*Tests\)\b.*/\1/p' tests/*.vb); do
-  (cd "$out" && MONO_IOMAP=all timeout 900 mono xunit.console.exe SDMSProcessor.Tests.dll -parallel none -noshadow -noappdomain \
+  (cd "$out" && MONO_IOMAP=all timeout -k 10 900 mono xunit.console.exe SDMSProcessor.Tests.dll -parallel none -noshadow -noappdomain \
     -class "SDMSProcessor.Tests.$class") >"$log" 2>&1
   grep -E '\[FAIL\]|^\s{6}\S' "$log" | grep -v '^\s*at ' | head -40
   sum=$(grep -oE 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' "$log" | tail -1)
