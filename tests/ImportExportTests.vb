@@ -13,10 +13,6 @@ Public Class ImportExportTests
     Private Shared ReadOnly Road() As String = {"AC:PR", "UL:F", "TY:PI", "AC:OS", "SI:PI", "ST:10+00.00", "XC:1000.0000", "YC:1000.0000",
         "AC:OS", "SI:PI", "RA:100.0000", "XC:1300.0000", "YC:1000.0000", "AC:OS", "SI:PI", "XC:1300.0000", "YC:1300.0000"}
 
-    Private Shared Sub Pump()
-        For i = 1 To 10 : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
-    End Sub
-
     ''' <summary>The texts of the editors open now (closing them).</summary>
     Private Shared Function EditorTexts() As List(Of String)
         Dim l As New List(Of String)
@@ -62,7 +58,7 @@ Public Class ImportExportTests
         f.txtImportProjectFile.Text = sEdi
         f.chkImportProjectPrewash.Checked = True
         f.cmdImportOK.PerformClick()
-        Pump()
+        Pump(10)
         Assert.Equal(File.ReadAllText(sEdi), File.ReadAllText(Path.Combine(sDir, "IMP.EDI")))
         Assert.True(File.Exists(Path.Combine(sDir, "FIELD.EDI.ORG")))
         Assert.Equal({"AC:PR", "PR:FIELD", "AC:OS", "PN:1"}, EditorTexts().Single().Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries))
@@ -270,7 +266,7 @@ Public Class ImportExportTests
             Rec("O 01", 6, "10:16:00", 15, "1.800", 24, "0.250", 31, "L", 33, " 1", 36, "D", 38, "123", 42, "04", 45, "05.6", 50, " 90", 54, "10", 57, "20.0", 62, "  150.123", 72, "S"),
             Rec("F 00", 6, "C1", 37, "EDGE"), Rec("F 01", 6, "100,101"), Rec("F 99", 6, "FIGURE NUMBER 12")})
         main.mnuFileExportEDI.PerformClick()
-        Pump()
+        Pump(10)
         Dim f = SDMSProcessor.My.MyProject.Forms.frmExport
         Dim sOut = Path.Combine(sJobs, "OUT.EDI")
         f.txtFiletoCreateorUpdate.Text = sOut

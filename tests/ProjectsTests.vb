@@ -1,9 +1,5 @@
 Public Class ProjectsTests
 
-    Private Shared Sub Pump(Optional n As Integer = 5)
-        For i = 1 To n : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
-    End Sub
-
     ' Makes the given projects on disk, each closed after it is made, and opens the first through the manager.
     Private Shared Function OpenNew(ParamArray names() As String) As View
         Dim main = StartProgram()

@@ -115,6 +115,11 @@ Public Module TestSupport
         tm.Start()
     End Sub
 
+    ''' <summary>Lets the message loop run n times, 20 ms apart.</summary>
+    Public Sub Pump(Optional ByVal n As Integer = 5)
+        For i = 1 To n : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
+    End Sub
+
     ''' <summary>The filter My.Application adds at Startup, keeping Mono's own WM_USER messages from the WndProcs.</summary>
     Private ReadOnly MonoMessages As New MonoUserMessages
 

@@ -5,10 +5,6 @@ Imports Microsoft.Win32
 ' Issue 14: the views and what they display (Window menu, View menu, toolbar, draw-window toolbar).
 Public Class ViewsTests
 
-    Private Shared Sub Pump(Optional n As Integer = 5)
-        For i = 1 To n : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
-    End Sub
-
     ' The program started and the square project VW (points 101 (1000,2000), 102 (1100,2000), 103 (1100,2100),
     ' 104 (1000,2100); chain 7 on 101,102,103) made, closed and opened again: it is drawn in View 1.
     Private Shared Function OpenSquare(Optional aliLines() As String = Nothing) As View

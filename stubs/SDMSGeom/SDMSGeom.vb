@@ -382,8 +382,8 @@ Module SDMSGeom
     Public Function ptatStationOffset(ByRef dX As Double, ByRef dY As Double, ByRef dZ As Double, ByRef nID As Short, ByRef dSta As Double, ByRef dOff As Double, ByRef lLenFil As Short, ByRef szFilename As String, ByRef lLenAliFil As Short, ByRef szAliFilename As String, ByRef lLenMsg As Short, ByRef sRetMsg As String) As Integer
         Dim dSta0 As Double, sPlus As String = "", sDec As String = ""
         Dim els As List(Of GeoElem) = ReadCka(szAliFilename, dSta0, sPlus, sDec)
-        Dim s As Double = AtShownEnd(dSta - dSta0, LenTo(els, els.Count), sDec)
-        If els.Count = 0 Or s < -TOL Or s > LenTo(els, els.Count) + TOL Then Return Reply(sRetMsg, lLenMsg, "Station is outside the alignment limits")
+        Dim dLen As Double = LenTo(els, els.Count), s As Double = AtShownEnd(dSta - dSta0, dLen, sDec)
+        If els.Count = 0 Or s < -TOL Or s > dLen + TOL Then Return Reply(sRetMsg, lLenMsg, "Station is outside the alignment limits")
         ChainPoint(els, s, dOff, dX, dY, dZ)
         Return 0
     End Function
@@ -395,8 +395,9 @@ Module SDMSGeom
     Public Function ChainFromAlignment(ByRef dBegSta As Double, ByRef dEndSta As Double, ByRef dBegOff As Double, ByRef dEndOff As Double, ByRef nID As Short, ByRef lLenAliFil As Short, ByRef szAliFilename As String, ByRef lLenOutFil As Short, ByRef szOutFilename As String, ByRef lLenMsg As Short, ByRef sRetMsg As String) As Integer
         Dim dSta0, s0 As Double, sPlus As String = "", sDec As String = "", src As New List(Of GeoElem), pcs As New List(Of GeoElem)
         Dim els As List(Of GeoElem) = ReadCka(szAliFilename, dSta0, sPlus, sDec)
-        Dim b As Double = AtShownEnd(If(dBegSta < 0, 0, dBegSta - dSta0), LenTo(els, els.Count), sDec), e As Double = AtShownEnd(If(dEndSta < 0, LenTo(els, els.Count), dEndSta - dSta0), LenTo(els, els.Count), sDec)
-        If els.Count = 0 Or b < -TOL Or e > LenTo(els, els.Count) + TOL Or e - b < TOL Then Return Reply(sRetMsg, lLenMsg, "Station is outside the alignment limits")
+        Dim dLen As Double = LenTo(els, els.Count)
+        Dim b As Double = AtShownEnd(If(dBegSta < 0, 0, dBegSta - dSta0), dLen, sDec), e As Double = AtShownEnd(If(dEndSta < 0, dLen, dEndSta - dSta0), dLen, sDec)
+        If els.Count = 0 Or b < -TOL Or e > dLen + TOL Or e - b < TOL Then Return Reply(sRetMsg, lLenMsg, "Station is outside the alignment limits")
         Dim o1 As Double = dBegOff, dTaper As Double = (dEndOff - dBegOff) / (e - b)
         For Each el As GeoElem In els
             Dim sa As Double = Math.Max(b - s0, 0), sb As Double = Math.Min(e - s0, el.Length())
