@@ -9,7 +9,7 @@ Friend Class frmProjectManager
      Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Creates the project folder under the jobs folder and a TEMP.JOB holding the upper-case name.
+    ''' Creates the project folder under the jobs folder and a TEMP.JOB holding its name.
     ''' An existing folder or TEMP.JOB is kept as it is, so Create on an existing project only
     ''' reselects it.
     ''' </summary>
@@ -34,7 +34,7 @@ Friend Class frmProjectManager
             pnum = FreeFile()
             FileOpen(pnum, theProcessorSettings.JobsFolder & "\" & Me.txtNewProject.Text & "\" & "TEMP.JOB", OpenMode.Output)
             'insert project name into temp.job
-            PrintLine(pnum, UCase(Me.txtNewProject.Text))
+            PrintLine(pnum, Me.txtNewProject.Text)
             FileClose(pnum)
         End If
 
@@ -90,11 +90,11 @@ Friend Class frmProjectManager
 
         'insert segment name into temp.job
         pnum = FreeFile()
-        ' Like a project, the segment gets a TEMP.JOB with its upper-case name unless one already
+        ' Like a project, the segment gets a TEMP.JOB with its name unless one already
         ' exists.
         If Dir(theProcessorSettings.JobsFolder & "\" & txtNewProject.Text & "\" & txtNewSegment.Text & "\TEMP.JOB") = "" Then
             FileOpen(pnum, theProcessorSettings.JobsFolder & "\" & txtNewProject.Text & "\" & txtNewSegment.Text & "\TEMP.JOB", OpenMode.Output)
-            PrintLine(pnum, UCase(txtNewSegment.Text))
+            PrintLine(pnum, txtNewSegment.Text)
             FileClose(pnum)
         End If
 
@@ -612,7 +612,7 @@ canceldlg:
             'create the temp.job file
 
             FileOpen(1, "TEMP.JOB", OpenMode.Output)
-            PrintLine(1, UCase(gsTempJob))
+            PrintLine(1, gsTempJob)
             FileClose(1)
         Else
             'Open the default job (name of the containing folder)

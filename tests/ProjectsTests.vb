@@ -20,7 +20,7 @@ Public Class ProjectsTests
     End Function
 
     ' Project > Project Manager: a missing jobs folder is reported and the manager closes; an empty name is
-    ' refused; Create makes the project, Add its segment, each with a TEMP.JOB of the upper-case name; Open
+    ' refused; Create makes the project, Add its segment, each with a TEMP.JOB of its name as typed; Open
     ' reads the segment and opens View 1 on it.
     <Fact>
     Public Sub ManagerCreatesProjectAndSegmentAndOpensIt()
@@ -45,10 +45,10 @@ Public Class ProjectsTests
         SDMSProcessor.My.MyProject.Forms.frmProjectManager = Nothing
         Assert.Contains("Please enter a new Project Name.", Messages)
         Assert.Equal("MGR", File.ReadAllText(Path.Combine(jobs, "MGR", "TEMP.JOB")).Trim())
-        Assert.Equal("SEG1", File.ReadAllText(Path.Combine(jobs, "MGR", "Seg1", "TEMP.JOB")).Trim())
+        Assert.Equal("Seg1", File.ReadAllText(Path.Combine(jobs, "MGR", "Seg1", "TEMP.JOB")).Trim())
         Assert.False(bIsAProject)
         Assert.Equal(jobs & "\MGR", gsJobParentPath)
-        Assert.Equal("SEG1", gsJob)
+        Assert.Equal("Seg1", gsJob)
         Assert.True(main.mnuProjectClose.Enabled)
         Assert.NotNull(main.Item(1))
         Answer("Yes")
@@ -322,13 +322,14 @@ Public Class ProjectsTests
         main.mnuProjectClose.PerformClick()
     End Sub
 
-    ' Project "low" made by the Project Manager has TEMP.JOB LOW and files LOW.*. Closed after a saved edit,
-    ' its view settings mark the edits saved, so opening it again turns Edit > Project File off; and View >
-    ' Overlay > Project/Segment adds its three points to project OVA, and View > Overlay > ASCII keeps them.
+    ' Project "low" made by the Project Manager has TEMP.JOB low and files low.*. Closed after a saved edit,
+    ' its view settings mark the edits saved, so opening it again turns Edit > Project File off; an EDI
+    ' imported into it before opens in Edit > Project File; and View > Overlay > Project/Segment adds its
+    ' three points to project OVA, and View > Overlay > ASCII keeps them.
     <Fact>
     Public Sub LowerCaseProjectKeepsViewSettingsAndOverlays()
         Dim main = StartProgram()
-        NewJobsFolder()
+        Dim jobs = NewJobsFolder()
         WhenShown(Of frmProjectManager)(Sub(m)
                                             m.cmdNewProject.PerformClick()
                                             m.txtNewProject.Text = "low"
@@ -338,7 +339,18 @@ Public Class ProjectsTests
         Answer()
         main.mnuProjectManager.PerformClick()
         SDMSProcessor.My.MyProject.Forms.frmProjectManager = Nothing
-        Assert.Equal("LOW", gsJob)
+        Assert.Equal("low", gsJob)
+        Dim sEdi = Path.Combine(jobs, "FIELD.EDI")
+        File.WriteAllLines(sEdi, {"AC:PR", "PR:LOW", "AC:OS", "PN:1"})
+        main.mnuFileImportProjectControl.PerformClick()
+        SDMSProcessor.My.MyProject.Forms.frmImport.txtImportProjectFile.Text = sEdi
+        SDMSProcessor.My.MyProject.Forms.frmImport.cmdImportOK.PerformClick()
+        Messages.Clear()
+        main.mnuEditEDI.PerformClick()
+        Assert.Empty(Messages)
+        Assert.Equal({"AC:PR", "PR:LOW", "AC:OS", "PN:1"}, SDMSProcessor.My.MyProject.Forms.frmEditor.rtbEditor.Lines.Where(Function(l) l <> "").ToArray())
+        SDMSProcessor.My.MyProject.Forms.frmEditor.Close()
+        Pump()
         AddPoint("1", "P", 1000, 2000, 10, "", True, "")
         AddPoint("2", "P", 1100, 2000, 11, "", True, "")
         AddPoint("3", "P", 1100, 2100, 12, "", True, "")
