@@ -15,6 +15,17 @@ Public Class ProjectsTests
         Return main
     End Function
 
+    ' View > Overlay > Project/Segment, adding project sName to the open one.
+    Private Shared Sub OverlayProject(ByVal main As View, ByVal sName As String)
+        WhenShown(Of frmOverlayProj)(Sub(f)
+                                         f.trvOverProj.SelectedNode = f.trvOverProj.Nodes("Top").Nodes.Cast(Of TreeNode)().First(Function(x) x.Text = sName)
+                                         f.cmdOverProjAdd.PerformClick()
+                                         f.cmdOverProjOK.PerformClick()
+                                     End Sub)
+        main.mnuOverlayProj.PerformClick()
+        SDMSProcessor.My.MyProject.Forms.frmOverlayProj = Nothing
+    End Sub
+
     Private Shared Function DrawnCount(main As View) As Integer
         Return main.Item(1).CWBGetDisplayList().Count
     End Function
@@ -215,13 +226,7 @@ Public Class ProjectsTests
     Public Sub OverlayProjectAndAscii()
         Dim main = OpenNew("OVA", "OVB")
         Dim n0 = DrawnCount(main)
-        WhenShown(Of frmOverlayProj)(Sub(f)
-                                         f.trvOverProj.SelectedNode = f.trvOverProj.Nodes("Top").Nodes.Cast(Of TreeNode)().First(Function(x) x.Text = "OVB")
-                                         f.cmdOverProjAdd.PerformClick()
-                                         f.cmdOverProjOK.PerformClick()
-                                     End Sub)
-        main.mnuOverlayProj.PerformClick()
-        SDMSProcessor.My.MyProject.Forms.frmOverlayProj = Nothing
+        OverlayProject(main, "OVB")
         Assert.Equal(6, nXYZ)
         Assert.True(DrawnCount(main) > n0)
         Dim csv = Path.Combine(theProcessorSettings.JobsFolder, "over.txt")
@@ -365,13 +370,7 @@ Public Class ProjectsTests
         Answer("Yes")
         main.mnuProjectClose_Click(Nothing, EventArgs.Empty)
         OpenProject("OVA")
-        WhenShown(Of frmOverlayProj)(Sub(f)
-                                         f.trvOverProj.SelectedNode = f.trvOverProj.Nodes("Top").Nodes.Cast(Of TreeNode)().First(Function(x) x.Text = "low")
-                                         f.cmdOverProjAdd.PerformClick()
-                                         f.cmdOverProjOK.PerformClick()
-                                     End Sub)
-        main.mnuOverlayProj.PerformClick()
-        SDMSProcessor.My.MyProject.Forms.frmOverlayProj = Nothing
+        OverlayProject(main, "low")
         Assert.Equal(6, nXYZ)
         WhenShown(Of frmOverlayASCII)(Sub(f) f.cmdOverlayASCIIOK.PerformClick())
         main.mnuOverlayASCII.PerformClick()
