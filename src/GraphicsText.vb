@@ -155,6 +155,7 @@ Public Class GraphicsText
                     If (nZ1 >= zBuffer(nIndex)) Then
                         zBuffer(nIndex) = nZ1
                     Else
+                        textFont.Dispose()
                         Exit Sub
                     End If
                 End If
@@ -237,6 +238,7 @@ Public Class GraphicsText
 
             If (nRenderMode = 1 Or nRenderMode = 2 Or nRenderMode = 3) Then fp.Lock()
         End If
+        textFont.Dispose()
     End Sub
 
     Public Overrides Function GetSize() As Double

@@ -210,6 +210,9 @@ Public Class WaitsCheckedAttribute
     Inherits Xunit.Sdk.BeforeAfterTestAttribute
 
     Public Overrides Sub After(ByVal methodUnderTest As MethodInfo)
+        ' The test's garbage is finalized now, while this thread waits: libgdiplus is not safe for a finalizer
+        ' deleting GDI+ objects while a later test draws, and crashes natively at times (fontconfig double free).
+        GC.Collect() : GC.WaitForPendingFinalizers()
         For Each w In Waiting.ToArray()
             w.Key.Dispose()
             GaveUp.Add(w.Value & " did not show before the test ended")
