@@ -61,7 +61,7 @@ Public Class AlphaEdit
         If dgvProfile.Rows(e.RowIndex).Cells(1).Value IsNot Nothing Then
             ' An empty or zero number becomes 1. The column's NullValue of "0" only changes what
             ' is displayed, not the stored value.
-            If dgvProfile.Rows(e.RowIndex).Cells(1).Value = 0 Then
+            If Val(dgvProfile.Rows(e.RowIndex).Cells(1).Value.ToString) = 0 Then
                 dgvProfile.Rows(e.RowIndex).Cells(1).Value = nNumber
             Else
                 nNumber = CInt(Trim(dgvProfile.Rows(e.RowIndex).Cells(1).Value.ToString))
@@ -105,6 +105,7 @@ Public Class AlphaEdit
 
         ' The same handler serves both columns, so Prefix_KeyPress checks which column is selected
         ' when each key is pressed.
+        RemoveHandler e.Control.KeyPress, AddressOf Prefix_KeyPress
         AddHandler e.Control.KeyPress, AddressOf Prefix_KeyPress
 
     End Sub
