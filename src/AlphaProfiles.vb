@@ -102,7 +102,7 @@ Public Class AlphaProfiles
             strPrefix = Trim(dgvProfile.Rows(e.RowIndex).Cells(0).Value.ToString)
         End If
 
-        If Not dgvProfile.Rows(e.RowIndex).Cells(1).Value Is Nothing Then
+        If Not dgvProfile.Rows(e.RowIndex).Cells(1).Value Is Nothing AndAlso Not IsDBNull(dgvProfile.Rows(e.RowIndex).Cells(1).Value) Then
             ' An empty or zero beginning number becomes 1, so every row has a positive number.
             If dgvProfile.Rows(e.RowIndex).Cells(1).Value = 0 Then
                 dgvProfile.Rows(e.RowIndex).Cells(1).Value = nNumber
@@ -141,6 +141,7 @@ Public Class AlphaProfiles
     ''' </summary>
     Private Sub dgvProfile_EditingControlShowing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgvProfile.EditingControlShowing
         ' Reference the Textbox currently being edited 
+        RemoveHandler e.Control.KeyPress, AddressOf Prefix_KeyPress
         AddHandler e.Control.KeyPress, AddressOf Prefix_KeyPress
     End Sub
 
@@ -176,6 +177,7 @@ Public Class AlphaProfiles
     Private Sub btnSaveAs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSaveAs.Click
         Dim i, nProfileID As Integer
         Dim strProfileName As String = Trim(InputBox("Input the name of the new profile"))
+        Dim bReplace As Boolean = False
 
         ' "default" is refused in any letter case. Empty input, including Cancel, saves nothing.
         If LCase(strProfileName) = "default" Then
@@ -189,6 +191,13 @@ Public Class AlphaProfiles
                 ' it.
                 If (UCase(strProfileName) = UCase(cboAlphaProfile.Items(i))) Then
                     If MsgBox("The profile name " & strProfileName & " already exists.  Do you wish to replace it?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.Yes Then
+                        ' The existing profile keeps its ID and only its records are replaced.
+                        strProfileName = cboAlphaProfile.Items(i).ToString
+                        nProfileID = GetAlphaProfileID(strType, strProfileName)
+                        deleteAlphaRecords(nProfileID)
+                        System.Threading.Thread.Sleep(1000)     ' allow delete to take before refresh
+                        getAlphaRecords()
+                        bReplace = True
                         Exit For
                     Else
                         Exit Sub
@@ -196,6 +205,7 @@ Public Class AlphaProfiles
                 End If
             Next i
 
+            If Not bReplace Then
             ' ID, Name and Type are parallel arrays. All three grow to Count + 1 before slot Count
             ' is filled, and Count is raised only at the end.
             ReDim Preserve theAlphaProfiles.ID(theAlphaProfiles.Count)
@@ -211,6 +221,7 @@ Public Class AlphaProfiles
             nProfileID = SetInsert_AlphaProfile(strType, strProfileName)
             theAlphaProfiles.ID(theAlphaProfiles.Count) = nProfileID
             theAlphaProfiles.Count = theAlphaProfiles.Count + 1
+            End If
 
             'Save the grid info to theAlphaRecords array and write to DB
             If dgvProfile.Rows.Count > 1 Then
@@ -230,7 +241,7 @@ Public Class AlphaProfiles
             End If
 
             ' Add to combobox and set as current profile
-            cboAlphaProfile.Items.Add(strProfileName)
+            If Not bReplace Then cboAlphaProfile.Items.Add(strProfileName)
 
             'Set the current profile in the comboboxes
             For i = 0 To cboAlphaProfile.Items.Count - 1
