@@ -134,6 +134,9 @@ L0:
 
             ' SlashPos and DotPos stay 0 when absent. For C:\dir\file.txt the last slash is at
             ' 7 and the last dot at 12, giving Mid(FN, 8, 4) = file.
+            If DotPos <= SlashPos Then
+                DotPos = LenV + 1
+            End If
             GetBaseName = (Mid(FN, SlashPos + 1, DotPos - SlashPos - 1))
         End Get
     End Property
