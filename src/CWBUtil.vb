@@ -307,7 +307,8 @@ Module CWBUtil
             If nUnit = 2 Or nUnit = 4 Then
                 n3 = InStr(szCalledFrom, "=", CompareMethod.Binary) + 1
             Else
-                n3 = InStr(szCalledFrom, "SQ", CompareMethod.Binary) + 4
+                n3 = InStr(szCalledFrom, "SQ", CompareMethod.Binary)
+                If n3 > 0 Then n3 = n3 + 4
             End If
             If n3 > 1 Then
                 s1 = Trim(Mid(szCalledFrom, n3, 99))
@@ -992,7 +993,9 @@ SelectOption:
                 If Len(sDMS) > 0 Then
                     sDMS = UCase(sDMS)
                     sNS = "" : sEW = ""
-                    BRNG(1 - 1) = BRNG(2 - 1) = BRNG(3 - 1) = 0.0#
+                    BRNG(1 - 1) = 0.0#
+                    BRNG(2 - 1) = 0.0#
+                    BRNG(3 - 1) = 0.0#
                     nLast = 1
                     ' "^" or "°" closes the degrees, "'" the minutes, and a double quote the
                     ' seconds. Each value is the text since the previous marker or N/S letter.
@@ -1156,6 +1159,7 @@ SelectOption:
         nType = 12
         nElem1 = 1
         nPoint = 44
+        nLenFil = Len(strFileName)
         t_dXpt = t_dYpt = dZ = 0
         nRet = ptatproject(t_dXpt, t_dYpt, dZ, dXref, dYref, dZ2, nType, nElem1, dOff3, nPoint, nLenFil, strFileName, _
                             nLen, sMsg)
@@ -1262,7 +1266,7 @@ SelectOption:
                 szAliFile = gsJobPath + "TempChn.~hn"
                 sAliFileTemp = "Output"
                 strFileName = gsJob + ".~gm"
-                nLenFil = Len(strFileName)
+                nLenFil = Len(szAliFile)
                 nRet = WriteChainSegmentGeoFile(szAliFile, strChain, sAliFileTemp, 1, dX1, dY1, dZ1, dX4, dY4, dZ3)
 
                 szAliFileName = gsJobPath + "TempArc.~rc"
