@@ -165,7 +165,7 @@ Partial Public Class ChAlignFromChain
             End If
         ElseIf bChgResid = True Then
             Dim ans As Int32
-            ans = MsgBox("Residuals have changed - would you like to save the session?   ", MsgBoxStyle.YesNo)
+            ans = MsgBox("Residuals have changed - would you like to save the session?   ", MsgBoxStyle.YesNoCancel)
             If ans = vbYes Then
                 btnSaveSession_Click(sender, e)
             ElseIf ans = vbCancel Then
@@ -196,7 +196,7 @@ Partial Public Class ChAlignFromChain
             End If
         ElseIf bChgResid = True Then
             Dim ans As Int32
-            ans = MsgBox("Residuals have changed - would you like to save the session?   ", MsgBoxStyle.YesNo)
+            ans = MsgBox("Residuals have changed - would you like to save the session?   ", MsgBoxStyle.YesNoCancel)
             If ans = vbYes Then
                 btnSaveSession_Click(sender, e)
             ElseIf ans = vbCancel Then
