@@ -25,6 +25,7 @@ Partial Public Class ChAlignFromChain
             ' with others in use.
             lInd = FreeFile()
             FileOpen(lInd, theEditFile, OpenMode.Output)
+            Try
             ' The header lines are read back in this same order on recall: ID, data source, point
             ' selection, chain, begin station, three check states, row count. Changing the order
             ' here means changing the recall too.
@@ -117,11 +118,15 @@ Partial Public Class ChAlignFromChain
                 'print the row
                 PrintLine(lInd, TextLine)
             Next lLoc
+            Catch
+                FileClose(lInd)
+                Throw
+            End Try
             FileClose(lInd)
             MsgBox("Horizontal Alignment from a Chain or Series of Points - Session Saved.     ", vbOKOnly, "Save Session Successful")
+            bChanged = False
+            bChgResid = False
         End If
-        bChanged = False
-        bChgResid = False
     End Sub
 
     Private Sub btnRecallSession_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRecallSession.Click
@@ -177,6 +182,7 @@ Partial Public Class ChAlignFromChain
             cdlTextEditorSave.FileName = cdlTextEditorOpen.FileName
             lInd = FreeFile()
             FileOpen(lInd, theEditFile, OpenMode.Input)
+            Try
             txtAlignmentID.Text = LineInput(lInd)
             TextLine = LineInput(lInd)
             cboDataSrc.SelectedIndex = 0
@@ -333,6 +339,10 @@ Partial Public Class ChAlignFromChain
                     MsgBox("Did not read record correctly - should not get here.")
                 End If
             Next Ladd
+            Catch
+                FileClose(lInd)
+                Throw
+            End Try
             'close in file
             FileClose(lInd)
             ' Once a recall has loaded rows, the data source is locked. For a chain, the chain ID
