@@ -414,6 +414,7 @@ Partial Public Class ChAlignFromChain
                             frm1 = New frmDisplayReport()
                             frm1.Text = "Horizontal Alignment Residual Report"
                             nRetValue = frm1.ShowDialog()
+                            frm1.Dispose()
                         End If
                     End If
 
@@ -432,19 +433,22 @@ Partial Public Class ChAlignFromChain
                             MsgBox("The File " & editfile & " does not exist.", MsgBoxStyle.Exclamation)
                             ' This exit skips the redraw below, but the cursor has already been
                             ' reset.
+                            frmX.Dispose()
                             Exit Sub
                         End If
 
                         frm = New frmDisplayReport()
 
                         ' Add Name To Report Window
-                        frm.Name = "Horizontal Alignment Report For - " & editfile
+                        frm.Text = "Horizontal Alignment Report For - " & editfile
                         nRetValue = frm.ShowDialog()
+                        frm.Dispose()
                     End If
                 End If
             End If
         End If
         ' The redraw runs whether or not the settings dialog or the compile was cancelled.
+        frmX.Dispose()
         Module1.ReDraw(0)
 
         Me.Cursor = System.Windows.Forms.Cursors.Default
