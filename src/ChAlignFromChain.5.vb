@@ -336,6 +336,7 @@ Partial Public Class ChAlignFromChain
 		AFNo = FreeFile()
 		' Output mode creates the file or truncates it.
 		FileOpen(AFNo, strAliFileName, OpenMode.Output)
+		Try
 		
 		' Header records: units are feet when bImperial is set, otherwise metres. Every PI that
 		' follows starts with an AC:OS and SI:PI pair.
@@ -521,7 +522,7 @@ Partial Public Class ChAlignFromChain
                             ' tanin1s(iR - 1) is the spiral in the range just before the curve,
                             ' and tanin2s(iR + 1) the spiral just after. A 0 means that neighbour
                             ' was not a spiral.
-                            If Not tanin1s(iR - 1) = 0 Then
+                            If iR > 0 AndAlso Not tanin1s(iR - 1) = 0 Then
                                 PrintLine(AFNo, "S1:" & Trim(Format(tanin1s(iR - 1), "0.0000")))
                             End If
 
@@ -540,7 +541,7 @@ Partial Public Class ChAlignFromChain
                             NextElm = CInt((BegElm + EndElm) / 2)
                             bOK = CWBUtil.ComputeCenter(dX(BegElm), dY(BegElm), dX(NextElm), dY(NextElm), dX(EndElm), dY(EndElm), rad, angpc, angpt, xc, yc, sw)
 
-                            rad = arcrad
+                            rad = tanoutall(iR)
 
                             CWBUtil.dgpcsw_vb(angpc, angpt, sw, BrgArc)
                             ' Converts the sweep from radians to degrees, so 1.0472 rad gives 60.
@@ -612,7 +613,7 @@ Partial Public Class ChAlignFromChain
 
                                     PrintLine(AFNo, "AC:OS")
                                     PrintLine(AFNo, "SI:PI")
-                                    If iR > 1 AndAlso tanin1s(iR - 1) <> 0 Then
+                                    If iR > 0 AndAlso tanin1s(iR - 1) <> 0 Then
                                         PrintLine(AFNo, "S1:" & Trim(Format(tanin1s(iR - 1), "0.0000")))
                                     End If
                                     PrintLine(AFNo, "RA:" & Trim(Format(tanoutall(iR), "0.0000")))
@@ -659,6 +660,10 @@ Partial Public Class ChAlignFromChain
 
             End Select
         Next iR
+		Catch
+			FileClose(AFNo)
+			Throw
+		End Try
 
 
         FileClose(AFNo)
