@@ -4,7 +4,8 @@ Partial Public Class ChAlignFromChain
     ''' <summary>
     ''' Fits the circle through three points, with ox, oy and radius as outputs. All three are
     ''' zeroed first. The result is False, leaving them at 0, when either chord AB or BC is
-    ''' horizontal or vertical, because each bisector slope divides by b or c.
+    ''' horizontal or vertical, because each bisector slope divides by b or c, or when the three
+    ''' points lie on one line, whose bisectors never cross.
     ''' </summary>
     Private Function FindRadius(ByVal ax As Double, ByVal ay As Double, ByVal bx As Double, ByVal by As Double, ByVal cx As Double, ByVal cy As Double, ByRef ox As Double, ByRef oy As Double, ByRef radius As Double) As Boolean
         Dim a, b, c, d, e, g As Double
@@ -25,7 +26,7 @@ Partial Public Class ChAlignFromChain
         g = (cx - bx)
         c = -(cy - by)
         'now solve for xo and yo (center of circle)
-        If (b <> 0) And (e <> 0) And (c <> 0) And (g <> 0) Then
+        If (b <> 0) And (e <> 0) And (c <> 0) And (g <> 0) And (b * g - e * c <> 0) Then
             ' The center is where the perpendicular bisectors of AB and BC cross, each with slope
             ' e/b or g/c through its chord midpoint. Example: A(0,0), B(1,1), C(2,0) give b=-1,
             ' e=1, c=1, g=1, center (1,0) and radius 1.
@@ -89,8 +90,8 @@ Partial Public Class ChAlignFromChain
                             sFEAT = CrvPnt
                         ElseIf (gsXYZGM(OBSint(j + 1, 2)) = "C" And gsXYZGM(OBSint(j + 2, 2)) = "P" And sChainNumber = OBStag(j + 2, 1)) Then
                             sFEAT = TanCrv
-                        ElseIf j > 2 Then
-                            If (gsXYZGM(OBSint(j - 1, 2)) = "C" And gsXYZGM(OBSint(j - 2, 2)) = "P" And sChainNumber = OBStag(j - 2, 1)) Then
+                        ElseIf j > i Then
+                            If (gsXYZGM(OBSint(j - 1, 2)) = "C" AndAlso ((j - 1 = i AndAlso gsXYZGM(OBSint(i, 1)) = "P") OrElse (j - 1 > i AndAlso gsXYZGM(OBSint(j - 2, 2)) = "P" AndAlso sChainNumber = OBStag(j - 2, 1)))) Then
                                 sFEAT = TanCrv
                             End If
                         End If
@@ -284,7 +285,7 @@ Partial Public Class ChAlignFromChain
                     End If
                     ' IDs build up comma-separated because LoadPoints splits its input on commas
                     ' when WM_UNSELECTED commits them.
-                    If ij > 1 Then txtPointID.Text += ","
+                    If txtPointID.Text.Length > 0 Then txtPointID.Text += ","
                     txtPointID.Text += se.Name(j)
                 ElseIf UsrctlSelectChainID1.chkEnterActive.Checked Then
                     nChainNdx = FindChainIndex(se.ChainID(j))
