@@ -385,6 +385,7 @@ Public Class ChArcByRadiusAndEndpts
         If nReturn = Windows.Forms.DialogResult.OK Then
             strTagValue = frmEditT.TagValue
         End If
+        frmEditT.Dispose()
 
 
     End Sub
