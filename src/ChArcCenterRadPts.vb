@@ -126,6 +126,7 @@ Public Class ChArcCenterRadPts
         UsrctlFeatureCode2.cboFeatureCode.SelectedIndex = lFCChnNdx
 
         rbClockwise.Checked = bClockwise
+        rbCounterClockwise.Checked = Not bClockwise
 
         UsrctlRefPointXY1.rdoEnterPoint.Checked = bEnterCP
         UsrctlRadiusGrp1.UsrctlRefPointXY1.rdoEnterPoint.Checked = bEnterRad
@@ -305,7 +306,7 @@ Public Class ChArcCenterRadPts
             Else
                 xSP = Val(UsrctlRefPointXYZ1.txtEasting.Text)
                 ySP = Val(UsrctlRefPointXYZ1.txtNorthing.Text)
-                zSP = Val(UsrctlRefPointXYZ1.txtElevation.Text)
+                If Len(UsrctlRefPointXYZ1.txtElevation.Text) > 0 Then zSP = Val(UsrctlRefPointXYZ1.txtElevation.Text) Else zSP = -99999
                 xSP = Val(Format(xSP, "0.0000"))
                 ySP = Val(Format(ySP, "0.0000"))
                 zSP = Val(Format(zSP, "0.0000"))
@@ -329,7 +330,7 @@ Public Class ChArcCenterRadPts
             Else
                 xEP = Val(UsrctlRefPointXYZ2.txtEasting.Text)
                 yEP = Val(UsrctlRefPointXYZ2.txtNorthing.Text)
-                zEP = Val(UsrctlRefPointXYZ2.txtElevation.Text)
+                If Len(UsrctlRefPointXYZ2.txtElevation.Text) > 0 Then zEP = Val(UsrctlRefPointXYZ2.txtElevation.Text) Else zEP = -99999
                 xEP = Val(Format(xEP, "0.0000"))
                 yEP = Val(Format(yEP, "0.0000"))
                 zEP = Val(Format(zEP, "0.0000"))
@@ -467,6 +468,7 @@ Public Class ChArcCenterRadPts
         If retCode = 1 Then
             strTagValue = tagForm.TagValue
         End If
+        tagForm.Dispose()
     End Sub
 
     ''' <summary>
