@@ -118,7 +118,7 @@ Public Class ChArcTangentToLineAtPoint
         txtEndElev.Text = sElev1
         UsrctlSelectLineID1.chkEnterActive.Checked = False
         UsrctlCurvature1.UsrctlSelectArcID1.chkEnterActive.Checked = False
-        UsrctlRefPointXY1.chkEnterActive.Checked = False
+        UsrctlRefPointXY2.chkEnterActive.Checked = False
         UsrctlSelectLineID1.txtLineID.Focus()
         strTagValue = ""
         If (bTempGraphics) Then
@@ -638,6 +638,7 @@ Public Class ChArcTangentToLineAtPoint
         If (ret = System.Windows.Forms.DialogResult.OK) Then
             strTagValue = oEditTags.TagValue
         End If
+        oEditTags.Dispose()
 
     End Sub
     ''' <summary>
