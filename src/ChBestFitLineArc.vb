@@ -600,6 +600,7 @@ Public Class ChBestFitLineArc
             nFileNum = FreeFile()
 
             FileOpen(nFileNum, theEditFile, OpenMode.Input)
+            Try
 
             ' 99 stops the fit-type handler from clearing the grid while the saved fit type is
             ' restored.
@@ -757,6 +758,11 @@ Public Class ChBestFitLineArc
 
             Next i
             FileClose(nFileNum)
+            Catch ex As Exception
+                FileClose(nFileNum)
+                skipMsg = 0
+                Throw
+            End Try
             ' After recalling a line fit with a reference chain and at least one row, the chain
             ' box is locked.
             If cboTypeOfFit.SelectedIndex = 0 And UsrctlSelectChainID1.txtRefChain.Text.Length > 0 And nNoElms > 0 Then
