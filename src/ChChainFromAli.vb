@@ -268,9 +268,9 @@ Public Class ChChainFromAli
                     MsgBox("Error Reading Point Data - the following line should have X,Y,Z Coordinates:" & vbCrLf & char1)
                 Else
                     ' Rounds to four decimals. Example: 123.456789 becomes 123.4568.
-                    dBuf1 = Val(Format(Val(ptTOLData(0)), "0.0000"))
-                    dBuf2 = Val(Format(Val(ptTOLData(1)), "0.0000"))
-                    dBuf3 = Val(Format(Val(ptTOLData(2)), "0.0000"))
+                    dBuf1 = CDbl(Format(Val(ptTOLData(0)), "0.0000"))
+                    dBuf2 = CDbl(Format(Val(ptTOLData(1)), "0.0000"))
+                    dBuf3 = CDbl(Format(Val(ptTOLData(2)), "0.0000"))
                     sPtCode = ptTOLData(3)
 
                     ' And binds tighter than Or, so this reads as: empty list, Or (P And Not
