@@ -277,11 +277,11 @@ Public Class ChLineAtStationAndDirection
         ' alignment at the given station.
         lRetVal = ptatStationOffset(dXpnt, dYpnt, dZpnt, iSlpRat, madSta, c, iLenFil, szFilename, iLenAliFil, szAliFilename, iLenMsg, szRetMsg)
         If lRetVal >= 0 Then
-            ' Format follows the current culture, but Val reads only a period as the decimal
-            ' point, so this rounding assumes a period separator. 1234.56789 becomes 1234.5679.
-            dXpnt = Val(Format(dXpnt, "0.0000"))
-            dYpnt = Val(Format(dYpnt, "0.0000"))
-            dZpnt = Val(Format(dZpnt, "0.0000"))
+            ' Val reads only a period as the decimal point, so the text is formatted with the
+            ' invariant culture before rounding. 1234.56789 becomes 1234.5679.
+            dXpnt = Val(dXpnt.ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture))
+            dYpnt = Val(dYpnt.ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture))
+            dZpnt = Val(dZpnt.ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture))
             ' The station point is computed and passed on even when this box is clear; the check
             ' only decides whether it is stored.
             If Me.chkPoint.Checked Then
@@ -292,6 +292,9 @@ Public Class ChLineAtStationAndDirection
             End If
         Else
             MsgBox(szRetMsg)
+            If Dir(szFilename, FileAttribute.Normal) <> "" Then
+                Kill(szFilename)
+            End If
             Exit Sub
         End If
         'delete file
@@ -370,6 +373,7 @@ Public Class ChLineAtStationAndDirection
         If iResults = Windows.Forms.DialogResult.OK Then
             strTagValue = editTags.TagValue
         End If
+        editTags.Dispose()
     End Sub
     ''' <summary>
     ''' Handles the view's messages 1025 to 1028, which are WM_USER + 1 to + 4.
