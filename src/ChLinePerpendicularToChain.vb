@@ -359,6 +359,7 @@ FinishUp:
         If RetVal = 1 Then
             strTagValue = X.TagValue
         End If
+        X.Dispose()
     End Sub
 
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
