@@ -211,9 +211,9 @@ Public Class ChLineSegmentParallelToChain
                         newX = Val(UsrctlOffsetGrp1.UsrctlRefPointXY1.txtNorthing.Text)
                         ' This rounds to four places, so 1234.56789 becomes 1234.5679, matching
                         ' the 4-place precision used for picked coordinates.
-                        newY = Val(Format(newY, "0.0000"))
-                        newX = Val(Format(newX, "0.0000"))
-                        newX = Val(Format(newX, "0.0000"))
+                        newY = Math.Round(newY, 4, MidpointRounding.AwayFromZero)
+                        newX = Math.Round(newX, 4, MidpointRounding.AwayFromZero)
+                        newX = Math.Round(newX, 4, MidpointRounding.AwayFromZero)
                     End If
                 End If
                 'Calculate the offset distance between the two Chain Segments
@@ -274,9 +274,9 @@ Public Class ChLineSegmentParallelToChain
                     ' A line without exactly four fields is reported and skipped. The loop goes on
                     ' with the next line.
                     If UBound(vPnt) = 3 Then
-                        newY = Val(Format(Val(vPnt(0)), "0.0000"))         'String Line Offset
-                        newX = Val(Format(Val(vPnt(1)), "0.0000"))         'String Station Pt 1
-                        dNewZ = Val(Format(Val(vPnt(2)), "0.0000"))
+                        newY = Math.Round(Val(vPnt(0)), 4, MidpointRounding.AwayFromZero)         'String Line Offset
+                        newX = Math.Round(Val(vPnt(1)), 4, MidpointRounding.AwayFromZero)         'String Station Pt 1
+                        dNewZ = Math.Round(Val(vPnt(2)), 4, MidpointRounding.AwayFromZero)
                         sRelDirection = vPnt(3)
                         ' sTemp1 is empty only while the first point is being read.
                         If Len(sTemp1) <= 0 Then
@@ -426,6 +426,7 @@ Public Class ChLineSegmentParallelToChain
         If dResult = Windows.Forms.DialogResult.OK Then
             strTagValue = TagForm.TagValue
         End If
+        TagForm.Dispose()
     End Sub
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         Dim lCtr As Integer
