@@ -312,7 +312,7 @@ Public Class ChLineThruPointAtDirection
         iChnID = 0
         iChnElm = 0
 
-        iRes = LineThruPnt(X1, Y1, Z1, X2, Y2, Z2, X4, Y4, Z4, Dist1, Dist2, iOpt1, iOpt2, iLenAng, Direction, iCommand, iChnID, iChnElm, iLenFil, sFilename, iLenMsg, sRetMsg)
+        iRes = LineThruPnt(X1, Y1, Z1, X2, Y2, Z2, X4, Y4, Z4, Dist1, Dist2, iOpt1, iOpt2, iLenAng, sDirection, iCommand, iChnID, iChnElm, iLenFil, sFilename, iLenMsg, sRetMsg)
 
         ' A negative result means LineThruPnt failed; nothing is added, and only its message is
         ' shown.
