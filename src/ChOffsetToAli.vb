@@ -311,10 +311,11 @@ Public Class ChOffsetToAli
                         dBegElv = dPrevZ1
                         nPrevCurvePntChnNum = -1
                     End If
-                    ' The first "P" after a curve run closes it. Its Z becomes dEndElv and marks
-                    ' the run for the elevation fix below.
+                    ' The first "P" after a curve run closes it. Its Z becomes dEndElv, and the
+                    ' elevation before a next curve, and marks the run for the elevation fix below.
                     If bWasCurve And sFCIType = "P" Then
                         dEndElv = dZ1
+                        dPrevZ1 = dZ1
                         bPrevWasCurve = True
                         bWasCurve = False
                     End If
@@ -392,6 +393,7 @@ Public Class ChOffsetToAli
         Dim kPrefix As String = ""
         ' Point numbering rewinds to the first added point's number so the removed IDs are used
         ' again.
+        If nCurvePntIDs > 0 Then
         GetPrefixAndNumber(asCurvePntIDs(0), kPrefix, lPntNo)
         UsrctlPointID1.txtNumeric.Text = Format(lPntNo)
         If kPrefix = "" Then
@@ -403,6 +405,7 @@ Public Class ChOffsetToAli
                     Exit For
                 End If
             Next nNewChain
+        End If
         End If
         ' The chain number box was only advanced on the Yes path, so its value here is the removed
         ' chain's own number.
