@@ -477,6 +477,7 @@ SkipToNextArrayElement:
                 sTempPtNum = ""
                 ' The first new point's number becomes the next number again, so discarded IDs are
                 ' reused.
+                If nNewPntNdx > 0 Then
                 GetPrefixAndNumber(sCHnActEndPtList(0), sTempPtNum, nTempPrefixNumber)
                 Me.UsrctlPointID1.txtNumeric.Text = Format(nTempPrefixNumber, "")
 
@@ -489,6 +490,7 @@ SkipToNextArrayElement:
                             Exit For
                         End If
                     Next
+                End If
                 End If
 
                 ' The chain number field was only advanced on keep, so it still holds the
