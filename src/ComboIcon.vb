@@ -37,6 +37,7 @@ Public Class ComboIcon : Inherits ComboBox
         mSize = ListaImg1.ImageSize
         mRect = e.Bounds
 
+        Using mBrush As New SolidBrush(e.ForeColor)
         Try
             ' An e.Index of -1 makes Items throw. A non-ComboBoxIconItem item fails this
             ' conversion. Both cases go to the Catch block.
@@ -48,18 +49,19 @@ Public Class ComboIcon : Inherits ComboBox
                 Me.ImageList.Draw(e.Graphics, mRect.Left, mRect.Top, mCBoxIcon.ImageIndex)
                 ' Moves the Text idem x ImageList = what ImageList.ImageSize.Width
 
-                e.Graphics.DrawString(mCBoxIcon.Text, e.Font, New SolidBrush(e.ForeColor), _
+                e.Graphics.DrawString(mCBoxIcon.Text, e.Font, mBrush, _
                                       mRect.Left + mSize.Width, mRect.Top)
             Else
-                e.Graphics.DrawString(mCBoxIcon.Text, e.Font, New SolidBrush(e.ForeColor), mRect.Left, mRect.Top)
+                e.Graphics.DrawString(mCBoxIcon.Text, e.Font, mBrush, mRect.Left, mRect.Top)
             End If
         Catch ex As Exception
             If e.Index <> -1 Then
-                e.Graphics.DrawString(Me.Items(e.Index).ToString, e.Font, New SolidBrush(e.ForeColor), mRect.Left, mRect.Top)
+                e.Graphics.DrawString(Me.Items(e.Index).ToString, e.Font, mBrush, mRect.Left, mRect.Top)
             Else
-                e.Graphics.DrawString(Me.Text, e.Font, New SolidBrush(e.ForeColor), mRect.Left, mRect.Top)
+                e.Graphics.DrawString(Me.Text, e.Font, mBrush, mRect.Left, mRect.Top)
             End If
         End Try
+        End Using
 
         MyBase.OnDrawItem(e)
     End Sub
