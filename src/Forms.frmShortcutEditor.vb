@@ -188,6 +188,8 @@ Public Class frmShortcutEditor
             ReDim aTmpShortcuts(UBound(aSDMSShortcuts))
             ' UBound + 1 is the element count, so UBound 4 copies 5 entries.
             System.Array.Copy(aSDMSShortcuts, aTmpShortcuts, UBound(aSDMSShortcuts) + 1)
+        Else
+            ReDim aTmpShortcuts(-1)
         End If
         ASSIGN_DataSource()
     End Sub
