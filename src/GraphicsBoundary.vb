@@ -41,7 +41,7 @@ Public Class GraphicsExtBoundary
                    ByVal nWidth As Integer, ByVal nPoints As Integer, ByVal dX() As Double, ByVal dY() As Double, _
                    ByVal dZ() As Double, ByVal sChainID As String, ByVal nUserType As Integer, ByVal bPickable As Boolean)
         geName = sName                          'graphic element's name (i.e. data point's number or contour number)
-        geType = grBREAKLINE                    '(3) polyline
+        geType = grEXTBOUNDARY                  '(3) polyline
         geUserType = nUserType                  'type specific to a user instead of the system
         geColor = clr                           'color of the line (pen color)
         geStyle = nStyle                        'line style (PS_SOLID, PS_DASH, PS_DOT, etc...)
@@ -125,7 +125,7 @@ Public Class GraphicsIntBoundary
                    ByVal nWidth As Integer, ByVal nPoints As Integer, ByVal dX() As Double, ByVal dY() As Double, _
                    ByVal dZ() As Double, ByVal sChainID As String, ByVal nUserType As Integer, ByVal bPickable As Boolean)
         geName = sName                          'graphic element's name (i.e. data point's number or contour number)
-        geType = grBREAKLINE                    '(3) polyline
+        geType = grINTBOUNDARY                  '(3) polyline
         geUserType = nUserType                  'type specific to a user instead of the system
         geColor = clr                           'color of the line (pen color)
         geStyle = nStyle                        'line style (PS_SOLID, PS_DASH, PS_DOT, etc...)
