@@ -335,7 +335,7 @@ Public Class GraphicsPolygon
             If i < 0 Then i = 0
             edgeTmp.X1 = ResultPnts(i).X
             edgeTmp.Y1 = ResultPnts(i).Y
-            ReDim tmpResult(7)
+            ReDim tmpResult(2 * i + 1)
             For j = 0 To i
                 edgeTmp.X2 = ResultPnts(j).X
                 edgeTmp.Y2 = ResultPnts(j).Y
@@ -450,7 +450,7 @@ Public Class GraphicsPolygon
             X2 = geRealPoints(i).Y
             dZ(i) = geRealPoints(i).Z
             nTestLn = CInt(geRealPoints(i).Y)
-            If i < 3 Then
+            If i < 3 AndAlso i + 1 < geNumPoints Then
                 nTestY = CInt(geRealPoints(i + 1).Y)
                 If nTestLn = nTestY And nTestLn = 3534 Then
                     nTestLn = 1
@@ -469,6 +469,7 @@ Public Class GraphicsPolygon
                     geScreenPoints(i).X = CInt(dZ(i))
                     geScreenPoints(i).Y = CInt(X2)
                     geScreenZ(i) = CInt(X1)
+                    dZ(i) = X1
             End Select
             If X2 > maxlmt Then maxlmt = CInt(X2)
             If X2 < minlmt Then minlmt = CInt(X2)
@@ -636,15 +637,14 @@ Public Class GraphicsPolygon
             Else
                 If nRenderMode = 1 Or nRenderMode = 2 Or nRenderMode = 3 Then fp.Unlock(True)
                 ' Only consecutive points are joined, so an outline shows closed only when its
-                ' last point repeats the first. geClipped ends holding the result for the last
-                ' segment, which InWin and NearPoint read.
+                ' last point repeats the first. geClipped keeps the result of the outline clip,
+                ' which InWin and NearPoint read.
                 For i = 0 To geNumPoints - 2
                     nStartC = geScreenPoints(i).X
                     nEndB = geScreenPoints(i).Y
                     nEndC = geScreenPoints(i + 1).X
                     nEndD = geScreenPoints(i + 1).Y
-                    geClipped = ClipLine(geScreenPoints(i).X, geScreenPoints(i).Y, geScreenPoints(i + 1).X, geScreenPoints(i + 1).Y, nScrLeft, nScrTop, nScrLeft + nScrWidth, nScrTop + nScrHeight, nStartC, nEndB, nEndC, nEndD)
-                    If Not geClipped Then
+                    If Not ClipLine(geScreenPoints(i).X, geScreenPoints(i).Y, geScreenPoints(i + 1).X, geScreenPoints(i + 1).Y, nScrLeft, nScrTop, nScrLeft + nScrWidth, nScrTop + nScrHeight, nStartC, nEndB, nEndC, nEndD) Then
                         g.DrawLine(curPen, nStartC, nEndB, nEndC, nEndD)
                     End If
                 Next
