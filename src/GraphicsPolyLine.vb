@@ -197,7 +197,7 @@ Public Class GraphicsPolyLine
                         ' Equal depth passes, so a later element overdraws an earlier one at the
                         ' same depth.
                         If (nZ >= zBuffer(nIndex)) Then
-                            If (nDaY > nDaX) Then
+                            If (Math.Abs(nDaY) > Math.Abs(nDaX)) Then
                                 ' The Integer assignment rounds half to even. Width 3 at nX 100
                                 ' gives 98.5 → 98, painting 98 to 100; width 1 gives 99.5 → 100.
                                 nPenWidth = nX - (geWidth / 2)
