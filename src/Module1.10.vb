@@ -113,7 +113,8 @@ Partial Module Module1
         Dim strLine As String
         Dim max_obs_segs As Short
 
-        ' Any error skips to closing the files, leaving the .OBS file only partly written.
+        ' Any error skips to closing the files, leaving the .OBS file only partly written, and is
+        ' then passed on to the caller.
         On Error GoTo EndRoutine
         nFileEdited = FreeFile()
 
@@ -359,10 +360,12 @@ Partial Module Module1
         End If
 
 EndRoutine:
+        Dim exWrite As Exception = Err.GetException()
         If nFileNo > 0 Then
             FileClose(nFileNo)
         End If
         FileClose(nFileEdited)
+        If exWrite IsNot Nothing Then Throw exWrite
 
     End Sub
 
@@ -443,7 +446,7 @@ EndRoutine:
                     strHorDist = Trim(Format(dOffset(i), "#####0.00"))
                     strStationing = strStation(i)
 
-                    If strHeight = CStr(0.0) Then
+                    If CDbl(strHeight) = 0 Then
                         strHeight = "     "
                     End If
 
