@@ -44,6 +44,7 @@ Partial Module Module1
                     PrintLine(iComp, sComment)
                     sComment = LineInput(iobSearchFile)
                 Loop
+                PrintLine(iComp, sComment)
             End If
         Else
             ' With no earlier file, a new G 00 header naming gsTempJob is written.
@@ -91,9 +92,9 @@ Partial Module Module1
                 End If
 
 
-                If szEW = CStr(0.0) Then szEW = "     "
-                If szNS = CStr(0.0) Then szNS = "     "
-                If szEL = CStr(0.0) Then szEL = "     "
+                If Val(szEW) = 0 Then szEW = "     "
+                If Val(szNS) = 0 Then szNS = "     "
+                If Val(szEL) = 0 Then szEL = "     "
                 sTemp = "G 02"
                 ' With four decimals the easting field is one character wider (14 against 13) so
                 ' the columns still line up; for example, 11186.7 at three decimals is
@@ -114,6 +115,7 @@ Partial Module Module1
         Next Index
 ' Any error comes here, and both files are closed with whatever lines were already written.
 L0:
+        If iComp = 0 Then FileClose(iobTempJobFile)
         If iobSearchFile > 0 Then FileClose(iobSearchFile)
         FileClose(iComp)
     End Sub
