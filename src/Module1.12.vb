@@ -378,7 +378,7 @@ Partial Module Module1
                                 ' With nCurveFirst = 0 and the group starting at row 10, n1 is now
                                 ' 12 and rows 11 and 12 are written here. Row 10 was already
                                 ' written as a line above.
-                                nEnd = n1 - 1 - nCurveFirst
+                                nEnd = n1 - 1
                                 For x = nEnd To n1
                                     If gfXYZEasting(OBSint(x, 1)) <> 0 And gfXYZNorthing(OBSint(x, 1)) <> 0 _
                                        And gfXYZEasting(OBSint(x, 2)) <> 0 And gfXYZNorthing(OBSint(x, 2)) <> 0 Then
@@ -457,16 +457,16 @@ Partial Module Module1
                         ' nCurveFirst is read again from its start point.
                         bFoundErr = False
                         nIdx0 = n1
-                        ' A start index of 0 means the row has no start point, so the previous
-                        ' row's start is used instead.
-                        If OBSint(n1, 1) = 0 Then
+                        ' A start index of 0, or a start point with a zero coordinate, means the
+                        ' row has no usable start point, so the previous row's start is used instead.
+                        If OBSint(n1, 1) = 0 Or gfXYZEasting(OBSint(n1, 1)) = 0 Or gfXYZNorthing(OBSint(n1, 1)) = 0 Then
                             nIdx0 = n1 - 1
                         End If
                         nIdx1 = n1
 
                         ' Skips rows with no end point to reach the first row that has one. The
                         ' line then bridges across the rows in between.
-                        Do While OBSint(n1, 2) = 0
+                        Do While OBSint(n1, 2) = 0 Or gfXYZEasting(OBSint(n1, 2)) = 0 Or gfXYZNorthing(OBSint(n1, 2)) = 0
                             n1 = n1 + 1
                         Loop
                         nIdx1 = n1
