@@ -350,6 +350,16 @@ WriteHAGeoFile_Err:
 
                                 Next
 
+                                gsXYZPointColor(destindex) = Nothing
+                                gsXYZSymbol(destindex) = Nothing
+                                gsXYZSymbolSize(destindex) = Nothing
+                                gsXYZTextColor(destindex) = Nothing
+                                gsXYZFont(destindex) = Nothing
+                                gsXYZFontSize(destindex) = Nothing
+                                gsXYZDisplay(destindex) = Nothing
+                                gsXYZAttrib(destindex) = Nothing
+                                gsXYZUseCurrent(destindex) = Nothing
+
 
                                 ' Segments after the project segments hold point indexes that
                                 ' moved up by one with the shift, so columns 1 and 2 are raised to
