@@ -296,10 +296,11 @@ Partial Module Module1
         If Dir(strAliFileName) <> "" Then
             FileIndex = FreeFile()
             FileOpen(FileIndex, strAliFileName, OpenMode.Input)
+            Try
             line_in = UCase(LineInput(FileIndex))
             ' IsFileOpened becomes True at the first line after the run of PI or POT records,
             ' ending the search, so only the first run counts.
-            Do While Not (EOF(FileIndex) Or IsFileOpened = True)
+            Do While Not (IsFileOpened = True)
                 Dim DataAraay As String()
                 Dim nUpper As Integer
                 DataAraay = Split(line_in, ",")
@@ -328,9 +329,15 @@ Partial Module Module1
                         IsFileOpened = True
                     End If
                 End If
+                If EOF(FileIndex) Then Exit Do
                 line_in = UCase(LineInput(FileIndex))
             Loop
+            Catch ex As Exception
+                ' An empty file or a record that cannot be read ends the search; the stations
+                ' found so far are kept.
+            Finally
             FileClose(FileIndex)
+            End Try
         End If
         ' Returns 0 when at least one station was read and -1 otherwise, including when the file
         ' does not exist; both strings are then empty.
@@ -528,7 +535,7 @@ Partial Module Module1
                 strtemp = strtemp & aryStr(I) & ","
             End If
         Next I
-        strtemp = Mid(strtemp, 1, Len(strtemp) - 1)
+        If Len(strtemp) > 0 Then strtemp = Mid(strtemp, 1, Len(strtemp) - 1)
     End Sub
 
     Sub GetPrefixAndNumber(ByVal sValue As String, ByRef sPrefix As String, ByRef nNumber As Integer)
