@@ -451,7 +451,10 @@ Partial Module Module1
         Dim strFullPath As String
         strFullPath = gsHAPath(nIndex) & gsHAName(nIndex)
         If Dir(strFullPath, FileAttribute.Normal) <> "" Then
+            On Error Resume Next
             FileOpen(nFileNum, strFullPath, OpenMode.Input)
+            If Err.Number <> 0 Then Exit Sub
+            On Error GoTo Errhand
         Else
             Exit Sub
         End If
