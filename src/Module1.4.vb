@@ -88,8 +88,8 @@ Partial Module Module1
                     If tstacolor = durcolor Then
                         ' A segment colour equal to the background would not show, so its OLE
                         ' value is inverted. Example: white, OLE 16777215, gives -16777216, which
-                        ' FromArgb reads as opaque black.
-                        tstacolor = System.Drawing.Color.FromArgb(CInt(-1 - Val(System.Drawing.ColorTranslator.ToOle(tstacolor))))
+                        ' FromOle reads as black.
+                        tstacolor = System.Drawing.ColorTranslator.FromOle(CInt(-1 - Val(System.Drawing.ColorTranslator.ToOle(tstacolor))))
                     End If
 
 
@@ -364,7 +364,7 @@ Partial Module Module1
                             intOBSindx = intOBSindx + ptaelev - 1 - tstaelev
                             If boolarc = False And boolreverse = False Then
                                 'non curved portion
-                                intNumOBSpts = intOBSindx - 1 - tstaelev
+                                intNumOBSpts = intOBSindx - 1
                                 For p1 = intNumOBSpts To intOBSindx
                                     'skip any missing points
                                     If Not (gfXYZEasting(OBSint(p1, 1)) = 0 Or gfXYZNorthing(OBSint(p1, 1)) = 0 Or gfXYZEasting(OBSint(p1, 2)) = 0 Or gfXYZNorthing(OBSint(p1, 2)) = 0 Or gsXYZDisplay(OBSint(p1, 1)) < 0 Or gsXYZDisplay(OBSint(p1, 2)) < 0) Then
