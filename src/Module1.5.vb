@@ -35,8 +35,8 @@ Partial Module Module1
             sFrom = Trim(VB.Mid(sRecord2, 2, 8))
             sTo = Trim(VB.Mid(sRecord2, 20, 8))
 
-            For k = 1 To nPts
-                ' Station names are matched against slots 1 to nPts. If a name repeats, the last
+            For k = 0 To nPts - 1
+                ' Station names are matched against slots 0 to nPts - 1. If a name repeats, the last
                 ' match wins; an unmatched name leaves that end of the line as it was.
                 If gsStation(k) = sFrom Then glsalines(nLSAIndex, 1) = k
                 If gsStation(k) = sTo Then glsalines(nLSAIndex, 2) = k
@@ -233,13 +233,16 @@ readErr:
 
         cmbFeature.Items.Clear()
         Dim sTemp As String = ""
-        Do Until EOF(tp)
-            s = LineInput(tp)
+        Dim bDone As Boolean = False
+        Do Until bDone
+            If EOF(tp) Then
+                ' An empty header after the last line files any pending name.
+                s = "[]"
+                bDone = True
+            Else
+                s = LineInput(tp)
+            End If
             If VB.Left(s, 1) = "[" Then
-                ' The type letter is the character after the first space in the header. nType 0
-                ' accepts every section, 1 accepts only P sections and 2 accepts only C sections.
-                If (nType = OBS Or (nType = PTS And (Mid(s, InStr(1, s, " ") + 1, 1) = "P"))) Or _
-                   (nType = 2 And (Mid(s, InStr(1, s, " ") + 1, 1) = "C")) Then
                     'if Not tin then add to combo 
                     If sTemp <> "" Then
 
@@ -316,9 +319,15 @@ readErr:
                     End If
                     ' The section name is held without its brackets until one of two things files
                     ' it. Either its LongDescription line arrives, which appends " - " and the
-                    ' text, or the next accepted header files it bare.
-                    sTemp = Mid(s, 2, Len(s) - 2)
-                End If
+                    ' text, or the next header files it bare. A rejected header holds nothing.
+                    ' The type letter is the character after the first space in the header. nType 0
+                    ' accepts every section, 1 accepts only P sections and 2 accepts only C sections.
+                    If (nType = OBS Or (nType = PTS And (Mid(s, InStr(1, s, " ") + 1, 1) = "P"))) Or _
+                       (nType = 2 And (Mid(s, InStr(1, s, " ") + 1, 1) = "C")) Then
+                        sTemp = Mid(s, 2, Len(s) - 2)
+                    Else
+                        sTemp = ""
+                    End If
             ElseIf VB.Left(s, 15) = "LongDescription" Then
                 If sTemp <> "" Then
                     nSpacePosition = InStr(1, s, "=")
@@ -473,14 +482,20 @@ readErr:
         counter = 0
 
         For j = 1 To nNumHA
-            ' Entries whose folder differs from the current job path, ignoring case, are cleared
-            ' and taken off the count.
+            ' Entries whose folder differs from the current job path, ignoring case, are removed,
+            ' later entries move down, and the freed slots at the end are cleared.
             If UCase(gsHAPath(j)) <> UCase(gsJobPath) Then
                 counter = counter + 1
-                gsHAPath(j) = ""
-                gsHAName(j) = ""
-                gnHADisplay(j) = 0
+            ElseIf counter > 0 Then
+                gsHAPath(j - counter) = gsHAPath(j)
+                gsHAName(j - counter) = gsHAName(j)
+                gnHADisplay(j - counter) = gnHADisplay(j)
             End If
+        Next j
+        For j = nNumHA - counter + 1 To nNumHA
+            gsHAPath(j) = ""
+            gsHAName(j) = ""
+            gnHADisplay(j) = 0
         Next j
         nNumHA = nNumHA - counter
     End Sub
@@ -513,8 +528,9 @@ readErr:
         Dim p As Integer
 
         p = FreeFile()
-        ' There is no error handler here, so a missing file or bad line raises to the caller.
+        ' A missing file or bad line raises to the caller; an opened file is closed first.
         FileOpen(p, CSVfileIn, OpenMode.Input)
+        Try
         Do Until EOF(p)
             x = LineInput(p)
             ' Lines without a comma are skipped. The format is name, northing, easting, so
@@ -527,6 +543,7 @@ readErr:
             nXYZ = nXYZ + 1
             gsXYZName(nXYZ) = Trim(Mid(x, 1, nCommaPosition1 - 1))
             nCommaPosition2 = InStr(nCommaPosition1 + 1, x, ",")
+            If nCommaPosition2 = 0 Then nCommaPosition2 = Len(x) + 1
             ' Val stops reading at the next comma. Example: "P1, 1000.5, 2000.25" gives name P1,
             ' northing 1000.5 and easting 2000.25.
             gfXYZNorthing(nXYZ) = Val(Trim(Mid(x, nCommaPosition1 + 1, nCommaPosition2 - 1)))
@@ -547,13 +564,15 @@ readErr:
             End If
 skiptoLoop:
         Loop
-        FileClose(p)
+        Finally
+            FileClose(p)
+        End Try
 
         For i = 1 To View.MaxDrawWin
             If View.Item(i) Is Nothing Then
                 'do nothing
             Else
-                View.Item(i).CWBSetRealWorldBounds(minE, minN, minZ, maxE, maxN, minZ)
+                View.Item(i).CWBSetRealWorldBounds(minE, minN, minZ, maxE, maxN, maxZ)
             End If
         Next
 
