@@ -307,7 +307,7 @@ NoData:
                     ' Symbols are drawn at elevation 0 whatever field 5 holds.
                     win.CWBPoint(x, y, 0, nChainSymbol, 1, cc, 0, nPointWeight, "", "", sAnnFont, nAnnSize, cc, "", 1, True)
                 ElseIf sString(2) = "Line" Then
-                    If str_elements < 6 Then GoTo get_next_line
+                    If str_elements < 8 Then GoTo get_next_line
                     x2 = Val(sString(6))
                     y2 = Val(sString(7))
                     z2 = Val(sString(8))
@@ -367,7 +367,7 @@ get_next_line:
 		
         Exit Sub
 err_:
-        Resume Next
+        FileClose(nAnnotateFID)
     End Sub
 	
     Public Sub ReadJob()
