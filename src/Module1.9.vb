@@ -57,6 +57,7 @@ Partial Module Module1
                 nLS = theProcessorSettings.GeomPointSymbol
             End If
             lcolor = nHighlightColor
+            clr = ColorTranslator.FromOle(nHighlightColor)
         Else
             nHSize = 1
 
@@ -171,6 +172,7 @@ Partial Module Module1
             End If
             nLS = theProcessorSettings.PointSymbol
             lcolor = nHighlightColor
+            clr = ColorTranslator.FromOle(nHighlightColor)
         Else
             nHSize = 1
             fSymbSize = 1
