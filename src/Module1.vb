@@ -439,7 +439,9 @@ Partial Module Module1
         ReDim obsString(0)
 		
 		
+		Err.Clear()
 		FileOpen(1, View.cmReportsOpen.FileName, OpenMode.Input)
+		If Err.Number <> 0 Then Exit Sub
 		
 		
 		nOBSIndex = 1
@@ -516,6 +518,7 @@ Partial Module Module1
         Dim obscount As Integer
         Dim nPrevSegCnt As Integer
         Dim fileNum As Integer
+        Dim sPending As String = ""
 
         Dim obscnt() As Integer
         ReDim obscnt(42000)
@@ -553,8 +556,14 @@ Partial Module Module1
         AllTags = ""
 		
         On Error GoTo OBSReadError
-        Do While EOF(fileNum) <> True
-            obsline = LineInput(fileNum)
+        Do While EOF(fileNum) <> True Or sPending <> ""
+            ' A line read ahead while looking for a continuation is handled before the next one.
+            If sPending <> "" Then
+                obsline = sPending
+                sPending = ""
+            Else
+                obsline = LineInput(fileNum)
+            End If
             'Initializes the units contained in OBS file - must occur
             Dim strUnits As String
             ' The first UL: value of F or M fixes the units for this read. A later UL: with a
@@ -646,10 +655,13 @@ Partial Module Module1
 				Do 
 					'lines containing long decimal portions exceeding 2 lines
 					'Leica instruments have this problem '8/15/03
-					If Right(obsline, 1) = "," Then
-						vx = LineInput(1)
+					If Right(obsline, 1) = "," And Not EOF(fileNum) Then
+						vx = LineInput(fileNum)
 						If Left(vx, 4) = "F 02" Then
 							obsline = obsline & Mid(vx, 6, Len(vx) - 5)
+						Else
+							sPending = vx
+							Exit Do
 						End If
 					Else
 						Exit Do
@@ -685,6 +697,8 @@ Partial Module Module1
 		Loop 
 		
 		FileClose(fileNum)
+OBSReadDone:
+		On Error Resume Next
 		
 		'removes missing blank record which causes error
 		If OBSsegcnt > nPrevSegCnt Then
@@ -724,10 +738,10 @@ Partial Module Module1
         End If
 OBSReadExit:
         Exit Sub
-' An error inside the read loop lands here, skipping the segment total and the point linking.
+' An error inside the read loop lands here; the segments read so far are still totalled and linked.
 OBSReadError:
         FileClose(fileNum)
 
-        Resume OBSReadExit
+        Resume OBSReadDone
     End Sub
 End Module
