@@ -238,6 +238,7 @@ Public Class PtAlongChain
         If result = Windows.Forms.DialogResult.OK Then
             strTagValue = freTags.TagValue
         End If
+        freTags.Dispose()
     End Sub
 
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
