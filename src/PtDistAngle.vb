@@ -250,6 +250,7 @@ Public Class PtDistAngle
         sAngType = UsrctlAngle1.txtAngle.Text
         sMsgTest = EliminateSpaces(sAngType, "LeadTrailing")
         lAngLen = Len(sMsgTest)
+        sAngType = sMsgTest
 
         sFeaCode = ""
         ' Index 0 means no feature code. Otherwise the code is the item text before the first
@@ -306,6 +307,7 @@ Public Class PtDistAngle
                 strTagValue = .TagValue
             End If
         End With
+        tagform.Dispose()
     End Sub
 
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
