@@ -288,6 +288,7 @@ Public Class PtDistDirection
         If iStat = DialogResult.OK Then
             strTagValue = frmTags.TagValue
         End If
+        frmTags.Dispose()
     End Sub
 
     ''' <summary>
