@@ -154,7 +154,7 @@ Public Class PtInsectChainAli
             ' Use the ID to get the coordinates for the intersection point.
             iType1 = 0
             lPointNdx = FindPoint(UsrctlRefPointXY1.UsrctlSelectPointID1.txtPointID.Text, iType1, lPointIndex, dX2, dY2, dZ2)
-            If Not lPointNdx Then
+            If lPointNdx = 0 Then
                 MsgBox("The Reference Point ID does not exist.")
                 Exit Sub
             End If
@@ -239,6 +239,7 @@ Public Class PtInsectChainAli
                 MultSolutions.ShowDialog()
 
                 If lSolution = 0 Then
+                    If Dir(sElemName, FileAttribute.Normal) <> "" Then Kill(sElemName)
                     Exit Sub
                 ElseIf lSolution = 2 Then
                     dZ1 = dZ2
