@@ -218,8 +218,13 @@ Public Class PtInsectTwoAlis
             sWriteFileType, 1)
         ' Second alignment.
         sWriteFileType = "Append"
-        lNumErrs = WriteHAGeoFile(sFileName, CStr(UsrctlSelectAlign2.cboAlignment.SelectedItem), _
+        lNumErrs = lNumErrs + WriteHAGeoFile(sFileName, CStr(UsrctlSelectAlign2.cboAlignment.SelectedItem), _
             sWriteFileType, 2)
+        If lNumErrs <> 0 Then
+            MsgBox("The alignment geometry could not be written.")
+            If Dir(sFileName) <> "" Then Kill(sFileName)
+            Exit Sub
+        End If
 
         ' The wait cursor is restored at the end on both the success and the failure path.
         Me.Cursor = Cursors.WaitCursor
@@ -242,12 +247,12 @@ Public Class PtInsectTwoAlis
             Else
                 ' The elevation is rounded to four decimals, for example 12.345678 becomes
                 ' 12.3457.
-                dElev = Val(Format(Val(txtElevation.Text), "0.0000"))
+                dElev = Math.Round(Val(txtElevation.Text), 4, MidpointRounding.AwayFromZero)
             End If
 
             'Format Output of Coords as 4 Digit Decimal
-            dEast = Val(Format(dEast, "0.0000"))
-            dNorth = Val(Format(dNorth, "0.0000"))
+            dEast = Math.Round(dEast, 4, MidpointRounding.AwayFromZero)
+            dNorth = Math.Round(dNorth, 4, MidpointRounding.AwayFromZero)
 
             'Add point information to tags'
             strTagValue = ("CM:COGO GENERATED POINT - POINT AT INTERSECTION OF TWO ALIGNMENTS" _
@@ -299,6 +304,7 @@ Public Class PtInsectTwoAlis
             strTagValue = EditTagsForm.TagValue
 
         End If
+        EditTagsForm.Dispose()
 
     End Sub
 
@@ -353,8 +359,8 @@ Public Class PtInsectTwoAlis
                 For Item = 0 To (Index.Count - 1)
                     If UsrctlRefPointXY1.chkDigitizeActive.Checked Then
                         ' Use digitized point to set northing and easting textboxes in controlref point xy. 
-                        UsrctlRefPointXY1.txtNorthing.Text = Format(Val(Index.Y1(Item)), "0.0000")
-                        UsrctlRefPointXY1.txtEasting.Text = Format(Val(Index.X1(Item)), "0.0000")
+                        UsrctlRefPointXY1.txtNorthing.Text = Val(Index.Y1(Item)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                        UsrctlRefPointXY1.txtEasting.Text = Val(Index.X1(Item)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
 
                     End If
                 Next
