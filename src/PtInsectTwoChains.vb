@@ -165,7 +165,8 @@ Public Class PtInsectTwoChains
         ' space, for example "ABC description" gives "ABC".
         If UsrctlFeatureCode1.cboFeatureCode.SelectedIndex > 0 Then
             sText = UsrctlFeatureCode1.cboFeatureCode.Items.Item(UsrctlFeatureCode1.cboFeatureCode.SelectedIndex)
-            sFeatureCode = Mid(sText, 1, InStr(1, sText, " ") - 1)
+            sFeatureCode = sText
+            If InStr(1, sText, " ") > 0 Then sFeatureCode = Mid(sText, 1, InStr(1, sText, " ") - 1)
         End If
 
         ' Both chains go into one work file: the first write creates or truncates it, the second
@@ -309,7 +310,7 @@ exit1:
                 ElseIf UsrctlSelectChainID1.chkEnterActive.Checked Or UsrctlSelectChainID2.chkEnterActive.Checked Then
 
                     k = FindChainIndex(theSelect.ChainID(lNdx))
-                    If k > 0 Then
+                    If k >= 0 Then
                         View.StatusBar1.Items(0).Text = "Accept/Reject:"
                         View.StatusBar1.Items(1).Text = "Chain # " & OBStag(k, 1)
                         View.StatusBar1.Items(2).Text = "Feature =" & OBStag(k, 0)
