@@ -149,7 +149,7 @@ Public Class PtStaOff
         If UsrctlFeatureCode1.cboFeatureCode.SelectedIndex > 0 Then
             sFC = UsrctlFeatureCode1.cboFeatureCode.Items(UsrctlFeatureCode1.cboFeatureCode.SelectedIndex)
             ' Keeps the text before the first space. For example, "EP Edge" gives "EP".
-            sGMCode = Mid(sFC, 1, InStr(1, sFC, " ") - 1)
+            sGMCode = Split(sFC, " ")(0)
         End If
 
         Dim lStnOff As Short = 1
@@ -230,6 +230,7 @@ Public Class PtStaOff
             Case Windows.Forms.DialogResult.OK
                 strTagValue = frmEditTags.TagValue
         End Select
+        frmEditTags.Dispose()
 
     End Sub
 
