@@ -524,6 +524,9 @@ Public Class PtTangOffArc
             ' them away.
             bTempGraphics = True
             If Dir(sLnStr) <> "" Then Kill(sLnStr)
+        Else
+            MsgBox(sGMCode)
+            If Dir(sLnStr) <> "" Then Kill(sLnStr)
         End If
     End Sub
 
