@@ -341,10 +341,10 @@ Partial Public Class PtTangOnArc
             End If
 
             ' Rounding to four decimals goes through text, e.g. 1234.567891 becomes 1234.5679.
-            dbX = Val(Format(dbX, "0.0000"))
-            dbY = Val(Format(dbY, "0.0000"))
-            dX1 = Val(Format(dX1, "0.0000"))
-            dFrom1 = Val(Format(dFrom1, "0.0000"))
+            dbX = Val(dbX.ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture))
+            dbY = Val(dbY.ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture))
+            dX1 = Val(dX1.ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture))
+            dFrom1 = Val(dFrom1.ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture))
 
             ' The generated-point note is put in front of any tags from Edit Tags, separated by
             ' "~". It is cleared after the point is added, so the next Apply starts with no tags.
@@ -639,8 +639,8 @@ Partial Public Class PtTangOnArc
             myChains = SelectedElementOf(m)
             For nRet = 0 To myChains.Count - 1
                 If UsrctlRefPointXY1.chkDigitizeActive.Checked = True Then
-                    UsrctlRefPointXY1.txtNorthing.Text = Format(Val(myChains.Y1(nRet)), "0.0000")
-                    UsrctlRefPointXY1.txtEasting.Text = Format(Val(myChains.X1(nRet)), "0.0000")
+                    UsrctlRefPointXY1.txtNorthing.Text = Val(myChains.Y1(nRet)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                    UsrctlRefPointXY1.txtEasting.Text = Val(myChains.X1(nRet)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                 End If
             Next
         End If
