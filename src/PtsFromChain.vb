@@ -210,6 +210,7 @@ Public Class PtsFromChain
                 UsrctlPointID1.txtNumeric.Text = FindNextAlphaNumber("Points", sPtIdName, nCurPt)
             End If
         End If
+        dXs = 0.0 : dYs = 0.0 : dZs = 0.0
         If cboType1.SelectedIndex = 1 Then   'First Point is defined by user
             If Len(UsrctlSelectPointID1.txtPointID.Text) > 0 Then
                 bFound = False
