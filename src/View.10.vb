@@ -197,7 +197,7 @@ Partial Public Class View
                 End If
             Else
                 ' Any nonzero And result counts as True here.
-                If (gsXYZDisplay(xyz_idx) And nDisplayStatus(nActiveWindow + 3)) Then
+                If gsXYZDisplay(xyz_idx) >= 0 AndAlso (gsXYZDisplay(xyz_idx) And nDisplayStatus(nActiveWindow + 3)) Then
                     gsXYZDisplay(xyz_idx) = gsXYZDisplay(xyz_idx) - nDisplayStatus(nActiveWindow + 3)
                 End If
             End If
@@ -258,10 +258,12 @@ Partial Public Class View
 		' here.
 		If Dir(gsJob & ".XYZ") = "" Then
 			MsgBox("You must process your data to .xyz before exporting an SDMS Points file (.NEZ).", MsgBoxStyle.Exclamation)
+			myParent.Dispose()
 			Exit Sub
 		End If
 		myParent.SET_ExportFilterType(modExportFilters.ExportType.DelimitedFile) ' flags show dialog to display different option
 		myParent.ShowDialog(Me)
+		myParent.Dispose()
 		myParent = Nothing
 	End Sub
 	
@@ -297,6 +299,7 @@ Partial Public Class View
 		' The merge type is set at module level, not on the form, before the dialog opens.
 		MERGE_SET_MergeType(modMerge.MergeType.CTLFile)
 		myParent.ShowDialog(Me)
+		myParent.Dispose()
 		myParent = Nothing
 	End Sub
 	
@@ -305,6 +308,7 @@ Partial Public Class View
 		
 		MERGE_SET_MergeType(modMerge.MergeType.PACFile)
 		myParent.ShowDialog(Me)
+		myParent.Dispose()
 		myParent = Nothing
 	End Sub
 	
@@ -322,10 +326,12 @@ Partial Public Class View
 		
 		If Dir(gsJob & ".XYZ") = "" Then
 			MsgBox("You must process your data to .xyz before exporting an SDMS Control File (.CTL).", MsgBoxStyle.Exclamation)
+			frmExportFilt.Dispose()
 			Exit Sub
 		End If
 		frmExportFilt.SET_ExportFilterType(modExportFilters.ExportType.DelimitedFile)
 		frmExportFilt.ShowDialog(Me)
+		frmExportFilt.Dispose()
 		frmExportFilt = Nothing
 		
 	End Sub
