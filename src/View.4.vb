@@ -233,7 +233,7 @@ Partial Public Class View
             ' Lines starting with "Alignment" are skipped and never measured.
             If Strings.Left(tempSeg(1), 9) <> "Alignment" Then
                 tempSeg(2) = EliminateSpaces(tempSeg(2), "LeadTrailing")
-                If tempSeg(1) = "Align" And tempSeg(2) = "Tangent" Or tempSeg(2) = "Curve" Then
+                If tempSeg(1) = "Align" And (tempSeg(2) = "Tangent" Or tempSeg(2) = "Curve") Then
                     ' Fields 3 to 6 hold the segment's start and end X,Y. Tempseg is read from
                     ' index 1, so a shorter line would index past the parsed fields.
                     If nTotalSegments < 6 Then GoTo ReadNextLine
