@@ -20,19 +20,19 @@ Partial Public Class View
 		'find max,min points
 		'east and west min max
 		If X1 >= X2 Then
-			minx = X2
-			maxx = X1
+			minEast = X2
+			maxEast = X1
 		Else
-			minx = X1
-			maxx = X2
+			minEast = X1
+			maxEast = X2
 		End If
 		'north and south min max
 		If Y1 >= Y2 Then
-			miny = Y2
-			maxy = Y1
+			minNorth = Y2
+			maxNorth = Y1
 		Else
-			miny = Y1
-			maxy = Y2
+			minNorth = Y1
+			maxNorth = Y2
 		End If
 		
 		' Redundant points are checked only while this option is ticked. Control points below
@@ -118,6 +118,7 @@ Partial Public Class View
 			regkey.SetValue("ShortcutsLeft", shortcutTlbrForm.Left)
 		End If
 		' Dispose the registry object.
+		regkey.Close()
 		regkey = Nothing
 	End Sub
 	
@@ -142,6 +143,7 @@ Partial Public Class View
 				shortcutTlbrForm.Top = regkey.GetValue("ShortcutsTop")
 				shortcutTlbrForm.Left = regkey.GetValue("ShortcutsLeft")
 			End If
+			regkey.Close()
 		End If
 		
 		nXYZ = 0
