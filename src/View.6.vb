@@ -78,7 +78,7 @@ Partial Public Class View
         Dim The_Msg As Short
         Dim theExportFilters As frmExportFilters
 
-        ' A new filter form is made on each click. It is shown modally below and dropped after it
+        ' A new filter form is made on each click. It is shown modally below and disposed after it
         ' closes.
         theExportFilters = New frmExportFilters
 
@@ -91,16 +91,19 @@ Partial Public Class View
 
         If Dir(gsJob & ".OBS") = vbNullString Then
             MsgBox("You must have an Observation (.obs) File in order to export an SDMS Points and Chains file.", MsgBoxStyle.Exclamation)
+            theExportFilters.Dispose()
             Exit Sub
         Else
             If Dir(gsJob & ".XYZ") = "" Then
                 MsgBox("You must process your data to .xyz before exporting an SDMS Points and Chains file.", MsgBoxStyle.Exclamation)
+                theExportFilters.Dispose()
                 Exit Sub
             Else
                 ' The filter type is set before the modal dialog opens, so the dialog starts with
                 ' the PAC type.
                 theExportFilters.SET_ExportFilterType(modExportFilters.ExportType.PACFile)
                 theExportFilters.ShowDialog(Me)
+                theExportFilters.Dispose()
                 theExportFilters = Nothing
             End If
         End If
