@@ -338,7 +338,6 @@ Partial Public Class View
                     Me.Item(i).ZRotation = theViewStatus(i).ZRotation
                     Me.Item(i).RotationText = theViewStatus(i).RotationText
                     Me.Item(i).Text = Me.Item(i).Text
-                    theViewStatus(1).bSaved = True
                 End If
                 ' When gDisplayViewMode is 1, only the new window is redrawn. Otherwise the new
                 ' window copies the display list of the first open window and repaints. If no
