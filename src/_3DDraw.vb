@@ -454,6 +454,7 @@ Public Class _3DDraw
 
             dlgResult = rotateDlg.ShowDialog()
         End While
+        rotateDlg.Dispose()
 
     End Sub
     Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
@@ -493,6 +494,7 @@ Public Class _3DDraw
         Dim bRedraw As Boolean
         If cmbRenderMode.Text <> "Render Off" Then
             btnRender.Enabled = True
+            btnRender.Visible = True
             btnAutoRender.Visible = True
         Else
             btnRender.Enabled = False
@@ -548,7 +550,7 @@ Public Class _3DDraw
         Dim FastMapPix As New FastPixel(gMemBitmap)
 
         ' Guards against a paint before any memory bitmap exists.
-        If gMemBitmap Is Nothing Then Exit Sub
+        If gMemBitmap Is Nothing Then bmpTemp.Dispose() : Exit Sub
         'Paint the buffer to the screen
         e.Graphics.DrawImageUnscaled(gMemBitmap, 0, 0)
 
@@ -618,6 +620,7 @@ Public Class _3DDraw
         Next
         ' This must use the same condition as the Lock call above.
         If curRenderMode = 1 Or curRenderMode = 2 Or curRenderMode = 3 Then FastMapPix.Unlock(True)
+        bmpTemp.Dispose()
     End Sub
     ''' <summary>
     ''' Rebuilds the memory bitmap and z-buffer at the new size. Only a window still in FIT mode is
@@ -794,7 +797,9 @@ Public Class _3DDraw
                 tentativeText.UnhighlightElement()
                 If curRenderMode = 1 Or curRenderMode = 2 Or curRenderMode = 3 Then FastMapPix.Unlock(True)
             End If
+            g.Dispose()
         End If
+        bmpTemp.Dispose()
     End Sub
     ''' <summary>
     ''' Right-button releases cycle or cancel picks. Left-button releases finish digitizing, text
@@ -1485,7 +1490,9 @@ Public Class _3DDraw
         Dim nIdxY As Integer    'Vertical pixel index
 
         ' The fill uses the form size. The clip set on gMemGraphics limits it to the bitmap.
-        gMemGraphics.FillRectangle(New SolidBrush(bkgClr), New Rectangle(0, 0, Me.Width, Me.Height))
+        Using bkgBrush As New SolidBrush(bkgClr)
+            gMemGraphics.FillRectangle(bkgBrush, New Rectangle(0, 0, Me.Width, Me.Height))
+        End Using
 
         For nIdxX = 0 To scrnWidth - 1
             For nIdxY = 0 To scrnHeight - 1
