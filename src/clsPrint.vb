@@ -82,19 +82,20 @@ L1:
         ThePrintDocument = New PrintDocument
         localLeftMarginWidth = LeftMarginWidth
         localTopMarginHeight = TopMarginHeight
-        localFont = theRichTextBox.Font
+        If Not localFont Is Nothing Then localFont.Dispose()
+        localFont = CType(theRichTextBox.Font.Clone(), Font)
         Dim BackOrientation As Boolean
         ' The orientation is saved so a landscape request lasts only for this job. An error at
         ' Print jumps to L1 and skips the restore.
         BackOrientation = localPrintDialog.PrinterSettings.DefaultPageSettings.Landscape
-        ' This can only force landscape. False leaves whatever orientation the dialog already
-        ' holds.
-        If mPrintLandscape = True Then
-            localPrintDialog.PrinterSettings.DefaultPageSettings.Landscape = True
-        End If
         ' Uses the printer chosen in ShowPrinterDialog, or the default printer if that was never
         ' shown.
         ThePrintDocument.PrinterSettings = localPrintDialog.PrinterSettings
+        ' This can only force landscape. False leaves whatever orientation the dialog already
+        ' holds.
+        If mPrintLandscape = True Then
+            ThePrintDocument.DefaultPageSettings.Landscape = True
+        End If
         ThePrintDocument.Print()
         localPrintDialog.PrinterSettings.DefaultPageSettings.Landscape = BackOrientation
 L0:
@@ -140,7 +141,7 @@ L1:
         Dim SolidBrushPrntColor As New SolidBrush(Color.Black)
 
         ' Determine the number of lines of text that will fit on the page.
-        Count = ev.MarginBounds.Height / printFont.GetHeight(ev.Graphics)
+        Count = Math.Floor(ev.MarginBounds.Height / printFont.GetHeight(ev.Graphics))
 
         ' This line reads the first line of text in the file.
         Line = myReader.ReadLine()
@@ -206,6 +207,7 @@ L1:
         ' Get the form's size
         Dim FormSize As Size = theForm.Size
         ' Now create the bitmap we'll store the screen in
+        If Not memoryImage Is Nothing Then memoryImage.Dispose()
         memoryImage = New Bitmap(FormSize.Width, FormSize.Height, MyGraphics)
         ' Get the Graphics object from our memory bitmap
         Dim MemoryGraphics As Graphics = Graphics.FromImage(memoryImage)
@@ -219,6 +221,8 @@ L1:
         ' Release the device context back to the operating system
         MyGraphics.ReleaseHdc(dc1)
         MemoryGraphics.ReleaseHdc(dc2)
+        MyGraphics.Dispose()
+        MemoryGraphics.Dispose()
 
     End Sub
 
