@@ -87,10 +87,11 @@ Friend Class frmCTLEditor
         End If
 
         ' Only selected rows change, and with none selected nothing happens. Values written from
-        ' code bypass CellBeginEdit and CellEndEdit, so neither their checks nor bMadeChanges run
-        ' for these cells.
+        ' code bypass CellBeginEdit and CellEndEdit, so their checks do not run for these cells
+        ' and the loop sets bMadeChanges itself.
         For iRow = 0 To Me.dgvCTLAzimuth.SelectedRows.Count - 1
             Me.dgvCTLAzimuth.SelectedRows.Item(iRow).Cells("AzimuthErrEst").Value = Format(Val(Me.txtCTLEditSetAz.Text), "#0.0000")
+            bMadeChanges = True
         Next iRow
 
     End Sub
@@ -115,16 +116,19 @@ Friend Class frmCTLEditor
                 For iRow = 0 To Me.dgvCTLPoints.SelectedRows.Count - 1
                     Me.dgvCTLPoints.SelectedRows.Item(iRow).Cells("NorthingErrEst").Value = Format(Val(Me.txtCTLEditSetXY.Text), "#0.0000")
                     Me.dgvCTLPoints.SelectedRows.Item(iRow).Cells("EastingErrEst").Value = Format(Val(Me.txtCTLEditSetXY.Text), "#0.0000")
+                    bMadeChanges = True
                 Next iRow
 
             Case "New Northing Error Estimates"
                 For iRow = 0 To Me.dgvCTLPoints.SelectedRows.Count - 1
                     Me.dgvCTLPoints.SelectedRows.Item(iRow).Cells("NorthingErrEst").Value = Format(Val(Me.txtCTLEditSetXY.Text), "#0.0000")
+                    bMadeChanges = True
                 Next iRow
 
             Case "New Easting Error Estimates"
                 For iRow = 0 To Me.dgvCTLPoints.SelectedRows.Count - 1
                     Me.dgvCTLPoints.SelectedRows.Item(iRow).Cells("EastingErrEst").Value = Format(Val(Me.txtCTLEditSetXY.Text), "#0.0000")
+                    bMadeChanges = True
                 Next iRow
 
             Case Else
@@ -147,6 +151,7 @@ Friend Class frmCTLEditor
 
         For iRow = 0 To Me.dgvCTLPoints.SelectedRows.Count - 1
             Me.dgvCTLPoints.SelectedRows.Item(iRow).Cells("ElevationErrEst").Value = Format(Val(Me.txtCTLEditSetZ.Text), "#0.0000")
+            bMadeChanges = True
         Next iRow
 
     End Sub
@@ -207,9 +212,13 @@ Friend Class frmCTLEditor
         If bMadeChanges = True Then
             iAnswer = MsgBox("Changes have been made but not saved. Would you like to save these changes now?", MsgBoxStyle.YesNoCancel, "Save Changes?")
             If iAnswer = MsgBoxResult.Yes Then
-                ' Runs the same save as OK. If the save fails and nothing was saved earlier in
-                ' this session, bSavedFile stays False and the backups are restored below.
+                ' Runs the same save as OK. If the save fails, bMadeChanges stays True and the
+                ' dialog stays open so the edits are kept.
                 cmdCTLEditOK_Click(cmdCTLEditOK, New System.EventArgs())
+                If bMadeChanges = True Then
+                    e.Cancel = True
+                    Exit Sub
+                End If
             ElseIf iAnswer = MsgBoxResult.Cancel Then
                 ' Cancel keeps the dialog open and skips both the restore and the unload.
                 e.Cancel = True
@@ -236,8 +245,8 @@ Friend Class frmCTLEditor
     End Sub
 
     ''' <summary>
-    ''' This runs when editing starts, so the checks apply to the value already in the cell; what
-    ''' the user then types is only compared in CellEndEdit.
+    ''' This runs when editing starts, so the checks here apply to the value already in the cell;
+    ''' Point IDs are checked on the typed value in CellValidating.
     ''' </summary>
     Private Sub dgvCTLPoints_CellBeginEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellCancelEventArgs) Handles dgvCTLPoints.CellBeginEdit
         
@@ -256,32 +265,7 @@ Friend Class frmCTLEditor
 
             Case "PointID"
 
-                '-Be sure that this isn't a duplicate station number.
-                For lRow = 0 To lTopRow
-                    ' The row being edited is skipped, so a Point ID never counts as a duplicate
-                    ' of itself.
-                    If lRow <> e.RowIndex AndAlso Me.dgvCTLPoints.Rows(lRow).Cells("PointID").Value = Me.dgvCTLPoints.Rows(e.RowIndex).Cells(e.ColumnIndex).Value Then
-                        MsgBox("The specified Point ID '" & Me.dgvCTLPoints.Rows(e.RowIndex).Cells(e.ColumnIndex).Value & "' already exists.", MsgBoxStyle.Exclamation, "Invalid Point ID")
-                        e.Cancel = True
-                        Exit Sub
-                    End If
-                Next lRow
-
-                '-Be sure the point ID isn't null
-                If Me.dgvCTLPoints.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = "" Then
-                    ' A Nothing cell also compares equal to "" here, and either one cancels the
-                    ' edit.
-                    MsgBox("A Point ID is required.", MsgBoxStyle.Exclamation, "Invalid Point ID")
-                    e.Cancel = True
-                    Exit Sub
-                End If
-
-                GoodVALID_PointID = VALID_PointID(Me.dgvCTLPoints.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
-                If GoodVALID_PointID = False Then
-                    MsgBox("The specified Point ID '" & Me.dgvCTLPoints.Rows(e.RowIndex).Cells(e.ColumnIndex).Value & "' is invalid. Only alphanumeric characters are permitted.", MsgBoxStyle.Exclamation, "Invalid Point ID")
-                    e.Cancel = True
-                    Exit Sub
-                End If
+                ' Point IDs are checked on the typed value in dgvCTLPoints_CellValidating.
 
 
                 '-Check Northing & Easting and Z
@@ -327,6 +311,47 @@ Friend Class frmCTLEditor
         ' Captured after the uppercase and format rewrite, so those rewrites alone never count as
         ' a user change in CellEndEdit.
         origValue = Me.dgvCTLPoints.Rows(e.RowIndex).Cells(e.ColumnIndex).Value
+
+    End Sub
+
+    ''' <summary>
+    ''' Checks a Point ID on the value the user typed, before it is committed.
+    ''' </summary>
+    Private Sub dgvCTLPoints_CellValidating(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) Handles dgvCTLPoints.CellValidating
+
+        Dim GoodVALID_PointID As Boolean
+        GoodVALID_PointID = True
+        Dim lRow As Long
+        lRow = 0
+
+        If Me.dgvCTLPoints.Columns(e.ColumnIndex).Name <> "PointID" OrElse Me.dgvCTLPoints.IsCurrentCellInEditMode = False Then
+            Exit Sub
+        End If
+
+        '-Be sure the point ID isn't null
+        If e.FormattedValue = "" Then
+            MsgBox("A Point ID is required.", MsgBoxStyle.Exclamation, "Invalid Point ID")
+            e.Cancel = True
+            Exit Sub
+        End If
+
+        '-Be sure that this isn't a duplicate station number.
+        For lRow = 0 To (Me.dgvCTLPoints.Rows.Count - 1)
+            ' The row being edited is skipped, so a Point ID never counts as a duplicate
+            ' of itself.
+            If lRow <> e.RowIndex AndAlso Me.dgvCTLPoints.Rows(lRow).Cells("PointID").Value = e.FormattedValue Then
+                MsgBox("The specified Point ID '" & e.FormattedValue & "' already exists.", MsgBoxStyle.Exclamation, "Invalid Point ID")
+                e.Cancel = True
+                Exit Sub
+            End If
+        Next lRow
+
+        GoodVALID_PointID = VALID_PointID(e.FormattedValue)
+        If GoodVALID_PointID = False Then
+            MsgBox("The specified Point ID '" & e.FormattedValue & "' is invalid. Only alphanumeric characters are permitted.", MsgBoxStyle.Exclamation, "Invalid Point ID")
+            e.Cancel = True
+            Exit Sub
+        End If
 
     End Sub
 
@@ -458,6 +483,7 @@ Friend Class frmCTLEditor
                         ' Walking SelectedRows from the end keeps the lower indices valid as
                         ' removed rows drop out of the collection.
                         Me.dgvCTLPoints.Rows.Remove(Me.dgvCTLPoints.SelectedRows(i))
+                        bMadeChanges = True
                         If Me.dgvCTLPoints.SelectedRows.Count = 0 Then
                             Exit For
                         Else
@@ -475,6 +501,7 @@ Friend Class frmCTLEditor
                         CTLEdit_DELETE_Azimuth(Me.dgvCTLPoints.SelectedRows(i).Cells("PointID").Value)
                         bDeletingRows = True
                         Me.dgvCTLPoints.Rows.Remove(Me.dgvCTLPoints.SelectedRows(i))
+                        bMadeChanges = True
                         If Me.dgvCTLPoints.SelectedRows.Count = 0 Then
                             Exit For
                         Else
@@ -496,8 +523,9 @@ Friend Class frmCTLEditor
         If Me.dgvCTLAzimuth.SelectedRows.Count > 0 Then
 
             '-Be sure to delete all selected rows
-            For i = 0 To Me.dgvCTLAzimuth.SelectedRows.Count - 1
+            For i = Me.dgvCTLAzimuth.SelectedRows.Count - 1 To 0 Step -1
                 Me.dgvCTLAzimuth.Rows.Remove(Me.dgvCTLAzimuth.SelectedRows(i))
+                bMadeChanges = True
             Next i
 
         Else
@@ -505,6 +533,7 @@ Friend Class frmCTLEditor
             ' current cell, nothing happens.
             If IsNothing(Me.dgvCTLAzimuth.CurrentCell) = False Then
                 Me.dgvCTLAzimuth.Rows.Remove(Me.dgvCTLAzimuth.Rows(Me.dgvCTLAzimuth.CurrentCell.RowIndex))
+                bMadeChanges = True
             End If
         End If
 
@@ -521,9 +550,9 @@ Friend Class frmCTLEditor
 
     Public Sub CTLEdit_DRAW_CTLPoints(ByRef g As Drawing.Graphics, ByVal nWidth As Integer, ByVal nHeight As Integer)
 
-        ' Holds indices 0 to 999, so at most 1000 plotted points; iCTLNumberCount is a Short used
+        ' Sized from the grid's row count, so every row has a slot; iCTLNumberCount is a Short used
         ' as the fill index.
-        Dim CTLPoint(999) As CTLPoint
+        Dim CTLPoint(Me.dgvCTLPoints.Rows.Count) As CTLPoint
         Dim dblTopCNorthing As Double
         dblTopCNorthing = -999999999
 
@@ -618,6 +647,11 @@ Friend Class frmCTLEditor
 
             If ZoomY < NewZoom Then
                 NewZoom = ZoomY
+            End If
+
+            ' When both spans are zero the zoom is infinite; any finite scale centres the point.
+            If Double.IsInfinity(NewZoom) Then
+                NewZoom = 1
             End If
 
             'Get current location
