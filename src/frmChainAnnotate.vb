@@ -179,6 +179,7 @@ Public Class frmChainAnnotate
             FileClose(iFile)
             iFile = FreeFile()
             FileOpen(iFile, annot_file, OpenMode.Output)
+            Try
 
             ' Must follow the area text above, because the label embeds tbOutput. It is placed at
             ' the centroid with rotation 0 and size 6.
@@ -456,10 +457,10 @@ Public Class frmChainAnnotate
                                 Call CWBUtil.ComputeBearingAndDistance(azimmeters, PA, PB, x, y, PC, bearing)
                                 z = zt
                                 If strMetric_Imperial = "M" Then
-                                    SS(1) = "R = " & Format(centerrad, "0.000") & " M  CD = " & _
+                                    SS(1) = "R = " & Format(PC, "0.000") & " M  CD = " & _
                                     Format(chdist, "0.000") & " M"
                                 Else
-                                    SS(1) = "R = " & Format(centerrad, "0.00") & " FT  CD = " & _
+                                    SS(1) = "R = " & Format(PC, "0.00") & " FT  CD = " & _
                                     Format(chdist, "0.00") & " FT"
                                 End If
                                 SS(2) = "CB = " + sdms
@@ -537,10 +538,10 @@ Public Class frmChainAnnotate
                                 Call CWBUtil.ComputeBearingAndDistance(azimmeters, PF, PG, x, y, PH, bearing)
                                 z = zt
                                 If strMetric_Imperial = "M" Then
-                                    SS(1) = "R = " & Format(centerrad, "0.000") & " M  CD = " & _
+                                    SS(1) = "R = " & Format(PH, "0.000") & " M  CD = " & _
                                     Format(chdist, "0.000") & " M"
                                 Else
-                                    SS(1) = "R = " & Format(centerrad, "0.00") & " FT  CD = " & _
+                                    SS(1) = "R = " & Format(PH, "0.00") & " FT  CD = " & _
                                     Format(chdist, "0.00") & " FT"
                                 End If
                                 SS(2) = "CB = " + sdms
@@ -868,7 +869,9 @@ Public Class frmChainAnnotate
 
             End If
 
-            FileClose(iFile)
+            Finally
+                FileClose(iFile)
+            End Try
 
             'redraw all annotation
             '4.4.30 changes
@@ -1250,7 +1253,11 @@ Public Class frmChainAnnotate
                             bGap(Npts) = True
                         End If
                         sPntTyp(Npts) = gsXYZGM(OBSint(ix, 1)) ' 6.19.2
-                        dPolyZAvg = dPolyZAvg + gfXYZElevation(OBSint(ix, 1))
+                        If gfXYZElevation(OBSint(ix, 1)) = -99999 Then
+                            newpointcount = newpointcount + 1
+                        Else
+                            dPolyZAvg = dPolyZAvg + gfXYZElevation(OBSint(ix, 1))
+                        End If
                         Npts = Npts + 1
 
 
