@@ -470,6 +470,7 @@ EventExitSub:
         ' the class.
         If cmbClassTag.SelectedIndex = 3 Then
             nPos = InStr(1, UsrctlFeatureCode1.cboFeatureCode.SelectedItem, " ")
+            ' The ini section is the code, the space and the type letter, e.g. "CURB C".
             sFeatCode = Mid(UsrctlFeatureCode1.cboFeatureCode.SelectedItem, 1, nPos + 1)
             sClassCode = CWBUtil.GetIniString(sSDMSFileName, sFeatCode, "FeatureCodeClass")
             If sClassCode = "F" Then
@@ -539,7 +540,7 @@ EventExitSub:
         If nPtNdx < 0 Then
             MsgBox("Unable to Add/Insert - Invalid Point Number")
         Else
-            If nCurSelIndex = dgvChain.Rows.Count - 1 Then
+            If nCurSelIndex = dgvChain.Rows.Count - 1 AndAlso sAddInsertAppend <> "Insert" Then
                 ' Add the point to the last position 
                 dgvChain.Rows.Add(gsXYZName(nPtNdx), gfXYZNorthing(nPtNdx), gfXYZEasting(nPtNdx), gfXYZElevation(nPtNdx), gsXYZFE(nPtNdx), gsXYZGM(nPtNdx))
                 nCurSelIndex = dgvChain.Rows.Count - 1
@@ -712,13 +713,17 @@ EventExitSub:
         Dim nOldNorthing, nOldEasting, nOldElevation As Double
         Dim nOldFC, nOldGM As String
 
-        If dgvChain.CurrentRow.Selected Then
+        If dgvChain.CurrentRow IsNot Nothing AndAlso dgvChain.CurrentRow.Selected Then
             sTempPointNumb = dgvChain.Rows(dgvChain.CurrentRow.Index).Cells("PointID").Value
         Else : MsgBox("Select Row of Point to Edit")
             GoTo EventExitSub
         End If
 
         nGetPoint = FindPointIndex(sTempPointNumb)
+        If nGetPoint <= 0 Then
+            MsgBox("Unable to find Point to Edit")
+            GoTo EventExitSub
+        End If
         nOldNorthing = gfXYZNorthing(nGetPoint)
         nOldEasting = gfXYZEasting(nGetPoint)
         nOldElevation = gfXYZElevation(nGetPoint)
@@ -753,8 +758,8 @@ EventExitSub:
         ' A row is removed only when exactly one is selected.
         If dgvChain.SelectedRows.Count = 1 Then
             dgvChain.Rows.Remove(dgvChain.SelectedRows(0))
+            bChanged = True
         End If
-        bChanged = True
 
     End Sub
 
@@ -790,7 +795,7 @@ EventExitSub:
             SE = SelectedElementOf(m)
 
             For i = 0 To SE.Count - 1
-                If gnFirstChainIndex = 0 Or txtChainNumber.Focus Then
+                If gnFirstChainIndex = 0 Or txtChainNumber.Focused Then
                     nNdx = FindChainIndex(SE.ChainID(i))
                     If nNdx > 0 Then
                         View.StatusBar1.Items(0).Text = "Accept/Reject:"
@@ -825,7 +830,7 @@ EventExitSub:
             For i = 0 To SE.Count - 1
                 ' While no chain is loaded, a selection picks a chain. Otherwise it supplies a
                 ' point to AddInsertPoint.
-                If gnFirstChainIndex = 0 Or txtChainNumber.Focus Then
+                If gnFirstChainIndex = 0 Or txtChainNumber.Focused Then
                     nNdx = FindChainIndex(SE.ChainID(i))
                     If nNdx > 0 Then
                         UpdateChainEditorFields(nNdx)
@@ -841,7 +846,7 @@ EventExitSub:
             Next i
         ElseIf m.Msg = 1028 Then
             View.ClearStatusBar()
-            If gnFirstChainIndex = 0 Or txtChainNumber.Focus Then
+            If gnFirstChainIndex = 0 Or txtChainNumber.Focused Then
                 View.StatusBar1.Items(0).Text = "Select Chain"
             Else
                 View.StatusBar1.Items(0).Text = "Select Point"
