@@ -82,6 +82,9 @@ Friend Class frmCtl
       intPress = MsgBox("You must select a .CTL File to Create or Update", MsgBoxStyle.Exclamation, "Select a File to Create or Update")
       Me.txtCTLFileCreateUpdate.Focus()
 
+    ElseIf Me.dgvExportCtl.Rows.Count = 0 Then
+      intPress = MsgBox("You must add at least one file to export", MsgBoxStyle.Exclamation, "No Files to Export")
+
     Else
 
       fn = FreeFile()
@@ -232,7 +235,7 @@ Friend Class frmCtl
       sValue = Me.dgvExportCtl.SelectedCells(0).Value
       If Not IsNumeric(sValue) Then
         ' Each pass moves one leading non-digit into prefix.
-        Do While i <= Len(sValue)
+        Do While Len(sValue) > 0 AndAlso Not IsNumeric(Mid(sValue, 1, 1))
           If Not IsNumeric(Mid(sValue, 1, 1)) Then
             prefix = prefix & Mid(sValue, 1, 1)
             sValue = Mid(sValue, 2)
@@ -244,7 +247,7 @@ Friend Class frmCtl
             Exit Sub
           End If
         Loop
-        If Not IsNumeric(sValue) And Not Len(sValue) = Len(prefix) Then
+        If Not IsNumeric(sValue) And Not (Len(sValue) = 0 And Len(prefix) = 0) Then
           MsgBox("Alpha numeric point ids must consist of an alpha prefix and a numeric suffix.", MsgBoxStyle.Exclamation, "Invalid Point ID")
           Me.dgvExportCtl.SelectedCells(0).Value = ""
           Exit Sub
