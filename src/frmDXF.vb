@@ -92,19 +92,19 @@ Friend Class frmDXF
             MsgBox("You must specify a DXF File containing blocks for point symbology", 48 + DefaultButton, "Export/Create Files/Drawing Exchange File (.DXF)")
             txtDXF.Focus()
         Else
-            ' Only the designer's initial text, which starts with a space, is turned into 0 here.
-            If txtDXF.Text = " none" Then
+            ' The "none" text, with or without the designer's leading space, is turned into 0 here.
+            If Trim(txtDXF.Text) = "none" Then
                 txtDXF.Text = 0
             End If
             If txtDXF.Text = "" Then
                 txtDXF.Text = 0
             End If
 
-            If txtStaNameTxt.Text = " none" Then
+            If Trim(txtStaNameTxt.Text) = "none" Then
                 txtStaNameTxt.Text = 0
             End If
 
-            If txtCircleSymbol.Text = " none" Then
+            If Trim(txtCircleSymbol.Text) = "none" Then
                 txtCircleSymbol.Text = 0
             End If
 
@@ -132,7 +132,7 @@ Completed:
     Private Sub txtCircleSymbol_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtCircleSymbol.Leave
         Dim YesIfNumber As Integer
         Dim Message, MsgTitle As String
-        If Not IsNumeric(txtCircleSymbol.Text) Then
+        If Not IsNumeric(txtCircleSymbol.Text) OrElse CDbl(txtCircleSymbol.Text) <= 0 Then
             ' YesIfNumber is never set, so FromOle(0) paints the box black with white text while
             ' the warning is up. The colours are reset after the message box closes.
             txtCircleSymbol.BackColor = System.Drawing.ColorTranslator.FromOle(YesIfNumber)
@@ -166,7 +166,7 @@ Completed:
         Dim YesIfNumber As Integer
         Dim Message, MsgTitle As String
 
-        If Not IsNumeric(txtStaNameTxt.Text) Then
+        If Not IsNumeric(txtStaNameTxt.Text) OrElse CDbl(txtStaNameTxt.Text) <= 0 Then
             ' This uses the same black-highlight warning as the circle size box.
             txtStaNameTxt.BackColor = System.Drawing.ColorTranslator.FromOle(YesIfNumber)
             txtStaNameTxt.ForeColor = System.Drawing.ColorTranslator.FromOle(RGB(255, 255, 255))
