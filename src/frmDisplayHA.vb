@@ -75,8 +75,9 @@ Friend Class frmDisplayHA
                 Exit Sub
             End If
             Dim formview As New frmDisplayReport
-            formview.Name = "Horizontal Alignment Report For - " & editfile
+            formview.Text = "Horizontal Alignment Report For - " & editfile
             formview.ShowDialog()
+            formview.Dispose()
         End If
         ' The Apply button reads OK only in All mode, so only that mode closes after applying.
         If cmdApply.Text = "OK" Then cmdClose_Click(cmdClose, New System.EventArgs()) '* close dispHA if Apply changed to OK
