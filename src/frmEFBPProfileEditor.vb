@@ -738,7 +738,7 @@ Friend Class frmEFBPProfileEditor
             Call msgboxerror(txtFlagSpread1, "Flag Maximum Spread: Distance", 0.001, 99.999)
         End If
 
-        txtFlagSpread1.Text = CStr(RoundNumber(txtFlagSpread1.Text, 2))
+        txtFlagSpread1.Text = CStr(RoundNumber(txtFlagSpread1.Text, 3))
 
         madechanges1 = True
     End Sub
