@@ -5,6 +5,7 @@ Friend Class frmEditHA
 
 	Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
 		' Dir returns bare file names, so gsJobPath must end with a path separator.
+		If cmbAlignmentFiles.SelectedItem Is Nothing Then Exit Sub
 		editfile = gsJobPath & cmbAlignmentFiles.SelectedItem
 		Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
