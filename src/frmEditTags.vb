@@ -153,10 +153,10 @@ Friend Class frmEditTags
 
     Private Sub RemoveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RemoveToolStripMenuItem.Click
         If dgvTags.SelectedRows.Count = 1 Then
-            dgvTags.Rows.Remove(dgvTags.SelectedRows(0))
+            If Not dgvTags.SelectedRows(0).IsNewRow Then dgvTags.Rows.Remove(dgvTags.SelectedRows(0))
         ElseIf dgvTags.CurrentCell Is Nothing Then
             Exit Sub
-        Else
+        ElseIf Not dgvTags.Rows(dgvTags.CurrentCell.RowIndex).IsNewRow Then
             dgvTags.Rows.Remove(dgvTags.Rows(dgvTags.CurrentCell.RowIndex))
         End If
     End Sub
