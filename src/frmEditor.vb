@@ -6,6 +6,7 @@ Friend Class frmEditor
     Public savedchanges As Boolean
     Public madechanges As Boolean
     Public numofsaves As Short
+    Private backupSuffix As Integer
 
 	
     Private theSDMSFile As String
@@ -69,6 +70,7 @@ Friend Class frmEditor
         ' With no arguments, FileClose closes every file opened with FileOpen anywhere in the
         ' program, not only the ones opened here.
         FileClose()
+        backupSuffix = FileNumArray
         For i = 0 To 17
             If Dir(gsJobPath & gsTempJob & SDMSExtArray(i), FileAttribute.Normal) <> "" Then
                 FileCopy(gsJobPath & gsTempJob & SDMSExtArray(i), gsJobPath & gsTempJob & SDMSExtArray(i) & "." & FileNumArray)
@@ -235,7 +237,7 @@ Friend Class frmEditor
         Input(FileNumArray, outfilenum)
         FileClose(FileNumArray)
         ' This removes this session from the count, for example 3 becomes 2. TEMP.BAK is deleted
-        ' once no session is left. The deletions below use the current number, not prevnum.
+        ' once no session is left. The deletions below use this session's own suffix.
         prevnum = outfilenum - 1
         If prevnum = 0 Then
             Kill(gsJobPath & "TEMP.BAK")
@@ -247,8 +249,8 @@ Friend Class frmEditor
         End If
 
         For i = 0 To 17
-            If Dir(gsJobPath & gsTempJob & SDMSExtArray(i) & "." & outfilenum, FileAttribute.Normal) <> "" Then
-                Kill(gsJobPath & gsTempJob & SDMSExtArray(i) & "." & outfilenum)
+            If Dir(gsJobPath & gsTempJob & SDMSExtArray(i) & "." & backupSuffix, FileAttribute.Normal) <> "" Then
+                Kill(gsJobPath & gsTempJob & SDMSExtArray(i) & "." & backupSuffix)
             End If
         Next i
         My.Forms.View.Activate()
@@ -344,7 +346,7 @@ Friend Class frmEditor
             .InitialDirectory = gsJobPath
             .FileName = ""
         End With
-        ' Any error in the dialog or the save ends the routine without a message.
+        ' Any error in the dialog or the save ends the routine with a message.
         On Error GoTo Done
         If cdlEditorSave.ShowDialog() = DialogResult.OK Then
             ' cdlEditorOpen.FileName only holds the chosen path here. The open dialog is not
@@ -365,7 +367,9 @@ Friend Class frmEditor
                 numofsaves = numofsaves + 1
             End If
         End If
+        Exit Sub
 Done:
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation)
     End Sub
 
     Public Sub mnuEditorUndo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuEditorUndo.Click
