@@ -80,6 +80,7 @@ Public Class frmExportFilters
                 bFEWrite = CBool(regKey.GetValue("FE Write", True))
                 intPDPos = CInt(regKey.GetValue("PD Position", "5"))
                 bPDWrite = CBool(regKey.GetValue("PD Write", True))
+                regKey.Close()
             End If
 
         End Sub
@@ -111,6 +112,7 @@ Public Class frmExportFilters
                 .SetValue("PD Position", intPDPos)
                 .SetValue("PD Write", bPDWrite)
             End With
+            regKey.Close()
 
         End Sub
 
@@ -251,8 +253,8 @@ Public Class frmExportFilters
 
         Dim intIndex As Integer = -1
         If grdExportFilters.Rows.Count > 0 Then
-            intIndex = grdExportFilters.CurrentRow.Index
-            ' The grid's current row index is used directly as the row index in tblFilters.
+            intIndex = tblFilters.Rows.IndexOf(CType(grdExportFilters.CurrentRow.DataBoundItem, DataRowView).Row)
+            ' The index of the table row bound to the grid's current row is used in tblFilters.
             tblFilters.Rows(intIndex).Delete()
             Dim cb As OleDbCommandBuilder
             cb = New OleDbCommandBuilder(adpFilters)
@@ -471,8 +473,8 @@ Public Class frmExportFilters
             e.Handled = True
         End If
 
-        brush = Nothing
-        sf = Nothing
+        brush.Dispose()
+        sf.Dispose()
 
     End Sub
 
