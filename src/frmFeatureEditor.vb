@@ -183,6 +183,7 @@ lbl_Exit:
         Dim response As Short
 
         nFound = InStr(1, CStr(cmbFeature.SelectedItem), " ")
+        If nFound = 0 Then Exit Sub
         ' Builds the section name from the text before the first space plus the current type
         ' letter. For "TREE P ...", this gives "TREE" & " P".
         sTag = Mid(CStr(cmbFeature.SelectedItem), 1, nFound - 1)
