@@ -85,9 +85,12 @@ Friend Class frmHASettings
 		Dim sFile As String = ""
 		Dim iFile As Short
 		Dim s As String
+		Dim nSavedNumOfDec As Short = nNumOfDec
+		Dim nSavedPlusStationing As Short = nPlusStationing
+		Dim bSavedMetric As Boolean = (strMetric_Imperial = "M" And nNumOfDec >= 2)
 		
 		' Changing the selection runs cmbMetric_SelectedIndexChanged, which resets nNumOfDec and
-		' nPlusStationing, so the precision checks below see that handler's values.
+		' nPlusStationing, so earlier metric values are kept here and put back for metric below.
 		cmbMetric.SelectedIndex = 0
 		cmbMetric.Enabled = True
 		'Open the file and determine whether it is Metric or Imperial
@@ -121,6 +124,10 @@ Friend Class frmHASettings
 		End If
 		If strMetric_Imperial = "M" Then
 			cmbMetric.SelectedIndex = 1
+			If bSavedMetric Then
+				nNumOfDec = nSavedNumOfDec
+				nPlusStationing = nSavedPlusStationing
+			End If
 		Else
 			cmbMetric.SelectedIndex = 0
 			nNumOfDec = 2
