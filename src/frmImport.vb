@@ -364,6 +364,8 @@ L0:
                     Case MsgBoxResult.No
                         mResponse = False
                     Case MsgBoxResult.Cancel
+                        ' Remove the project copy restored above so its backup can be renamed back.
+                        If response Then Kill(gsJob & ".EDI")
                         UnBackupFiles()
                         Cursor = System.Windows.Forms.Cursors.Default
                         Exit Sub
