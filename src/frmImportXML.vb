@@ -43,7 +43,11 @@ Friend Class frmImportXML
 
         ' <======== Setup XML Object Variable as Late Binding since User Can Turn Off Validate on Load ====>
 
-        oXMLDoc = CreateObject("MSXML2.DOMDocument.4.0")
+        Try
+            oXMLDoc = CreateObject("MSXML2.DOMDocument.4.0")
+        Catch
+            oXMLDoc = Nothing
+        End Try
         ' Turning off async makes Load finish parsing before it returns, so its result can be used
         ' at once.
         If Not oXMLDoc Is Nothing Then
@@ -519,7 +523,9 @@ ExitPoint:
         btnPACBrowse.Enabled = False
         chkPACDisplay.Enabled = False
 
+        XMLOpen = True
         chkALI.CheckState = System.Windows.Forms.CheckState.Unchecked
+        XMLOpen = False
         chkALI.Enabled = False
         txtALIDirectory.Text = ""
         txtALIDirectory.Enabled = False
