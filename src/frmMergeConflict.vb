@@ -700,7 +700,9 @@ Public Class frmMergeConflict
                                 If String.IsNullOrEmpty(selMergePoint.strPointDesc) Then
                                     selMergePoint.strPointDesc = ctrlLoop.Text.Substring(3)
                                 Else
-                                    selMergePoint.strPointDesc &= vbNewLine & ctrlLoop.Text
+                                    ' Later lines are kept with one "PD:" (as MERGE_READ_CTL keeps them); a box for
+                                    ' such a line reads "PD:PD:", one for a first line only "PD:".
+                                    selMergePoint.strPointDesc &= vbNewLine & "PD:" & ctrlLoop.Text.Substring(If(ctrlLoop.Text.StartsWith("PD:PD:"), 6, 3))
                                 End If
 
                             Case "CM:"
