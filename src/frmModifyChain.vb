@@ -1187,6 +1187,7 @@ ExitSub:
                     ElseIf gnModifyChainCommand = 2 Or gnModifyChainCommand = 3 Then
                         ' The scan ends at the last segment, or at projOBSsegcnt while numprojover
                         ' or numasciiover is non-zero.
+                        bRejectReturns = False
                         curpt = total_obs_segments
                         If numprojover <> 0 Or numasciiover <> 0 Then
                             curpt = projOBSsegcnt
@@ -1215,6 +1216,7 @@ ExitSub:
                                     frmYesNoCancel.btnYes.Text = "First"
                                     frmYesNoCancel.btnNo.Text = "Second"
                                     nDlgResult = frmYesNoCancel.ShowDialog()
+                                    frmYesNoCancel.Dispose()
                                     bRejectReturns = True
                                     If nDlgResult = MsgBoxResult.No Then
                                         j = j + 1
