@@ -158,6 +158,7 @@ Friend Class frmPointEditor
                 ' 6 is Yes and 2 is Cancel; No closes without saving.
                 Case 6
                     btnApply_Click(btnApply, New System.EventArgs())
+                    If bChanged Then Exit Sub
                 Case 2
                     Exit Sub
             End Select
@@ -212,6 +213,9 @@ Friend Class frmPointEditor
     End Sub
 	
 	Private Sub frmPointEditor_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+        ' -99 marks the original class tag as not yet captured; the next UpdateFields records the
+        ' tag it shows.
+        nOrigClassTag = -99
         LoadFeatureCombo(Me, cmbFeature, 1)
         ' Index 0 is "NONE", which btnApply_Click and UpdateFields treat as no feature code; the
         ' search in UpdateFields starts at 1.
@@ -245,9 +249,6 @@ Friend Class frmPointEditor
             cmbClassTag.Visible = False
         End If
 
-        ' -99 marks the original class tag as not yet captured; the next UpdateFields records the
-        ' tag it shows.
-        nOrigClassTag = -99
         ' Reset last because the load-time calls above can set it.
         bChanged = False
     End Sub
@@ -528,9 +529,8 @@ Friend Class frmPointEditor
             End If
         End If
 
-        ' Captured only while the sentinel is set, so later loads keep it until btnApply_Click
-        ' updates it.
-        If nOrigClassTag = -99 Then nOrigClassTag = cmbClassTag.SelectedIndex
+        ' Captured on every load, so btnApply_Click compares against the tag shown for this point.
+        nOrigClassTag = cmbClassTag.SelectedIndex
 
         bChanged = False
     End Sub
