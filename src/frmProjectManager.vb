@@ -75,9 +75,9 @@ Friend Class frmProjectManager
             Exit Sub
         End If
         lpos = trvProject.SelectedNode.Index
-        ' The selected node's text is read before the tree is cleared, since the rebuild discards
+        ' The selected project's name is read before the tree is cleared, since the rebuild discards
         ' the selection.
-        selectedName = trvProject.SelectedNode.Text
+        selectedName = txtNewProject.Text
 
         If txtNewSegment.Text.Length = 0 Then
             MsgBox("Please enter a new Segment Name.")
@@ -246,7 +246,7 @@ Friend Class frmProjectManager
                         ' so the loop starts again at 1 and tests the new name against every
                         ' suffix. With a count of 3, the last two characters are compared with
                         ' ".1", ".2" and ".3".
-                        If Microsoft.VisualBasic.Right(fil, 1 + Len(CStr(backfiles))) = "." & CStr(j) Then
+                        If Microsoft.VisualBasic.Right(fil, 1 + Len(CStr(j))) = "." & CStr(j) Then
                             fil = Dir()
                             j = 0
                         End If
@@ -254,7 +254,7 @@ Friend Class frmProjectManager
                     ' temp.bak itself is left out along with the numbered backups.
                     If UCase(fil) = "TEMP.BAK" Then
                         fil = Dir() 'prepare to pick up the next file name that matches
-                    Else
+                    ElseIf fil <> "" Then
                         archcommand = archcommand & selectedfiles & fil & " " 'concatenate filename to list of files for archive
 
                         ' Put "" around path including dirs
@@ -302,14 +302,14 @@ Friend Class frmProjectManager
                     While Len(fil) > 0
                         If Not selected Then
                             For j = 1 To backfiles 'skip .1, .2, etc. extensioned backup files
-                                If Microsoft.VisualBasic.Right(fil, 1 + Len(CStr(backfiles))) = "." & CStr(j) Then
+                                If Microsoft.VisualBasic.Right(fil, 1 + Len(CStr(j))) = "." & CStr(j) Then
                                     fil = Dir()
                                     j = 0
                                 End If
                             Next j
                             If UCase(fil) = "TEMP.BAK" Then
                                 fil = Dir()
-                            Else
+                            ElseIf fil <> "" Then
                                 archcommand = archcommand & selectedfiles & aTree.Text & "\" & fil & " "
 
                                 ' Put "" around path including dirs
@@ -353,14 +353,14 @@ Friend Class frmProjectManager
                         While Len(fil) > 0
                             If Not selected Then
                                 For j = 1 To backfiles 'skip .1, .2, etc. extensioned backup files
-                                    If Microsoft.VisualBasic.Right(fil, 1 + Len(CStr(backfiles))) = "." & CStr(j) Then
+                                    If Microsoft.VisualBasic.Right(fil, 1 + Len(CStr(j))) = "." & CStr(j) Then
                                         fil = Dir()
                                         j = 0
                                     End If
                                 Next j
                                 If UCase(fil) = "TEMP.BAK" Then
                                     fil = Dir()
-                                Else
+                                ElseIf fil <> "" Then
                                     archcommand = archcommand & selectedfiles & aTree.Text & "\" & fil & " "
 
                                     ' Put "" around path including dirs
@@ -385,10 +385,12 @@ Friend Class frmProjectManager
         Else
             ' With no files directly in the selected folder, nothing is archived, segments
             ' included, and ZIP_CreateZip is not called.
+            FileClose(chan)
             Exit Sub
         End If
 
         FileClose(chan) 'close the file containing list of files
+        chan = 0
 
         ' archcommand holds paths relative to the jobs folder, separated by spaces. The list file
         ' holds the same files as full quoted paths.
@@ -398,6 +400,8 @@ Friend Class frmProjectManager
         'updating the progress bar
         Exit Sub
 canceldlg:
+        If chan <> 0 Then FileClose(chan)
+        MsgBox("Unable to create the archive: " & Err.Description, MsgBoxStyle.Exclamation)
         Exit Sub
     End Sub
 
@@ -467,13 +471,18 @@ canceldlg:
                         Dir(theProcessorSettings.JobsFolder)
                     End If
                     Dim fso As New Scripting.FileSystemObject
-                    fso.DeleteFolder(theProcessorSettings.JobsFolder & "\" & trvProject.SelectedNode.Parent.Text & "\" & trvProject.SelectedNode.Text, False)
+                    Try
+                        fso.DeleteFolder(theProcessorSettings.JobsFolder & "\" & trvProject.SelectedNode.Parent.Text & "\" & trvProject.SelectedNode.Text, False)
+                    Catch ex As Exception
+                        MsgBox("Error deleting segment - Make sure you do not have a window open in the directory.      ")
+                        Exit Sub
+                    End Try
                 End If
                 trvProject.SelectedNode = Nothing
                 trvProject.Nodes.Clear()
                 Call Populate_Tree(trvProject)
                 trvProject.Nodes("Top").Expand()
-                If trvProject.Nodes.Count > 1 Then
+                If trvProject.Nodes("Top").Nodes.Count > ck Then
                     trvProject.SelectedNode = trvProject.TopNode.Nodes(ck)
                     trvProject.SelectedNode.EnsureVisible()
                     trvProject.SelectedNode.Expand()
