@@ -118,6 +118,7 @@ Friend Class frmPtAttribUpdate
         Dim m As Integer
         Dim nXYZIndex As Integer
         Dim change As Boolean
+        Dim bAnyChange As Boolean
         Dim dfN As Double
         Dim dfE As Double
         Dim dfZ As Double
@@ -143,6 +144,7 @@ Friend Class frmPtAttribUpdate
             Dim sPntName As String = Trim(sNewPntList(m))
             nXYZIndex = FindPointIndex(sPntName)
             If nXYZIndex > 0 Then
+                change = False
                 ' Called before any of the point's arrays is modified, and for every point found,
                 ' even when nothing ends up changing.
                 AddCommandToUndo("AttribUpdate", nXYZIndex)
@@ -218,6 +220,7 @@ Friend Class frmPtAttribUpdate
                         For p = UBound(sOtherTags) To 0 Step -1 'Go thru the tags from BOTTOM to top
                             bFound = False
                             l = 1
+                            If Trim(sOtherTags(p)) = "" Then Continue For
                             ' The name keeps its colon: "AB:12" gives name "AB:" and value "12".
                             k = InStr(sOtherTags(p), ":")
                             sTagName = UCase(Trim(Mid(sOtherTags(p), l, k)))
@@ -260,6 +263,7 @@ Friend Class frmPtAttribUpdate
                     Next i
                 End If
                 If change Then
+                    bAnyChange = True
                     ' A failed update only shows a message; the remaining points are still
                     ' processed.
                     If Not UpdatePointAttributes(sPntName, sFeatureCode, dfN, dfE, dfZ, sGMCode) Then
@@ -275,7 +279,7 @@ Friend Class frmPtAttribUpdate
         View.UnhighlightAll()
         ' One redraw after all points, not one per point.
         ReDraw(0)
-        If change Then
+        If bAnyChange Then
             sTagValue = "Updated Points: " & txtPointNumber.Text
             sTagValue = sTagValue & "  " & vbTab & vbNewLine
             sTagValue = sTagValue & "With Attributes: "
@@ -358,6 +362,7 @@ Friend Class frmPtAttribUpdate
         If rtn = vbOK Then
             sOtherTags = Split(TagFrm.TagValue, "~")
         End If
+        TagFrm.Dispose()
     End Sub
 
     Private Sub txtPointNumber_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtPointNumber.Enter
