@@ -260,7 +260,9 @@ Public Class frmRotation
     ''' </summary>
     Public Sub DrawAreaClear(Optional ByVal bInvalidate As Boolean = True)
         Dim i, j As Integer
-        gMemGraphics.FillRectangle(New SolidBrush(bkgClr), New Rectangle(0, 0, pbDrawArea.Width, pbDrawArea.Height))
+        Using bkgBrush As New SolidBrush(bkgClr)
+            gMemGraphics.FillRectangle(bkgBrush, New Rectangle(0, 0, pbDrawArea.Width, pbDrawArea.Height))
+        End Using
         For i = 0 To pbDrawArea.Width - 1
             For j = 0 To pbDrawArea.Height - 1
                 zBuffer(j * pbDrawArea.Width + i) = -1000000
