@@ -223,6 +223,7 @@ Friend Class frmSelDisplay
 				' The feature code is the text before the first space of the selected item, e.g.
 				' "CODE some text" gives "CODE".
 				n = InStr(1, cmbFeature.SelectedItem, " ")
+				If n = 0 Then Exit Sub
 				strFeat4 = Mid(cmbFeature.SelectedItem, 1, n - 1)
 				
 				If cboElemType.Text = "Points" Then
