@@ -120,6 +120,12 @@ Friend Class frmSelErase
 			rbAll.Text = "All Point Names"
 			rbByNum.Text = "By Point Number(s):"
 			LoadFeatureCombo(Me, cmbFeature, 1)
+			If rbByGraphic.Checked Then
+				View.StatusBar1.Items(0).text = "Select Point to Erase"
+				View.ActivateSelect(1, 1, Me, True)
+			Else
+				View.DeactivateSelect()
+			End If
 			
 		ElseIf cboElemType.Text = "Chain Annotation" Then 
 			rbAll.Text = "All Chains"
