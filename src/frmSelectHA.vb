@@ -7,6 +7,10 @@ Friend Class frmSelectHA
 		Dim strPath As String = ""
 		Dim strFile As String = ""
 		Dim strExt As String = ""
+        If cmbAlignmentFiles.SelectedItem Is Nothing Then
+            MsgBox("No alignment file selected.", MsgBoxStyle.Exclamation)
+            Exit Sub
+        End If
         Me.Cursor = Cursors.WaitCursor
         ' Get SOE file from Cydedor request
         If Dir(gsJob & ".SOE") <> "" Then Kill(gsJob & ".SOE")
