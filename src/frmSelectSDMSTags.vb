@@ -35,6 +35,7 @@ Public Class frmSelectSDMSTags
     End Sub
 
     Private Sub frmSelectSDMSTags_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If Me.DialogResult <> DialogResult.OK AndAlso Me.Owner IsNot Nothing Then Me.Owner.Tag = Nothing
         conSettingsDB.Close()
         conSettingsDB.Dispose()
         grdSelSDMSTags.DataSource = Nothing
@@ -102,13 +103,13 @@ Public Class frmSelectSDMSTags
 
         Dim u As Integer
         ' Key codes map to uppercase letters. For example, pressing a gives KeyValue 65, which
-        ' becomes "A", so lowercase descriptions never match.
+        ' becomes "A", so the comparison below ignores case.
         Dim strKey As String = Convert.ToChar(e.KeyValue).ToString
 
         For u = 0 To grdSelSDMSTags.RowCount - 1
             ' Column 1 is Description, not Tag. The search always starts at the top, so repeated
             ' presses stay on the first match.
-            If grdSelSDMSTags.Item(1, u).FormattedValue.ToString.StartsWith(strKey) Then
+            If grdSelSDMSTags.Item(1, u).FormattedValue.ToString.StartsWith(strKey, StringComparison.CurrentCultureIgnoreCase) Then
                 grdSelSDMSTags.CurrentCell = grdSelSDMSTags.Item(1, u)
                 Exit For
             End If
