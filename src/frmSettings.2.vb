@@ -85,7 +85,7 @@ Partial Friend Class frmSettings
 		If theSettingsProfile.AlignmentAnnotationFont = "" Then
 			cmbOptionsHAAnnotationFont.SelectedIndex = 0
 		Else
-			For intLoopCounter = 0 To cmbOptionsTextFont.Items.Count - 1
+			For intLoopCounter = 0 To cmbOptionsHAAnnotationFont.Items.Count - 1
 				If cmbOptionsHAAnnotationFont.Items(intLoopCounter) = theSettingsProfile.AlignmentAnnotationFont Then
 					cmbOptionsHAAnnotationFont.SelectedIndex = intLoopCounter
 				End If
@@ -122,58 +122,58 @@ Partial Friend Class frmSettings
 		cmbOptionsEFBPProfiles.Text = theSettingsProfile.EFBPProfileName
 		
 		
-		If theProcessorSettings.PrewashOnImport Then
+		If theSettingsProfile.PrewashOnImport Then
 			chkOptionsPrewash.CheckState = System.Windows.Forms.CheckState.Checked
 		Else
 			chkOptionsPrewash.CheckState = System.Windows.Forms.CheckState.Unchecked
 		End If
 		
-		If theProcessorSettings.DisplayFiles Then
+		If theSettingsProfile.DisplayFiles Then
 			chkOptionsDisplayFiles.CheckState = System.Windows.Forms.CheckState.Checked
 		Else
 			chkOptionsDisplayFiles.CheckState = System.Windows.Forms.CheckState.Unchecked
 		End If
 		
-		If theProcessorSettings.ShowClassTag Then
+		If theSettingsProfile.ShowClassTag Then
 			chkShowClassTag.CheckState = System.Windows.Forms.CheckState.Checked
 		Else
 			chkShowClassTag.CheckState = System.Windows.Forms.CheckState.Unchecked
 		End If
 
-		If theProcessorSettings.UseCurrentSettings Then
+		If theSettingsProfile.UseCurrentSettings Then
 			chkOptionsPCTCurrentSettings.CheckState = System.Windows.Forms.CheckState.Checked
 		Else
 			chkOptionsPCTCurrentSettings.CheckState = System.Windows.Forms.CheckState.Unchecked
 		End If
 		' Each "use default" box is checked exactly when its setting holds the -1 or empty default
 		' marker tested above.
-		If theProcessorSettings.AlignmentColor = - 1 Then
+		If theSettingsProfile.AlignmentColor = - 1 Then
 			chkOptionsHAColor.CheckState = System.Windows.Forms.CheckState.Checked
 		Else
 			chkOptionsHAColor.CheckState = System.Windows.Forms.CheckState.Unchecked
 		End If
-		If theProcessorSettings.AlignmentLineStyle = - 1 Then
+		If theSettingsProfile.AlignmentLineStyle = - 1 Then
 			chkOptionsHALineStyle.CheckState = System.Windows.Forms.CheckState.Checked
 		Else
 			chkOptionsHALineStyle.CheckState = System.Windows.Forms.CheckState.Unchecked
 		End If
 		
-		If theProcessorSettings.AlignmentLineWeight = - 1 Then
+		If theSettingsProfile.AlignmentLineWeight = - 1 Then
 			chkOptionsHALineWeight.CheckState = System.Windows.Forms.CheckState.Checked
 		Else
 			chkOptionsHALineWeight.CheckState = System.Windows.Forms.CheckState.Unchecked
 		End If
-		If theProcessorSettings.AlignmentSymbolScale = - 1 Then
+		If theSettingsProfile.AlignmentSymbolScale = - 1 Then
 			chkOptionsHASymbolScale.CheckState = System.Windows.Forms.CheckState.Checked
 		Else
 			chkOptionsHASymbolScale.CheckState = System.Windows.Forms.CheckState.Unchecked
 		End If
-		If theProcessorSettings.AlignmentAnnotationFont = "" Then
+		If theSettingsProfile.AlignmentAnnotationFont = "" Then
 			chkOptionsHAAnnotationFont.CheckState = System.Windows.Forms.CheckState.Checked
 		Else
 			chkOptionsHAAnnotationFont.CheckState = System.Windows.Forms.CheckState.Unchecked
 		End If
-		If theProcessorSettings.AlignmentAnnotationScale = - 1 Then
+		If theSettingsProfile.AlignmentAnnotationScale = - 1 Then
 			chkOptionsHAAnnotationScale.CheckState = System.Windows.Forms.CheckState.Checked
 		Else
 			chkOptionsHAAnnotationScale.CheckState = System.Windows.Forms.CheckState.Unchecked
