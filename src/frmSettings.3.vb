@@ -312,7 +312,7 @@ Partial Friend Class frmSettings
 			Case "SDMS Tags Help File (*.HLP)"
 				If cmdOptionsApply.Enabled = False Then
 					txtOptionsFileLocation.Text = tempProcessorSettings.TagsHelpFile
-					cmdOptionsApply.Enabled = True
+					cmdOptionsApply.Enabled = False
 				Else
 					txtOptionsFileLocation.Text = tempProcessorSettings.TagsHelpFile
 				End If
