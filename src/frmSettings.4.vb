@@ -422,9 +422,10 @@ err_Renamed:
 	Private Sub txtOptionsHAAnnotationScale_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtOptionsHAAnnotationScale.TextChanged
 		
 		
-		' Only numeric-ness is checked. CShort rounds to the nearest even whole number, so "2.5"
-		' is stored as 2, and a number outside the Short range makes it throw.
-		If Not IsNumeric(txtOptionsHAAnnotationScale.Text) Then txtOptionsHAAnnotationScale.Text = CStr(theProcessorSettings.AlignmentAnnotationScale)
+		' The text must be numeric and round to a value within the Short range, or it reverts to
+		' the committed value. CShort rounds to the nearest even whole number, so "2.5" is stored
+		' as 2.
+		If Not IsNumeric(txtOptionsHAAnnotationScale.Text) OrElse Math.Round(CDbl(txtOptionsHAAnnotationScale.Text)) > Short.MaxValue OrElse Math.Round(CDbl(txtOptionsHAAnnotationScale.Text)) < Short.MinValue Then txtOptionsHAAnnotationScale.Text = CStr(theProcessorSettings.AlignmentAnnotationScale)
 		tempProcessorSettings.AlignmentAnnotationScale = CShort(txtOptionsHAAnnotationScale.Text)
 		cmdOptionsApply.Enabled = True
 	End Sub
