@@ -59,7 +59,10 @@ Public Class frmShortcutToolbar
             ' The editor button is recognised by its caption, so changing that text means changing
             ' it here too.
             If TypeOf Me.Controls(intIndex) Is Button And Me.Controls(intIndex).Text <> "Shortcut &Editor" Then
-                Me.Controls.Remove(Me.Controls(intIndex))
+                Dim ctlRemoved As Control = Me.Controls(intIndex)
+                Me.Controls.Remove(ctlRemoved)
+                RemoveHandler ctlRemoved.Click, AddressOf ShortcutClick
+                ctlRemoved.Dispose()
             Else
                 Me.Controls(intIndex).Top = 2
                 intIndex = intIndex + 1
