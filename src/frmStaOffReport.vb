@@ -557,6 +557,11 @@ Public Class frmStaOffReport
         Erase sPntNam
         BuildTheClosedShape(sChainIDXY, sRChainIDXY, dLX, dLY, dLZ, nLpts, dRX, dRY, dRZ, nRpts, nStatus)
         If nStatus < 0 Then
+            If txtTol.Enabled = False Then
+                txtTol.Text = "0.25"
+                txtTol.Enabled = True
+            End If
+            Me.Cursor = System.Windows.Forms.Cursors.Default
             Exit Sub
         End If
 
@@ -1070,6 +1075,10 @@ Public Class frmStaOffReport
         Dim i As Integer
         Dim BegNdx As Integer
         Dim EndNdx As Integer
+        Dim k As Integer
+        Dim dX2(17) As Double
+        Dim dY2(17) As Double
+        Dim dZ2(17) As Double
 
         'test if it's a list and we are going straight to a reverse curve
         i = 1
@@ -1087,18 +1096,27 @@ Public Class frmStaOffReport
                                             dPolyX(i + 1), dPolyY(i + 1), dPolyZ(i + 1), _
                                             dX, dY, dZ, _
                                             CPX, CPY, radius, AZCLP, AZCRP, BegNdx)
-                        AddChordedArctoPolyXYZ(i, dX, dY, dZ, _
-                                               dPolyX, dPolyY, dPolyZ, sPntTyp, Npts)
                         CreateChordsFromArc(dPolyX(i + 1), dPolyY(i + 1), dPolyZ(i + 1), _
                                             dPolyX(i + 1), dPolyY(i + 1), dPolyZ(i + 1), _
                                             dPolyX(i + 2), dPolyY(i + 2), dPolyZ(i + 2), _
-                                            dX, dY, dZ, _
+                                            dX2, dY2, dZ2, _
                                             CPX2, CPY2, radius2, AZCLP2, AZCRP2, EndNdx)
+                        ReDim Preserve dX(33)
+                        ReDim Preserve dY(33)
+                        ReDim Preserve dZ(33)
+                        For k = 2 To 17
+                            dX(k + 16) = dX2(k)
+                            dY(k + 16) = dY2(k)
+                            dZ(k + 16) = dZ2(k)
+                        Next k
                         AddChordedArctoPolyXYZ(i, dX, dY, dZ, _
                                                dPolyX, dPolyY, dPolyZ, sPntTyp, Npts)
-                        ' Together with the +1 below, this moves 16 on, to the arc's end point,
-                        ' which may begin the next arc.
-                        i = i + 15
+                        ReDim dX(17)
+                        ReDim dY(17)
+                        ReDim dZ(17)
+                        ' Together with the +1 below, this moves 32 on, to the second arc's end
+                        ' point, which may begin the next arc.
+                        i = i + 31
                     Else
                         bGood = ComputeCenter(dPolyX(i), dPolyY(i), dPolyX(i + 1), dPolyY(i + 1), dPolyX(i + 2), dPolyY(i + 2), _
                                         radius, AZCLP, AZCRP, CPX, CPY, BegNdx)
