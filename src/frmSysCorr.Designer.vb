@@ -415,7 +415,7 @@ Partial Class frmSysCorr
         '
         'frmSysCorr
         '
-        Me.AcceptButton = Me.cmdSysCorrCancel
+        Me.AcceptButton = Me.cmdSysCorrOK
         Me.AutoScaleDimensions = New System.Drawing.SizeF(120.0!, 120.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
         Me.BackColor = System.Drawing.SystemColors.Control

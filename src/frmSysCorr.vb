@@ -11,8 +11,8 @@ Partial Friend Class frmSysCorr
     Dim strtemp As String
 
     ''' <summary>
-    ''' Enter and Esc both land here as well, because the designer makes this button both
-    ''' AcceptButton and CancelButton. Only a click on OK applies the corrections.
+    ''' Esc lands here as well, because the designer makes this button CancelButton. Enter
+    ''' goes to OK, the AcceptButton.
     ''' </summary>
     Private Sub cmdSysCorrCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSysCorrCancel.Click
         Me.Close()
