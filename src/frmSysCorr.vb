@@ -69,8 +69,10 @@ Partial Friend Class frmSysCorr
         thetextbox.ForeColor = System.Drawing.ColorTranslator.FromOle(RGB(0, 0, 0)) 'with black text
         ' Discards the rejected text, so the box shows what it held when it got focus.
         thetextbox.Text = strtemp   'restore original value
-        ' Sends the cursor back to the same box so the number is re-entered there.
-        thetextbox.Focus()
+        ' Sends the cursor back to the same box so the number is re-entered there, once the
+        ' current focus change has finished.
+        Dim box As System.Windows.Forms.TextBox = thetextbox
+        Me.BeginInvoke(New MethodInvoker(AddressOf box.Focus))
 
     End Sub
 
