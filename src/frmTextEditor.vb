@@ -40,6 +40,10 @@ Friend Class frmTextEditor
 			mnuEditCut.Visible = False
 			mnuEditPaste.Visible = False
 			mnuEditClear.Visible = False
+			CutToolStripMenuItem.Visible = False
+			PasteToolStripMenuItem.Visible = False
+			ClearToolStripMenuItem.Visible = False
+			ReplaceToolStripMenuItem.Visible = False
 			mnuFileNew.Visible = False
 			mnuFileOpen.Visible = False
 			mnuFileClose.Visible = False
@@ -133,6 +137,7 @@ Friend Class frmTextEditor
 				' Save the file
 				rtbTextEditor.SaveFile(theEditFile, RichTextBoxStreamType.PlainText)
 				madechanges = False
+				FileSave = True
 			End If
 		Else
 			MsgBox("File does not exist")
@@ -296,9 +301,9 @@ Friend Class frmTextEditor
 		Call CheckSave()
 		
 		' New Clear the Text Edit then Show the Edit Box
-		madechanges = False
 		theEditFile = vbNullString
 		rtbTextEditor.Text = vbNullString
+		madechanges = False
 		rtbTextEditor.Focus()
 		
 		' The title now has no file name until the text is saved.
