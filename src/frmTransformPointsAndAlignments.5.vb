@@ -273,7 +273,7 @@ Partial Public Class frmTransformPointsAndAlignments
 
     Private Sub txtPoints_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPoints.Leave
 
-        txtPoints.Text.Trim()
+        txtPoints.Text = txtPoints.Text.Trim()
 
         ' Duplicate removal only runs when the text differs from what was captured on Enter.
         ' Leaving the box unchanged skips the work.
