@@ -59,8 +59,8 @@ Partial Public Class frmTransformPointsAndAlignments
                 UsrctlRefPointXY1.UsrctlSelectPointID1.txtPointID.Focus()
                 strSelectedElementName1 = SelectedElement.Name(0)
             ElseIf UsrctlRefPointXY1.chkDigitizeActive.Checked = True Then
-                UsrctlRefPointXY1.txtEasting.Text = SelectedElement.X1.ToString
-                UsrctlRefPointXY1.txtNorthing.Text = SelectedElement.Y1.ToString
+                UsrctlRefPointXY1.txtEasting.Text = SelectedElement.X1(0).ToString
+                UsrctlRefPointXY1.txtNorthing.Text = SelectedElement.Y1(0).ToString
                 ' Index 0 belongs to the first reference point and index 1 to the second. Both
                 ' arrays must be allocated before a digitize pick.
                 strEasting(0) = ""
@@ -69,8 +69,8 @@ Partial Public Class frmTransformPointsAndAlignments
             ElseIf UsrctlRefPointXY2.chkEnterActive.Checked = True Then
                 strSelectedElementName2 = SelectedElement.Name(0)
             ElseIf UsrctlRefPointXY2.chkDigitizeActive.Checked = True Then
-                UsrctlRefPointXY2.txtEasting.Text = SelectedElement.X1.ToString
-                UsrctlRefPointXY2.txtNorthing.Text = SelectedElement.Y1.ToString
+                UsrctlRefPointXY2.txtEasting.Text = SelectedElement.X1(0).ToString
+                UsrctlRefPointXY2.txtNorthing.Text = SelectedElement.Y1(0).ToString
                 strEasting(1) = ""
                 strNorthing(1) = ""
 
