@@ -257,7 +257,7 @@ Friend Class frmViewFiles
 			' The tree gets a fifth of the client width: 797 wide gives CInt(797 - 637.6) = 159,
 			' and the text box starts 6 pixels to its right.
 			trvFiles.SetBounds(4, MainMenu1.Height + 1, CInt(Me.ClientRectangle.Width - 0.8 * Me.ClientRectangle.Width), Me.ClientRectangle.Height - MainMenu1.Height)
-			rtbFiles.SetBounds(trvFiles.Width + 6, MainMenu1.Height + 1, Me.Width - trvFiles.Width - 12, Me.ClientRectangle.Height - MainMenu1.Height)
+			rtbFiles.SetBounds(trvFiles.Width + 6, MainMenu1.Height + 1, Me.ClientRectangle.Width - trvFiles.Width - 12, Me.ClientRectangle.Height - MainMenu1.Height)
 		End If
 	End Sub
 	
