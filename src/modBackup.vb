@@ -153,7 +153,7 @@ Module modBackup
       aFileExtensions(18) = ".cka"
       aFileExtensions(19) = ".HAR"
 
-      ' When TEMP.BAK is missing the count is 0, so no ".0" copies exist and -1 is written
+      ' When TEMP.BAK is missing the count is 0, so no ".0" copies exist and no count is written
       ' afterwards.
       iNumTimes = BACKUP_READ_TempBak()
 
@@ -175,8 +175,8 @@ Module modBackup
       iNumTimes = iNumTimes - 1
       ' The last undo removes TEMP.BAK instead of storing 0, and BACKUP_READ_TempBak reads a
       ' missing file as 0.
-      If iNumTimes = 0 Then
-         Kill(gsJobPath & "TEMP.BAK")
+      If iNumTimes <= 0 Then
+         If Dir(gsJobPath & "TEMP.BAK") <> "" Then Kill(gsJobPath & "TEMP.BAK")
          bTEMPBAKHasntExpired = True
       Else
          bTEMPBAKHasntExpired = BACKUP_WRITE_TempBak(iNumTimes)
