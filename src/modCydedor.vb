@@ -1537,6 +1537,7 @@ Module modCydedor
         LANSATROShell(theAppPath & "\LLEV.EXE", modLANSATROShell.NS_WindowType.NS_ShowNormal, "Convert Leica Leveling File", xPixel, yPixel, 640, 125, modLANSATROShell.NS_BackColor.NS_BackWhite)
 
         Kill(theJobPath & "\TRANS.JOB") 'Remove Trans.JOb file
+        On Error GoTo 0
         'Need to rename the foo.prj file to .SD file and move it to the output directory
         FileCopy(Mid(theInputFile, 1, Len(theInputFile) - 3) & "prj", theOutputFile)
         'Remove PRJ file
