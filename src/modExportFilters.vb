@@ -71,8 +71,8 @@ Public Module modExportFilters
                 Throw New Exception("Received object is not an EXPORT_Point.")
             End If
 
-            ' Example: "9" and "10" compare numerically, so 9 sorts first, while "9A" and "10"
-            ' compare as text, so "10" sorts first. IDs read from the files are at most eight
+            ' Example: "9" and "10" compare numerically, so 9 sorts first, while "10" sorts
+            ' before "9A" because numeric IDs come first. IDs read from the files are at most eight
             ' characters, which fits an Integer.
             Dim othercomparevalue As EXPORT_Point = CType(obj, EXPORT_Point)
 
@@ -88,6 +88,10 @@ Public Module modExportFilters
                     Return 0
                 End If
             End If
+
+            ' A numeric ID sorts before any other ID
+            If System.Text.RegularExpressions.Regex.Match(strPointID, "^[0-9]{1,}$").Success Then Return -1
+            If System.Text.RegularExpressions.Regex.Match(othercomparevalue.strPointID, "^[0-9]{1,}$").Success Then Return 1
 
             ' Compare both as strings
             If strPointID < othercomparevalue.strPointID Then
@@ -260,8 +264,8 @@ Public Module modExportFilters
                                     End If
                                 Case "PD"
                                     If Not (aExportPoints(lngPoint).strPointDesc Is Nothing) Then
-                                        ' Strip off the SH:
-                                        If EXPORT_FILTER_Compare(aExportPoints(lngPoint).strPointDesc.Substring(3), _
+                                        ' The description is stored without its PD: prefix
+                                        If EXPORT_FILTER_Compare(aExportPoints(lngPoint).strPointDesc, _
                                             aExportFilters(lngFilter).strResponse, aExportFilters(lngFilter).strOperator) Then
                                             aExportPoints(lngPoint).bWrite2File = False
                                         End If
@@ -299,13 +303,11 @@ Public Module modExportFilters
 
                                         ' Now reconstruct the OptionalTags if a Tag:
                                         ' was being excluded from the list.
-                                        aExportPoints(lngPoint).strOptionalTags = Join(aTagList, Environment.NewLine).Replace(Environment.NewLine & Environment.NewLine, Environment.NewLine)
+                                        aExportPoints(lngPoint).strOptionalTags = Join(Array.FindAll(aTagList, Function(s As String) Not String.IsNullOrEmpty(s)), Environment.NewLine).Replace(Environment.NewLine & Environment.NewLine, Environment.NewLine)
 
-                                        ' Erased entries became empty lines in the join above.
-                                        ' Collapsing double breaks removes the inner ones and this
-                                        ' step removes a trailing one. Example: "A:1", Nothing,
-                                        ' "C:3" joins to "A:1" CRLF CRLF "C:3" and becomes "A:1"
-                                        ' CRLF "C:3".
+                                        ' Erased entries are left out of the join above, and this
+                                        ' step removes a trailing break. Example: "A:1", Nothing,
+                                        ' "C:3" joins to "A:1" CRLF "C:3".
                                         If aExportPoints(lngPoint).strOptionalTags.EndsWith(Environment.NewLine) Then
                                             aExportPoints(lngPoint).strOptionalTags = aExportPoints(lngPoint).strOptionalTags.Substring(0, aExportPoints(lngPoint).strOptionalTags.Length - Environment.NewLine.Length)
                                         End If
@@ -586,6 +588,7 @@ Public Module modExportFilters
 
         XYZFile = File.OpenText(strXYZFile)
 
+        Try
         Do While XYZFile.Peek <> -1
             sline = XYZFile.ReadLine.PadRight(80)
             lngLineNum += 1
@@ -665,8 +668,8 @@ Public Module modExportFilters
 
                 ' A G02 updates the point created by the latest G01, so a G01 must come first.
                 ' Zero-based G02 columns: easting 5-17, northing 18-30, elevation 32-41, error
-                ' estimates east 43-50, north 52-59, elevation 61-68. A non-numeric field throws
-                ' instead of returning False.
+                ' estimates east 43-50, north 52-59, elevation 61-68. A non-numeric field shows
+                ' a message and returns False.
                 Case "02"
                     ' EFBP stores degree type and direct linear dimensions on the G02
                     ' record since this could have been captured using different 
@@ -691,16 +694,16 @@ Public Module modExportFilters
                     End If
 
                     ' Divide by the F statistic multiplier.
-                    If sline.Substring(43, 8).Trim <> Nothing Then
+                    If sline.Substring(43, 8).Trim <> Nothing AndAlso sng2DFMult <> 0 Then
                         ' Example: a raw 0.0250 with a 2D multiplier of 2.5 is stored as 0.0100.
                         ' Horizontal estimates use the 2D multiplier and the elevation estimate
                         ' uses the 1D multiplier.
                         aExportPoints(lngPoint).sngEastErrEst = CType(sline.Substring(43, 8).Trim, Double) / sng2DFMult
                     End If
-                    If sline.Substring(52, 8).Trim <> Nothing Then
+                    If sline.Substring(52, 8).Trim <> Nothing AndAlso sng2DFMult <> 0 Then
                         aExportPoints(lngPoint).sngNorthErrEst = CType(sline.Substring(52, 8).Trim, Double) / sng2DFMult
                     End If
-                    If sline.Substring(61, 8).Trim <> Nothing Then
+                    If sline.Substring(61, 8).Trim <> Nothing AndAlso sng1DFMult <> 0 Then
                         aExportPoints(lngPoint).sngElevErrEst = CType(sline.Substring(61, 8).Trim, Double) / sng1DFMult
                     End If
 
@@ -751,6 +754,13 @@ Public Module modExportFilters
                     Return False
             End Select
         Loop
+        Catch ex As InvalidCastException
+            MessageBox.Show("Invalid EFBP XYZ File" & Environment.NewLine _
+                & "File: " & strXYZFile & Environment.NewLine _
+                & "Line: " & lngLineNum, "Invalid EFBP XYZ File", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            XYZFile.Close()
+            Return False
+        End Try
         XYZFile.Close()
 
         ' A file with no G01 record counts as an error.
@@ -875,7 +885,13 @@ Public Module modExportFilters
                     ' measurements in a point record are the same, it is acceptable
                     ' to also check to see if it is set here.
                     If ((sline.Substring(1, 1) = "D") Or (sline.Substring(1, 1) = "M")) Then
-                        aExportPoints(lngUBoundPoints).strOptionalTags = "DL:SH"
+                        If Not bIsIndirectObs Then
+                            aExportPoints(lngUBoundPoints).strOptionalTags = "DL:SH"
+                        ElseIf String.IsNullOrEmpty(aExportPoints(lngPoint).strOptionalTags) Then
+                            aExportPoints(lngPoint).strOptionalTags = "DL:SH"
+                        ElseIf Not aExportPoints(lngPoint).strOptionalTags.Contains("DL:SH") Then
+                            aExportPoints(lngPoint).strOptionalTags = aExportPoints(lngPoint).strOptionalTags & Environment.NewLine & "DL:SH"
+                        End If
                     End If
 
                     ' A control point was written into the XYZ file by the G01 record
@@ -1674,6 +1690,7 @@ Public Module modExportFilters
         bFE = CType(regkey.GetValue("FE Write", True), Boolean)
         intPDPos = CType(regkey.GetValue("PD Position", "5"), Integer)
         bPD = CType(regkey.GetValue("PD Write", True), Boolean)
+        regkey.Close()
 
         ' Store the Delimited array.  The default array dimensions are 6, 1.
         ReDim sLineWrite(5, 0)
@@ -2218,7 +2235,7 @@ Public Module modExportFilters
     ''' colon, so the rest of the header, "83", is returned.
     ''' </summary>
     Public Function EXPORT_GET_SDMSTag(ByVal strTag As String) As String
-        Dim lngSDMSTagPos As Integer = 0
+        Dim lngSDMSTagPos As Integer = -3
         Dim lngSDMSTagEndPos As Integer = 0
         Dim strSDMSTagVal As String = Nothing
         EXPORT_GET_SDMSTag = Nothing
@@ -2226,7 +2243,7 @@ Public Module modExportFilters
         If String.IsNullOrEmpty(strProjHeader) Then Exit Function
 
         Do
-            ' The search starts three characters past the previous hit, and at index 3 on the
+            ' The search starts three characters past the previous hit, and at index 0 on the
             ' first pass.
             lngSDMSTagPos = strProjHeader.IndexOf(strTag, lngSDMSTagPos + 3)
             If lngSDMSTagPos <> -1 Then
