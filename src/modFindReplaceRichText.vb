@@ -62,9 +62,9 @@ Module modFindReplaceRichText
 
     Public Function FRRT_Replace(ByVal theReplaceString As String, ByVal theFindString As String, ByVal matchCase As Boolean, ByVal matchWord As Boolean) As Boolean
 
-        ' Only a selection equal to the search text by plain string comparison is replaced.
-        ' Otherwise this call just moves to the next match.
-        If rtbEditor.SelectedText = theFindString Then
+        ' Only a selection equal to the search text (ignoring letter case unless matchCase is set)
+        ' is replaced. Otherwise this call just moves to the next match.
+        If String.Equals(rtbEditor.SelectedText, theFindString, If(matchCase, System.StringComparison.Ordinal, System.StringComparison.OrdinalIgnoreCase)) Then
             'already selected
             rtbEditor.SelectedText = theReplaceString
             'Load next
