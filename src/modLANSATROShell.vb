@@ -91,6 +91,9 @@ Module modLANSATROShell
 		
 		' Start the shelled application:
 		ret = CreateProcessA(0, cmdline, 0, 0, 1, NORMAL_PRIORITY_CLASS, 0, 0, start, proc)
+		If ret = 0 Then
+			Throw New System.ComponentModel.Win32Exception()
+		End If
 		
 		' Wait for the shelled application to finish:
 		ret = WaitForSingleObject(proc.hProcess, INFINITE)
@@ -123,6 +126,9 @@ Module modLANSATROShell
 		
 		' Start the shelled application:
 		ret = CreateProcessA(0, theCommand, 0, 0, 1, NORMAL_PRIORITY_CLASS, 0, 0, start, proc)
+		If ret = 0 Then
+			Throw New System.ComponentModel.Win32Exception()
+		End If
 		
 		' Wait for the shelled application to finish:
 		ret = WaitForSingleObject(proc.hProcess, INFINITE)
