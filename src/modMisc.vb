@@ -249,7 +249,7 @@ repeatCombo:
 		'UPGRADE_WARNING: Lower bound of collection theComboBox.List has changed from 1 to 0. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0EED7F4D-5C91-47FC-9038-AAE418EFF432"'
 		For I = 0 To theComboBox.Items.Count - 1
 			'UPGRADE_WARNING: Couldn't resolve default property of object theComboBox.ItemData(). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-			If theComboBox.Items.Item(I) = Val(theValue) Then
+			If VB6.GetItemData(theComboBox, I) = Val(theValue) Then
 				theComboBox.SelectedIndex = I
 				Exit For
 			End If

@@ -1,5 +1,5 @@
 ' Stands in for Microsoft.VisualBasic.Compatibility.dll (VB6.Support), which is not in Mono: the
-' three members the program calls, SetItemData, Format and SetDefault.
+' members the program calls, SetItemData, GetItemData, Format and SetDefault.
 Imports System.Windows.Forms
 
 Namespace Microsoft.VisualBasic.Compatibility.VB6
@@ -11,6 +11,11 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
             Dim oItems As IList = If(TypeOf LstBox Is ComboBox, DirectCast(LstBox, ComboBox).Items, DirectCast(LstBox, ListBox).Items)
             oItems(Index) = New ListBoxItem(oItems(Index).ToString(), ItemData)
         End Sub
+
+        Public Function GetItemData(ByVal LstBox As Control, ByVal Index As Integer) As Integer
+            Dim oItem As Object = If(TypeOf LstBox Is ComboBox, DirectCast(LstBox, ComboBox).Items, DirectCast(LstBox, ListBox).Items)(Index)
+            Return If(TypeOf oItem Is ListBoxItem, DirectCast(oItem, ListBoxItem).ItemData, 0)
+        End Function
 
         ' VB6 string formats of "@" placeholders: filled from the right (right-aligned, a longer
         ' string kept whole), or with "!" from the left (left-aligned, a longer string keeps its
