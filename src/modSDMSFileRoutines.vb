@@ -56,13 +56,13 @@ Module modSDMSFileRoutines
             reader.Close()
         End Using
         'and kill it
-        VB.FileSystem.Kill(theSDMSFile & ".lst")
+        VB.FileSystem.Kill(strFileName & ".lst")
 
         iOutFile = VB.FileSystem.FreeFile
 
         VB.FileSystem.FileOpen(iOutFile, theSDMSFile & ".rec", OpenMode.Output)
 
-        For i = 0 To UBound(SDMS)
+        For i = 0 To If(SDMS Is Nothing, -1, UBound(SDMS))
             Select Case SDMS(i).Tag
                 Case "AC"
                     ' sOutput is printed with an extra vbCrLf, and PrintLine adds another, so an
@@ -91,7 +91,7 @@ Module modSDMSFileRoutines
                 Case "PL"
                     'we have a point list so check for previous tag:resp of PL and concatenate if so
 
-                    If sOutput.Contains("PL:") And SDMS(i - 1).Tag = "PL" Then
+                    If sOutput IsNot Nothing AndAlso sOutput.Contains("PL:") AndAlso i > 0 AndAlso SDMS(i - 1).Tag = "PL" Then
                         sOutput = sOutput & "," & SDMS(i).Response
                     Else
                         sOutput = sOutput & "  " & SDMS(i).Tag & ":" & SDMS(i).Response
@@ -114,6 +114,8 @@ Module modSDMSFileRoutines
                             Loop
                             'now find the last comma in the first 79 characters
                             iPrevComma = InStrRev(sOutput, ",", 79)
+                            If iPrevComma = 0 Then iPrevComma = InStr(sOutput, ",")
+                            If iPrevComma = 0 Then Exit Do
                             'make up the line to print and then print it too it.
                             sHoldString = VB.Mid(sOutput, 1, iPrevComma)
                             VB.FileSystem.PrintLine(iOutFile, sHoldString)
@@ -193,6 +195,11 @@ Module modSDMSFileRoutines
                             ' of losing it.
                             sCollect = VB.FileSystem.LineInput(i)
                             If Mid(sCollect, 8, 3) = "PL:" Then
+                                j = InStr(11, sCollect, Space(2))
+                                If j <> 0 Then
+                                    sPointList = sPointList & Mid(sCollect, 11, j - 11)
+                                    Exit Do
+                                End If
                                 sPointList = sPointList & Mid(sCollect, 11)
                             End If
                         Loop While Mid(sCollect, 8, 3) = "PL:"
@@ -215,7 +222,7 @@ Module modSDMSFileRoutines
                         Loop
                         'copy rest of sPointList to array
                         SDMS(iIndex).Response = sPointList
-                        D = 1
+                        If j <> 0 Then D = j Else D = 1
                     Else
                         SDMS(iIndex).Response = Mid(sCollect, D + 1)
                         'stop looking for more than one tag/response pair
@@ -374,6 +381,7 @@ Module modSDMSFileRoutines
                 strPList = vbNewLine & "PL:" & Mid(strPList, iLastComma + 1)
             Else
                 strOutput = strOutput + strPList
+                strPList = ""
             End If
         Loop
         strOutput = strOutput + strPList
