@@ -17,23 +17,35 @@ Partial Module modSettings
         ' in the database just created.
         Dim aConnectionString As String = getDBConnection()
 
-        'create the new settings database (Empty!)
-        m_cat.Create(aConnectionString)
+        Dim createdConn As ADODB.Connection = Nothing
+        Try
+            'create the new settings database (Empty!)
+            createdConn = TryCast(m_cat.Create(aConnectionString), ADODB.Connection)
 
-        'set the connection for our Catalog object
-        m_cat.ActiveConnection = aConnectionString
+            'set the connection for our Catalog object
+            m_cat.ActiveConnection = aConnectionString
 
-        'create the tables of the settings database
-        createEFBPTable(m_cat)
-        createSettingsTable(m_cat)
-        createAlphaProfilesTable(m_cat)
-        createAlphaRecordsTable(m_cat)
-        createElevRangesTable(m_cat)
-        createExportFiltersTable(m_cat)
-        ' Every table must exist before the default inserts below run. The default EFBP row has to
-        ' meet each validation rule set in createEFBPTable, or Jet rejects the insert.
-        ' ExportFilters is created but gets no default rows here.
-        createSDMSTagsTable(m_cat)
+            'create the tables of the settings database
+            createEFBPTable(m_cat)
+            createSettingsTable(m_cat)
+            createAlphaProfilesTable(m_cat)
+            createAlphaRecordsTable(m_cat)
+            createElevRangesTable(m_cat)
+            createExportFiltersTable(m_cat)
+            ' Every table must exist before the default inserts below run. The default EFBP row has to
+            ' meet each validation rule set in createEFBPTable, or Jet rejects the insert.
+            ' ExportFilters is created but gets no default rows here.
+            createSDMSTagsTable(m_cat)
+        Finally
+            'close the catalog's connections so the database file is released
+            If createdConn IsNot Nothing AndAlso createdConn.State <> ObjectStateEnum.adStateClosed Then
+                createdConn.Close()
+            End If
+            Dim activeConn As ADODB.Connection = TryCast(m_cat.ActiveConnection, ADODB.Connection)
+            If activeConn IsNot Nothing AndAlso activeConn.State <> ObjectStateEnum.adStateClosed Then
+                activeConn.Close()
+            End If
+        End Try
 
         'populate default settings into the EFBP table
         insertDefaultEFBPProfile()

@@ -37,6 +37,25 @@ Namespace ADODB
         adBookmarkFirst = 1
     End Enum
 
+    Public Enum ObjectStateEnum
+        adStateClosed = 0
+        adStateOpen = 1
+    End Enum
+
+    Public Enum EditModeEnum
+        adEditNone = 0
+        adEditAdd = 2
+    End Enum
+
+    ' The connection Catalog.Create hands back; each statement here opens and closes its own.
+    Public Class Connection
+        Public State As ObjectStateEnum = ObjectStateEnum.adStateOpen
+
+        Public Sub Close()
+            State = ObjectStateEnum.adStateClosed
+        End Sub
+    End Class
+
     Public Class Recordset
         Private Class Row
             Public Id As Object          ' the SQLite rowid; Nothing until the row is written
@@ -83,6 +102,23 @@ Namespace ADODB
             m_Rows = Nothing
             m_Names.Clear()
             m_Types.Clear()
+        End Sub
+
+        Public ReadOnly Property State As ObjectStateEnum
+            Get
+                Return If(m_Rows Is Nothing, ObjectStateEnum.adStateClosed, ObjectStateEnum.adStateOpen)
+            End Get
+        End Property
+
+        ' A row added with AddNew is being edited until UpdateBatch writes it.
+        Public ReadOnly Property EditMode As EditModeEnum
+            Get
+                Return If(Not EOF AndAlso m_Rows(m_Pos).Id Is Nothing AndAlso m_Rows(m_Pos).Changed, EditModeEnum.adEditAdd, EditModeEnum.adEditNone)
+            End Get
+        End Property
+
+        Public Sub CancelUpdate()
+            If EditMode = EditModeEnum.adEditAdd Then m_Rows.RemoveAt(m_Pos)
         End Sub
 
         Public ReadOnly Property EOF As Boolean

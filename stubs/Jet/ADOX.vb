@@ -25,13 +25,14 @@ Namespace ADOX
         Private m_Tables As Tables
 
         ' Makes a new, empty database; Jet refuses a file that already exists.
-        Public Sub Create(ByVal ConnectString As String)
+        Public Function Create(ByVal ConnectString As String) As Object
             If IO.File.Exists(DataSource(ConnectString)) Then Throw New Runtime.InteropServices.COMException("Database already exists.", &H80040E17)
             Using cn As Mono.Data.Sqlite.SqliteConnection = NewConnection(ConnectString, True)
                 cn.Open()
             End Using
             ActiveConnection = ConnectString
-        End Sub
+            Return New ADODB.Connection
+        End Function
 
         ' Setting the connection opens the database, so a missing file fails here.
         Public Property ActiveConnection As Object
