@@ -23,6 +23,7 @@ Partial Module modSettings
 		aConn = getDBConnection()
 		' Cursor type 3 (static) with lock type 1 (read-only), since this recordset is only read.
 		rs.Open("Settings", aConn, 3, 1, CommandTypeEnum.adCmdTable)
+		Try
 		
 		' Single quotes in the name are doubled so a name such as Main's stays inside the quoted
 		' Find criterion.
@@ -158,7 +159,7 @@ Partial Module modSettings
 			End If
 			
 			' Folder, file and flag columns are read for every matched row with no default
-			' applied.
+			' applied, except that a null Show Class Tag keeps the value set above.
 			theSettingsProfile.ImportFolder = rs.Fields("Default Import Directory").Value
 			theSettingsProfile.ArchiveFolder = rs.Fields("Default Archive Directory").Value
 			theSettingsProfile.JobsFolder = rs.Fields("Default Jobs Directory").Value
@@ -167,14 +168,16 @@ Partial Module modSettings
 			theSettingsProfile.EFBPProfileName = rs.Fields("Default EFBP Profile Name").Value
 			theSettingsProfile.PrewashOnImport = rs.Fields("Prewash On Import").Value
 			theSettingsProfile.DisplayFiles = rs.Fields("Display Converted Files").Value
-			theSettingsProfile.ShowClassTag = rs.Fields("Show Class Tag").Value
+			If Not IsDBNull(rs.Fields("Show Class Tag").Value) Then theSettingsProfile.ShowClassTag = rs.Fields("Show Class Tag").Value
 			theSettingsProfile.TagsHelpFile = rs.Fields("Tags Help File").Value
 		End If
 		
 		' Reached on both the found and not-found paths, so the recordset is held only for the
 		' lookup.
-		rs.Close()
-		rs = Nothing
+		Finally
+			rs.Close()
+			rs = Nothing
+		End Try
 		
 		getSettingsProfile = theSettingsProfile
 		
@@ -214,6 +217,7 @@ Partial Module modSettings
 ' After the message box the function returns p_nReturn, which still holds 0, so callers can treat
 ' 0 as a failed insert.
 DBError:  
+		If rndRecords.State <> ObjectStateEnum.adStateClosed Then rndRecords.Close()
 		MsgBox("Error Insert AlphaProfile")
 		SetInsert_AlphaProfile = p_nReturn
 		Exit Function
@@ -241,6 +245,7 @@ DBError:
 		Exit Sub
 		
 DBError: 
+		If rndRecords.State <> ObjectStateEnum.adStateClosed Then rndRecords.Close()
 		MsgBox("Error Insert AlphaRecords")
 		Exit Sub
 	End Sub
@@ -303,6 +308,7 @@ DBError:
 		Exit Sub
 		
 DBError:  
+		If rndRecords.State <> ObjectStateEnum.adStateClosed Then rndRecords.Close()
 		MsgBox("Error Insert EFBP")
 		Exit Sub
 	End Sub
@@ -328,6 +334,7 @@ DBError:
 		Exit Sub
 		
 DBError: 
+		If rndRecords.State <> ObjectStateEnum.adStateClosed Then rndRecords.Close()
 		MsgBox("Error Insert ElevRanges")
 		Exit Sub
 	End Sub
