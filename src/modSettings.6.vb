@@ -92,6 +92,11 @@ Partial Module modSettings
 
         Exit Sub
 InsertSettingsProfileErr:
+        If rs.State <> ObjectStateEnum.adStateClosed Then
+            If rs.EditMode <> EditModeEnum.adEditNone Then rs.CancelUpdate()
+            rs.Close()
+        End If
+        rs = Nothing
         MsgBox("Error Insert Settings")
     End Sub 'InsertSettingsProfile
 
