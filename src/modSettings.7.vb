@@ -142,6 +142,7 @@ Partial Module modSettings
     Dim nHighestNumb As Integer = 0
     Dim I As Integer
     Dim j As Integer
+    Dim k As Integer
     Dim CurrentNumb As Integer
     Dim strTemp As String
 
@@ -162,11 +163,15 @@ Partial Module modSettings
           strTemp = gsXYZName(I)
           ' The name is split at its first digit. Example: "TR105" gives j = 3, number 105 and
           ' prefix "TR".
-          Do While Not IsNumeric(VB.Mid(strTemp, j, 1))
+          Do While j <= Len(strTemp) AndAlso Not IsNumeric(VB.Mid(strTemp, j, 1))
             j = j + 1
           Loop
-          CurrentNumb = CInt(VB.Mid(strTemp, j))
-          strTemp = strTemp.Remove(j - 1)
+          k = j
+          Do While k <= Len(strTemp) AndAlso IsNumeric(VB.Mid(strTemp, k, 1))
+            k = k + 1
+          Loop
+          CurrentNumb = CInt(Val(VB.Mid(strTemp, j, k - j)))
+          strTemp = VB.Left(strTemp, j - 1)
           If strTemp = strPrefix Then
             If CurrentNumb > nHighestNumb Then nHighestNumb = CurrentNumb
           End If
@@ -178,11 +183,15 @@ Partial Module modSettings
         If Not IsNumeric(OBStag(I, 1)) Then
           j = 1
           strTemp = OBStag(I, 1)
-          Do While Not IsNumeric(VB.Mid(strTemp, j, 1))
+          Do While j <= Len(strTemp) AndAlso Not IsNumeric(VB.Mid(strTemp, j, 1))
             j = j + 1
           Loop
-          CurrentNumb = CInt(VB.Mid(strTemp, j))
-          strTemp = strTemp.Remove(j - 1)
+          k = j
+          Do While k <= Len(strTemp) AndAlso IsNumeric(VB.Mid(strTemp, k, 1))
+            k = k + 1
+          Loop
+          CurrentNumb = CInt(Val(VB.Mid(strTemp, j, k - j)))
+          strTemp = VB.Left(strTemp, j - 1)
           If strTemp = strPrefix Then
             If CurrentNumb > nHighestNumb Then nHighestNumb = CurrentNumb
           End If
