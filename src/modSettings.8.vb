@@ -43,6 +43,8 @@ Partial Module modSettings
             If j = 2 Or j = 7 Then 'Stop because cancel or no was selected.
                 ' Nothing has been written yet at this point, so returning leaves every existing
                 ' row as it was.
+                oRs.Close()
+                oRs = Nothing
                 Exit Sub
             End If
             ' ADO will not run Open on a recordset that is already open. The table recordset is
