@@ -395,7 +395,8 @@ Partial Module modSettings
             Call SetInsert_SDMSTags()
         End If
 
-		' Releases the catalog once every check is done.
+		' Closes the catalog connection and releases the catalog once every check is done.
+		dbStructure.ActiveConnection.Close()
 		dbStructure = Nothing
 	End Sub
 End Module

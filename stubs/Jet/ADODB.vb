@@ -47,8 +47,10 @@ Namespace ADODB
         adEditAdd = 2
     End Enum
 
-    ' The connection Catalog.Create hands back; each statement here opens and closes its own.
+    ' The connection of a catalog (Catalog.Create hands one back, ActiveConnection gives one); each
+    ' statement here opens and closes its own.
     Public Class Connection
+        Public ConnectionString As String
         Public State As ObjectStateEnum = ObjectStateEnum.adStateOpen
 
         Public Sub Close()

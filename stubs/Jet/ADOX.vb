@@ -22,6 +22,7 @@ Namespace ADOX
 
     Public Class Catalog
         Private m_Connect As String
+        Private m_Connection As ADODB.Connection
         Private m_Tables As Tables
 
         ' Makes a new, empty database; Jet refuses a file that already exists.
@@ -31,19 +32,27 @@ Namespace ADOX
                 cn.Open()
             End Using
             ActiveConnection = ConnectString
-            Return New ADODB.Connection
+            Return New ADODB.Connection With {.ConnectionString = ConnectString}
         End Function
 
-        ' Setting the connection opens the database, so a missing file fails here.
+        ' Setting the connection opens the database, so a missing file fails here. Reading it
+        ' gives the Connection object, as ADOX does.
         Public Property ActiveConnection As Object
             Get
-                Return m_Connect
+                Return m_Connection
             End Get
             Set(ByVal value As Object)
                 JetEngine.Connect(CStr(value)).Dispose()
                 m_Connect = CStr(value)
+                m_Connection = New ADODB.Connection With {.ConnectionString = m_Connect}
                 m_Tables = Nothing
             End Set
+        End Property
+
+        Friend ReadOnly Property ConnectString As String
+            Get
+                Return m_Connect
+            End Get
         End Property
 
         Public Sub let_ActiveConnection(ByVal pVal As String)
@@ -66,9 +75,9 @@ Namespace ADOX
         Friend Sub New(ByVal cat As Catalog)
             MyBase.New(StringComparer.OrdinalIgnoreCase)
             m_Catalog = cat
-            For Each name As Object() In Query(cat.ActiveConnection, "SELECT name FROM sqlite_master WHERE type = 'table' AND name NOT LIKE 'sqlite%'")
+            For Each name As Object() In Query(cat.ConnectString, "SELECT name FROM sqlite_master WHERE type = 'table' AND name NOT LIKE 'sqlite%'")
                 Dim t As New Table With {.Name = CStr(name(0)), .ParentCatalog = cat, .Owner = cat}
-                For Each col As Object() In Query(cat.ActiveConnection, "PRAGMA table_info([" & t.Name & "])")
+                For Each col As Object() In Query(cat.ConnectString, "PRAGMA table_info([" & t.Name & "])")
                     t.Columns.Add(New Column With {.Name = CStr(col(1)), .Type = AdoType(CStr(col(2)))})
                 Next
                 Add(t)
@@ -91,7 +100,7 @@ Namespace ADOX
                     defs.Add("CONSTRAINT [" & k.Name & "] PRIMARY KEY (" & String.Join(", ", k.Columns.Select(Function(c) "[" & c.Name & "]")) & ")")
                 Next
             End If
-            Execute(CStr(m_Catalog.ActiveConnection), "CREATE TABLE [" & t.Name & "] (" & String.Join(", ", defs) & ")")
+            Execute(m_Catalog.ConnectString, "CREATE TABLE [" & t.Name & "] (" & String.Join(", ", defs) & ")")
             t.Owner = m_Catalog
             Add(t)
         End Sub
@@ -128,7 +137,7 @@ Namespace ADOX
         Public Sub Append(ByVal Item As Object, Optional ByVal Type As DataTypeEnum = DataTypeEnum.adVarWChar, Optional ByVal DefinedSize As Integer = 0)
             Dim col As New Column With {.Name = CStr(Item), .Type = Type, .DefinedSize = DefinedSize}
             If m_Table IsNot Nothing AndAlso m_Table.Owner IsNot Nothing Then
-                Execute(CStr(m_Table.Owner.ActiveConnection), "ALTER TABLE [" & m_Table.Name & "] ADD COLUMN " & col.Definition())
+                Execute(m_Table.Owner.ConnectString, "ALTER TABLE [" & m_Table.Name & "] ADD COLUMN " & col.Definition())
             End If
             Add(col)
         End Sub
@@ -136,7 +145,7 @@ Namespace ADOX
         Public Sub Delete(ByVal Item As Object)
             Dim col As Column = Me.Item(CStr(Item))
             If m_Table.Owner IsNot Nothing Then
-                Execute(CStr(m_Table.Owner.ActiveConnection), "ALTER TABLE [" & m_Table.Name & "] DROP COLUMN [" & col.Name & "]")
+                Execute(m_Table.Owner.ConnectString, "ALTER TABLE [" & m_Table.Name & "] DROP COLUMN [" & col.Name & "]")
             End If
             Remove(col.Name)
         End Sub
