@@ -67,7 +67,9 @@ Module modShortcuts
                 .strCommand = hSubkey.GetValue("Command")
                 .bShow = hSubkey.GetValue("Show")
             End With
+            hSubkey.Close()
         Next i
+        hKey.Close()
     End Sub
     
     Public Sub SCut_SET_StoredShortcuts()
@@ -85,11 +87,13 @@ Module modShortcuts
             hKey = Registry.LocalMachine.CreateSubKey("Software\SDMS Processor\Shortcuts", RegistryKeyPermissionCheck.ReadWriteSubTree)
         Else
             ' erase old key
+            hKey.Close()
             Registry.LocalMachine.DeleteSubKeyTree("Software\SDMS Processor\Shortcuts")
             
             ' and create it again
-            hKey = Registry.LocalMachine.OpenSubKey("Software\SDMS Processor\", True)
-            hKey = hKey.CreateSubKey("Shortcuts")
+            hSubkey = Registry.LocalMachine.OpenSubKey("Software\SDMS Processor\", True)
+            hKey = hSubkey.CreateSubKey("Shortcuts")
+            hSubkey.Close()
         End If
         
         ' loop thru shortcuts array
@@ -98,14 +102,16 @@ Module modShortcuts
             hSubkey = hKey.CreateSubKey(CStr(i))
             
             ' set name
-            hSubkey.SetValue("Name", aSDMSShortcuts(i).strName)
+            If aSDMSShortcuts(i).strName IsNot Nothing Then hSubkey.SetValue("Name", aSDMSShortcuts(i).strName)
             
-            hSubkey.SetValue("Program", aSDMSShortcuts(i).strProgram)
+            If aSDMSShortcuts(i).strProgram IsNot Nothing Then hSubkey.SetValue("Program", aSDMSShortcuts(i).strProgram)
             ' Command is optional. When it is Nothing, no value is written and loading reads it
             ' back as Nothing.
             If aSDMSShortcuts(i).strCommand IsNot Nothing Then hSubkey.SetValue("Command", aSDMSShortcuts(i).strCommand)
             hSubkey.SetValue("Show", aSDMSShortcuts(i).bShow)
+            hSubkey.Close()
         Next i
+        hKey.Close()
     End Sub
     
 End Module
