@@ -20,6 +20,7 @@ Module modTranslator
             If Not hKey.GetValue("Path") Is Nothing Then
                 strPath = hKey.GetValue("Path").ToString
             End If
+            hKey.Close()
         End If
 
         If String.IsNullOrEmpty(strPath) Then
