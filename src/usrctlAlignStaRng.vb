@@ -21,9 +21,9 @@ Public Class usrctlAlignStaRng
         cboAlignment.Items.Clear()
 
         For n = 1 To nNumHA
-            ' Only alignments whose file exists in their own path and whose display flag is above
+            ' Only alignments whose file exists in the job path and whose display flag is above
             ' zero are listed, so the list can be empty.
-            If Dir(gsHAPath(n) & gsHAName(n), FileAttribute.Normal) <> "" And gnHADisplay(n) > 0 Then
+            If Dir(gsJobPath & gsHAName(n), FileAttribute.Normal) <> "" And gnHADisplay(n) > 0 Then
                 cboAlignment.Items.Add(gsHAName(n))
             End If
         Next
