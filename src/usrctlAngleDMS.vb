@@ -1,6 +1,9 @@
 Public Class usrctlAngleDMS
 
+    Private blnValuesSet As Boolean
+
     Public Sub SetDegreesMinutesSeconds(ByVal degrees As String, ByVal minutes As String, ByVal seconds As String)
+        blnValuesSet = True
         txtDegree.Text = degrees
         txtMinute.Text = minutes
         txtSecond.Text = seconds
@@ -9,8 +12,8 @@ Public Class usrctlAngleDMS
     End Sub
 
     Private Sub usrctlAngleDMS_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
-        ' Load resets all fields, so a SetDegreesMinutesSeconds call made before Load is
-        ' overwritten.
+        ' Load resets all fields unless SetDegreesMinutesSeconds has already supplied values.
+        If blnValuesSet Then Exit Sub
         txtDegree.Text = "0"
         txtMinute.Text = "0"
         txtSecond.Text = "0.00"
@@ -64,13 +67,13 @@ Public Class usrctlAngleDMS
 
             If intDinD > 0 And tmpCount = 6 And IsNumeric(txtDegree.Text) Then
                 ' Packed DDD.MMSSss entry, with exactly six digits after the period. For
-                ' 45.301530: degrees 45, minutes Int(30.1530) = 30, seconds Int(0.1530 * 10000 +
-                ' 0.5) / 100 = 15.30.
+                ' 45.301530: degrees 45, the fraction rounds to 301530 millionths, giving
+                ' minutes 30 and seconds 1530 / 100 = 15.30.
                 intDegree = Int(strDMS)
-                intMinute = Int((Val(strDMS) - intDegree) * 100)
+                intMinute = Int(Int((Val(strDMS) - intDegree) * 1000000 + 0.5) / 10000)
 
                 'changed to be exact
-                intSecond = Int((((Val(strDMS) - intDegree) * 100) - intMinute) * 10000 + 0.5)
+                intSecond = Int((Val(strDMS) - intDegree) * 1000000 + 0.5) - intMinute * 10000
                 sngSecond = intSecond / 100
 
                 ' This re-raises TextChanged, but "45" has no period or space, so the nested call
@@ -151,8 +154,8 @@ Public Class usrctlAngleDMS
             txtSecond.Text = ""
             txtSecond.Focus()
         Else
-            ' The limit is exactly 59, so 59.5 seconds is rejected.
-            If Val(txtSecond.Text) > 59 Or Val(txtSecond.Text) < 0 Then
+            ' Seconds must be below 60, so 59.5 seconds is accepted.
+            If Val(txtSecond.Text) >= 60 Or Val(txtSecond.Text) < 0 Then
                 MsgBox("Please enter a valid value")
                 txtSecond.Text = ""
                 txtSecond.Focus()
