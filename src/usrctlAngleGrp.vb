@@ -157,15 +157,16 @@ Public Class usrctlAngleGrp
             If intLengthThruSpace < 0 Then intLengthThruSpace = 0
 
             ' Packed DDD.MMSSss form, which needs exactly six characters after the period. For
-            ' 12.304550: degrees 12, minutes Int(30.4550) = 30, the seconds part Int(0.4550 *
-            ' 10000 + 0.5) = 4550, so seconds are 45.50.
+            ' 12.304550: degrees 12, the six digits 304550 give minutes 30 and the seconds part
+            ' 4550, so seconds are 45.50.
             If intPeriodPlace > 0 And _
                 intLengthThruDecimal = 6 And _
                 IsNumeric(txtDegree.Text) Then 'Deg, min, sec
 
                 intInputDegrees = CInt(Int(strInputAngles))
-                intInputMinutes = Int((Val(strInputAngles) - intInputDegrees) * 100)
-                intExtraSecondPartLength = Int((((Val(strInputAngles) - intInputDegrees) * 100) - intInputMinutes) * 10000 + 0.5)
+                intExtraSecondPartLength = Int((Val(strInputAngles) - intInputDegrees) * 1000000 + 0.5)
+                intInputMinutes = intExtraSecondPartLength \ 10000
+                intExtraSecondPartLength = intExtraSecondPartLength Mod 10000
                 sngInputSeconds = intExtraSecondPartLength / 100
                 ' Writing txtDegree.Text raises this handler again with 12, which has no period or
                 ' space, so no branch runs and only txtAngle is rebuilt. The minute and second
