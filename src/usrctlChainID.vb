@@ -81,7 +81,9 @@ Public Class usrctlChainID
                 i = i + 1
             End While
             If IsNumeric(Mid(txtChainID.Text, i)) Then
+                Dim strTyped As String = txtChainID.Text
                 txtNumeric.Text = CStr(CInt(Mid(txtChainID.Text, i)))
+                txtChainID.Text = strTyped
             Else
                 MsgBox("Invalid Chain ID")
                 txtChainID.Text = strPrevChainID
