@@ -82,6 +82,8 @@ Public Class usrctlDirection
                     CWBUtil.ConvertAzimuth(2, sngBearing, sEW, sNS, dms, sDMS)
                     ' Here the degree mark is "°", and each part is formatted: degrees without
                     ' padding, minutes to two digits, seconds to two digits plus two decimals.
+                    ' ConvertAzimuth gives the bearing text in its third argument and the E/W letter
+                    ' in its sixth, so here sEW holds the text and sDMS the letter.
                     sDirn = sNS + Format(dms(0), "##0") + "°" + Format(dms(1), "00") + "'" + Format(dms(2), "00.00") + """" + sDMS
                     Me.UsrctlSelectPointID1.lblSelectPoint.Text = "Bearing of 2 Points"
                     Me.txtDirection.Text = sDirn
@@ -230,6 +232,7 @@ Public Class usrctlDirection
             Me.lblEnterActive.Text = "3"
 
         End If
+        If Me.cboDirectionType.SelectedIndex = 0 Or Me.cboDirectionType.SelectedIndex = 1 Then txtDegree_TextChanged(Me.txtDegree, EventArgs.Empty)
     End Sub
 
     ''' <summary>
