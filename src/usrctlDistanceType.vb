@@ -46,7 +46,14 @@ Public Class usrctlDistanceType
         Dim dZ As Double
         Dim lReturn As Integer
 
-        If Len(txtDistance.Text) <= 0 Then Exit Sub
+        If Len(txtDistance.Text) <= 0 Then
+            If cboDistanceType.SelectedIndex = 1 Then
+                chkEnterActive.Checked = False
+                View.ClearStatusBar()
+                View.DeactivateSelect()
+            End If
+            Exit Sub
+        End If
 
         If cboDistanceType.SelectedIndex = 0 Then
             If Not (IsNumeric(txtDistance.Text)) Then
