@@ -33,13 +33,13 @@ Public Class usrctlFeatureCode
             cboFeatureCode.Items.Clear()
             If lblOption.Text = "Points All w/None" Or lblOption.Text = "Chains All w/None" Then cboFeatureCode.Items.Add("NONE")
             sFeat = ""
-            Do While Not EOF(iFileNum)
-                sLines = LineInput(iFileNum) 'read a line
+            Do
+                If EOF(iFileNum) Then sLines = "[]" Else sLines = LineInput(iFileNum) 'read a line
                 ' Section headers start with "["; every other line except LongDescription is
                 ' ignored.
                 If Mid(sLines, 1, 1) = "[" Then
 
-                    If iOptionCode = 0 Or (iOptionCode = 1 And Mid(sLines, InStr(1, sLines, " ") + 1, 1) = "P") Or (iOptionCode = 2 And Mid(sLines, InStr(1, sLines, " ") + 1, 1) = "C") Then
+                    If Not sFeat = "" Or iOptionCode = 0 Or (iOptionCode = 1 And Mid(sLines, InStr(1, sLines, " ") + 1, 1) = "P") Or (iOptionCode = 2 And Mid(sLines, InStr(1, sLines, " ") + 1, 1) = "C") Then
                         ' A pending header that had no LongDescription line is added now, without
                         ' a description.
                         If Not sFeat = "" Then
@@ -124,7 +124,7 @@ Public Class usrctlFeatureCode
 
                         ' Drops the first and last characters of the header, so "[ABC P]" becomes
                         ' "ABC P".
-                        sFeat = Mid(sLines, 2, Len(sLines) - 2)
+                        If iOptionCode = 0 Or (iOptionCode = 1 And Mid(sLines, InStr(1, sLines, " ") + 1, 1) = "P") Or (iOptionCode = 2 And Mid(sLines, InStr(1, sLines, " ") + 1, 1) = "C") Then sFeat = Mid(sLines, 2, Len(sLines) - 2) Else sFeat = ""
                     End If
                 ElseIf Mid(sLines, 1, 15) = "LongDescription" Then
                     ' A LongDescription line is used only while a header is pending, and it
@@ -207,7 +207,7 @@ Public Class usrctlFeatureCode
                     End If
 
                 End If
-            Loop
+            Loop Until sLines = "[]" And EOF(iFileNum)
 
             ' Length is the count plus one because index 0 is unused. Points are listed before
             ' chains, each group sorted on its own, after NONE when present.
