@@ -43,7 +43,14 @@ Public Class usrctlPointGrp
         Dim PointIndex As Integer
 
         ' Blank text is accepted and skips all checks.
-        If Len(txtDistance.Text) <= 0 Then Return
+        If Len(txtDistance.Text) <= 0 Then
+            If chkEnterActive.Checked Then
+                chkEnterActive.Checked = False
+                View.ClearStatusBar()
+                View.DeactivateSelect()
+            End If
+            Return
+        End If
 
         If cboInputType.SelectedIndex = 0 Then
             If Not IsNumeric(Me.txtDistance.Text) Then
