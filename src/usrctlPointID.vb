@@ -95,7 +95,10 @@ Public Class usrctlPointID
                 L = L + 1
             End While
             If IsNumeric(Mid(txtPointID.Text, L)) Then
+                Dim strTypedPointID As String = txtPointID.Text
                 txtNumeric.Text = CInt(Mid(txtPointID.Text, L))
+                ' Setting txtNumeric.Text rebuilds txtPointID without the typed letters, so put them back.
+                txtPointID.Text = strTypedPointID
             Else
                 MsgBox("Invalid Point ID entered.")
                 txtPointID.Text = strPrevPointID
