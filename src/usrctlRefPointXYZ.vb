@@ -124,7 +124,10 @@ Public Class usrctlRefPointXYZ
     ''' </summary>
     Private Sub txtNorthing_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtNorthing.Leave
         'if northing doesn't validate, give empty string & focus
-        If Len(txtNorthing.Text) <= 0 Then Exit Sub
+        If Len(txtNorthing.Text) <= 0 Then
+            DeactivateDigitize()
+            Exit Sub
+        End If
         If Not IsNumeric(txtNorthing.Text) Then
             MsgBox("Please enter a numeric value")
             txtNorthing.Text = ""
@@ -136,7 +139,10 @@ Public Class usrctlRefPointXYZ
     End Sub
     Private Sub txtEasting_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtEasting.Leave
         'if easting doesn't validate, give empty string & focus
-        If Len(txtEasting.Text) <= 0 Then Exit Sub
+        If Len(txtEasting.Text) <= 0 Then
+            DeactivateDigitize()
+            Exit Sub
+        End If
         If Not IsNumeric(txtEasting.Text) Then
             MsgBox("Please enter a numeric value")
             txtEasting.Text = ""
@@ -147,7 +153,10 @@ Public Class usrctlRefPointXYZ
     End Sub
     Private Sub txtElevation_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtElevation.Leave
         'if elevation doesn't validate, give empty string & focus
-        If Len(txtElevation.Text) <= 0 Then Exit Sub
+        If Len(txtElevation.Text) <= 0 Then
+            DeactivateDigitize()
+            Exit Sub
+        End If
         If Not IsNumeric(txtElevation.Text) Then
             MsgBox("Please enter a numeric value")
             txtElevation.Text = ""
