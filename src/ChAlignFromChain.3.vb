@@ -157,7 +157,7 @@ Partial Public Class ChAlignFromChain
                 Exit Sub
             End If
         ElseIf bChgResid Then
-            iAns = MsgBox("Residuals have changed - would you like to save the session?   ", MsgBoxStyle.YesNo)
+            iAns = MsgBox("Residuals have changed - would you like to save the session?   ", MsgBoxStyle.YesNoCancel)
             If iAns = vbYes Then
                 btnSaveSession_Click(sender, e)
             ElseIf iAns = vbCancel Then
