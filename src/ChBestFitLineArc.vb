@@ -241,7 +241,7 @@ Public Class ChBestFitLineArc
             End If
         ElseIf bChgResid Then
             nResponse = MsgBox("Residuals have changed - would you like to save the session?   ", _
-                                MsgBoxStyle.YesNo)
+                                MsgBoxStyle.YesNoCancel)
             If nResponse = MsgBoxResult.Yes Then
                 btnSaveSession_Click(sender, e)
             ElseIf nResponse = MsgBoxResult.Cancel Then
@@ -277,7 +277,7 @@ Public Class ChBestFitLineArc
             End If
         ElseIf bChgResid Then
             nResponse = MsgBox("Residuals have changed - would you like to save the session?   ", _
-                                MsgBoxStyle.YesNo)
+                                MsgBoxStyle.YesNoCancel)
             If nResponse = MsgBoxResult.Yes Then
                 btnSaveSession_Click(sender, e)
             ElseIf nResponse = MsgBoxResult.Cancel Then
@@ -571,7 +571,7 @@ Public Class ChBestFitLineArc
             End If
         ElseIf bChgResid Then
             Response = MsgBox("Residuals have changed - would you like to save the session?   ", _
-                                MsgBoxStyle.YesNo)
+                                MsgBoxStyle.YesNoCancel)
             If Response = MsgBoxResult.Yes Then
                 btnSaveSession_Click(sender, e)
             ElseIf Response = MsgBoxResult.Cancel Then
