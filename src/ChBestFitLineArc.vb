@@ -491,6 +491,7 @@ Public Class ChBestFitLineArc
             nFileNum = FreeFile()
 
             FileOpen(nFileNum, theEditFile, OpenMode.Output)
+            Try
 
             ' Session layout, read back in the same order by btnRecallSession_Click: fit index,
             ' selection method text, point feature-code index, chain feature-code index, report
@@ -528,14 +529,18 @@ Public Class ChBestFitLineArc
                 PrintLine(nFileNum, sRecord)
 
             Next i
+            Catch
+                FileClose(nFileNum)
+                Throw
+            End Try
 
             FileClose(nFileNum)
 
             MsgBox("Best Fit Line/Arc - Session Saved.     ", _
                     , "Save Session Successful")
+            bChanged = False
+            bChgResid = False
         End If
-        bChanged = False
-        bChgResid = False
 
     End Sub
 
@@ -1861,8 +1866,8 @@ Public Class ChBestFitLineArc
     ''' <summary>
     ''' Centre and radius of the circle through A, B and C, from the crossing of the perpendicular
     ''' bisectors of AB and BC. ymb and ync are negated Y differences. The result is False, with all
-    ''' outputs 0, when either chord is horizontal or vertical. For A(0,0), B(2,2), C(4,0): ox = -16
-    ''' / -8 = 2, oy = 0, radius = 2.
+    ''' outputs 0, when either chord is horizontal or vertical or the three points lie on one line.
+    ''' For A(0,0), B(2,2), C(4,0): ox = -16 / -8 = 2, oy = 0, radius = 2.
     ''' </summary>
     Private Function FindRadius(ByVal ax As Double, ByVal ayy As Double, ByVal bx As Double, ByVal byy As Double, _
                                 ByVal cx As Double, ByVal cy As Double, _
@@ -1883,7 +1888,7 @@ Public Class ChBestFitLineArc
         xnc = cx - bx
         ync = -(cy - byy)
 
-        If ymb <> 0 And xmb <> 0 And ync <> 0 And xnc <> 0 Then
+        If ymb <> 0 And xmb <> 0 And ync <> 0 And xnc <> 0 And (ymb * xnc - xmb * ync) <> 0 Then
             ox = (by2 * ymb * ync + cx2 * ymb * xnc - bx2 * xmb * ync - cy2 * ymb * ync) / (ymb * xnc - xmb * ync)
             oy = (ox - bx2) * xmb / ymb + by2
             asq = ox - ax
@@ -1959,9 +1964,9 @@ Public Class ChBestFitLineArc
                             gsXYZGM(OBSint(pti + 2, 2)) = "P" And _
                             sChainNumber = OBStag(pti + 2, 1) Then
                             sFC = "Tangent/Curve"
-                        ElseIf pti > 2 Then
-                            If gsXYZGM(OBSint(pti - 1, 2)) = "C" And gsXYZGM(OBSint(pti - 2, 2)) = "P" And _
-                                    sChainNumber = OBStag(pti - 2, 1) Then
+                        ElseIf pti > i Then
+                            If gsXYZGM(OBSint(pti - 1, 2)) = "C" AndAlso ((pti - 1 = i AndAlso gsXYZGM(OBSint(i, 1)) = "P") OrElse _
+                                    (pti - 1 > i AndAlso gsXYZGM(OBSint(pti - 2, 2)) = "P" AndAlso sChainNumber = OBStag(pti - 2, 1))) Then
                                 sFC = "Tangent/Curve"
                             End If
                         End If
