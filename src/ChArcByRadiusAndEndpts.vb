@@ -213,7 +213,7 @@ Public Class ChArcByRadiusAndEndpts
             End If
 
         Else
-            ' Only northing and easting are required. A blank elevation reads as zero.
+            ' Only northing and easting are required. A blank elevation reads as -99999, no elevation.
             If Len(UsrctlRefPointXYZ1.txtNorthing.Text) <= 0 Or _
                 Len(UsrctlRefPointXYZ1.txtEasting.Text) <= 0 Then
 
@@ -223,7 +223,7 @@ Public Class ChArcByRadiusAndEndpts
 
             dQ2E = Val(UsrctlRefPointXYZ1.txtEasting.Text)
             dQ2N = Val(UsrctlRefPointXYZ1.txtNorthing.Text)
-            dQ2EL = Val(UsrctlRefPointXYZ1.txtElevation.Text)
+            If Len(UsrctlRefPointXYZ1.txtElevation.Text) > 0 Then dQ2EL = Val(UsrctlRefPointXYZ1.txtElevation.Text) Else dQ2EL = -99999
             ' Typed coordinates are rounded to four decimals, the same precision used for
             ' digitized coordinates.
             dQ2E = Val(Format(dQ2E, "0.0000"))
@@ -253,7 +253,7 @@ Public Class ChArcByRadiusAndEndpts
 
             dQ3E = Val(UsrctlRefPointXYZ2.txtEasting.Text)
             dQ3N = Val(UsrctlRefPointXYZ2.txtNorthing.Text)
-            dQ3EL = Val(UsrctlRefPointXYZ2.txtElevation.Text)
+            If Len(UsrctlRefPointXYZ2.txtElevation.Text) > 0 Then dQ3EL = Val(UsrctlRefPointXYZ2.txtElevation.Text) Else dQ3EL = -99999
             dQ3E = Val(Format(dQ3E, "0.0000"))
             dQ3N = Val(Format(dQ3N, "0.0000"))
             dQ3EL = Val(Format(dQ3EL, "0.0000"))
