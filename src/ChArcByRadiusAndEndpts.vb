@@ -190,7 +190,7 @@ Public Class ChArcByRadiusAndEndpts
         If Len(txtRadius.Text) > 0 Then
             ' The radius is rounded to four decimals, e.g. 12.34567 becomes 12.3457. Non-numeric
             ' text gives zero, and so does any value under 0.00005; both are rejected.
-            dRadius = Val(Format(Val(txtRadius.Text), "0.0000"))
+            dRadius = CDbl(Format(Val(txtRadius.Text), "0.0000"))
             If dRadius = 0.0# Then
                 MsgBox("Please enter a valid non-zero Radius value.")
                 Exit Sub
@@ -226,9 +226,9 @@ Public Class ChArcByRadiusAndEndpts
             If Len(UsrctlRefPointXYZ1.txtElevation.Text) > 0 Then dQ2EL = Val(UsrctlRefPointXYZ1.txtElevation.Text) Else dQ2EL = -99999
             ' Typed coordinates are rounded to four decimals, the same precision used for
             ' digitized coordinates.
-            dQ2E = Val(Format(dQ2E, "0.0000"))
-            dQ2N = Val(Format(dQ2N, "0.0000"))
-            dQ2EL = Val(Format(dQ2EL, "0.0000"))
+            dQ2E = CDbl(Format(dQ2E, "0.0000"))
+            dQ2N = CDbl(Format(dQ2N, "0.0000"))
+            dQ2EL = CDbl(Format(dQ2EL, "0.0000"))
         End If
 
         'Get second point
@@ -254,9 +254,9 @@ Public Class ChArcByRadiusAndEndpts
             dQ3E = Val(UsrctlRefPointXYZ2.txtEasting.Text)
             dQ3N = Val(UsrctlRefPointXYZ2.txtNorthing.Text)
             If Len(UsrctlRefPointXYZ2.txtElevation.Text) > 0 Then dQ3EL = Val(UsrctlRefPointXYZ2.txtElevation.Text) Else dQ3EL = -99999
-            dQ3E = Val(Format(dQ3E, "0.0000"))
-            dQ3N = Val(Format(dQ3N, "0.0000"))
-            dQ3EL = Val(Format(dQ3EL, "0.0000"))
+            dQ3E = CDbl(Format(dQ3E, "0.0000"))
+            dQ3N = CDbl(Format(dQ3N, "0.0000"))
+            dQ3EL = CDbl(Format(dQ3EL, "0.0000"))
 
         End If
 

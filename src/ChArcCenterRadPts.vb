@@ -220,8 +220,8 @@ Public Class ChArcCenterRadPts
                 yCP = Val(UsrctlRefPointXY1.txtNorthing.Text)
                 ' Rounding to four decimals keeps typed or digitized values on the same grid as
                 ' the formatted coordinates, e.g. 1234.56789 becomes 1234.5679.
-                xCP = Val(Format(xCP, "0.0000"))
-                yCP = Val(Format(yCP, "0.0000"))
+                xCP = CDbl(Format(xCP, "0.0000"))
+                yCP = CDbl(Format(yCP, "0.0000"))
             End If
         End If
         radius = 0
@@ -259,7 +259,7 @@ Public Class ChArcCenterRadPts
             'Get Radius value
             sTag = CWBUtil.GetIniString(fileName, "Chain1:1", "AZRAD")
             If Len(sTag) > 0 Then
-                radius = Val(Format(Val(sTag), "0.0000"))
+                radius = CDbl(Format(Val(sTag), "0.0000"))
             Else
                 MsgBox("The Radius (AZRAD=) was not found in the file: " + fileName)
                 Exit Sub
@@ -282,8 +282,8 @@ Public Class ChArcCenterRadPts
                 Else
                     xRP = Val(UsrctlRadiusGrp1.UsrctlRefPointXY1.txtEasting.Text)
                     yRP = Val(UsrctlRadiusGrp1.UsrctlRefPointXY1.txtNorthing.Text)
-                    xRP = Val(Format(xRP, "0.0000"))
-                    yRP = Val(Format(yRP, "0.0000"))
+                    xRP = CDbl(Format(xRP, "0.0000"))
+                    yRP = CDbl(Format(yRP, "0.0000"))
                 End If
             End If
 
@@ -307,9 +307,9 @@ Public Class ChArcCenterRadPts
                 xSP = Val(UsrctlRefPointXYZ1.txtEasting.Text)
                 ySP = Val(UsrctlRefPointXYZ1.txtNorthing.Text)
                 If Len(UsrctlRefPointXYZ1.txtElevation.Text) > 0 Then zSP = Val(UsrctlRefPointXYZ1.txtElevation.Text) Else zSP = -99999
-                xSP = Val(Format(xSP, "0.0000"))
-                ySP = Val(Format(ySP, "0.0000"))
-                zSP = Val(Format(zSP, "0.0000"))
+                xSP = CDbl(Format(xSP, "0.0000"))
+                ySP = CDbl(Format(ySP, "0.0000"))
+                zSP = CDbl(Format(zSP, "0.0000"))
             End If
         End If
         ' The second output of a mode 1 call is used below as an angle in radians, measured from
@@ -331,9 +331,9 @@ Public Class ChArcCenterRadPts
                 xEP = Val(UsrctlRefPointXYZ2.txtEasting.Text)
                 yEP = Val(UsrctlRefPointXYZ2.txtNorthing.Text)
                 If Len(UsrctlRefPointXYZ2.txtElevation.Text) > 0 Then zEP = Val(UsrctlRefPointXYZ2.txtElevation.Text) Else zEP = -99999
-                xEP = Val(Format(xEP, "0.0000"))
-                yEP = Val(Format(yEP, "0.0000"))
-                zEP = Val(Format(zEP, "0.0000"))
+                xEP = CDbl(Format(xEP, "0.0000"))
+                yEP = CDbl(Format(yEP, "0.0000"))
+                zEP = CDbl(Format(zEP, "0.0000"))
             End If
         End If
         CWBUtil.ComputeBearingAndDistance(1, xCP, yCP, xEP, yEP, xLengthBt, totalLength)

@@ -189,8 +189,8 @@ Public Class ChArcTangentToLineAtPoint
             Z1 = 0.0
             ' Rounding to 4 decimals matches the precision of digitized input, so 123.456789
             ' becomes 123.4568.
-            X1 = CDbl(Val(Format(X1, "0.0000")))
-            Y1 = CDbl(Val(Format(Y1, "0.0000")))
+            X1 = CDbl(Format(X1, "0.0000"))
+            Y1 = CDbl(Format(Y1, "0.0000"))
         End If
         ' X2 and Y2 are passed by reference to ArcTan2LineAtPt and afterwards stored as the arc's
         ' end point.
@@ -208,8 +208,8 @@ Public Class ChArcTangentToLineAtPoint
             X2 = Val(UsrctlRefPointXY2.txtEasting.Text)
             Y2 = Val(UsrctlRefPointXY2.txtNorthing.Text)
             Z2 = 0.0
-            X2 = CDbl(Val(Format(X2, "0.0000")))
-            Y2 = CDbl(Val(Format(Y2, "0.0000")))
+            X2 = CDbl(Format(X2, "0.0000"))
+            Y2 = CDbl(Format(Y2, "0.0000"))
         End If
         dRadius = 0
         ' Index 0 takes a typed radius and index 1 takes the radius of a picked arc. Any other
@@ -247,7 +247,7 @@ Public Class ChArcTangentToLineAtPoint
             If Len(sAZRAD) > 0 Then
                 ' The radius is rounded to 4 decimals. For example, an AZRAD of 25.123456 gives
                 ' 25.1235.
-                dRadius = CDbl(Val(Format(Val(sAZRAD), "0.0000")))
+                dRadius = CDbl(Format(Val(sAZRAD), "0.0000"))
             Else
                 MsgBox("The Radius (AZRAD=) was not found in the file: " & sGeoExportFile)
                 Exit Sub
@@ -461,8 +461,8 @@ Public Class ChArcTangentToLineAtPoint
             X1 = Val(UsrctlRefPointXY1.txtEasting.Text)
             Y1 = Val(UsrctlRefPointXY1.txtNorthing.Text)
             Z1 = 0.0
-            X1 = CDbl(Val(Format(X1, "0.0000")))
-            Y1 = CDbl(Val(Format(Y1, "0.0000")))
+            X1 = CDbl(Format(X1, "0.0000"))
+            Y1 = CDbl(Format(Y1, "0.0000"))
         End If
         If UsrctlRefPointXY2.rdoEnterPoint.Checked Then
             bPointExists = False
@@ -478,8 +478,8 @@ Public Class ChArcTangentToLineAtPoint
             X2 = Val(UsrctlRefPointXY2.txtEasting.Text)
             Y2 = Val(UsrctlRefPointXY2.txtNorthing.Text)
             Z2 = 0.0
-            X2 = CDbl(Val(Format(X2, "0.0000")))
-            Y2 = CDbl(Val(Format(Y2, "0.0000")))
+            X2 = CDbl(Format(X2, "0.0000"))
+            Y2 = CDbl(Format(Y2, "0.0000"))
         End If
         dRadius = 0
         If UsrctlCurvature1.cboCurvatureType.SelectedIndex = 0 Then
@@ -511,7 +511,7 @@ Public Class ChArcTangentToLineAtPoint
             If nRetCode < 0 Then Exit Sub
             sAZRAD = CWBUtil.GetIniString(sGeoExportFile, "Chain1:1", "AZRAD")
             If Len(sAZRAD) > 0 Then
-                dRadius = CDbl(Val(Format(Val(sAZRAD), "0.0000")))
+                dRadius = CDbl(Format(Val(sAZRAD), "0.0000"))
             Else
                 MsgBox("The Radius (AZRAD=) was not found in the file: " & sGeoExportFile)
                 Exit Sub

@@ -324,12 +324,12 @@ Public Class ChLineAtStationAndDirection
             Else
                 dZ2 = Val(Me.UsrctlPointGrp2.txtElevation.Text)
             End If
-            dX1 = Val(Format(dX1, "0.0000"))
-            dY1 = Val(Format(dY1, "0.0000"))
-            dZ1 = Val(Format(dZ1, "0.0000"))
-            dX2 = Val(Format(dX2, "0.0000"))
-            dY2 = Val(Format(dY2, "0.0000"))
-            dZ2 = Val(Format(dZ2, "0.0000"))
+            dX1 = CDbl(Format(dX1, "0.0000"))
+            dY1 = CDbl(Format(dY1, "0.0000"))
+            dZ1 = CDbl(Format(dZ1, "0.0000"))
+            dX2 = CDbl(Format(dX2, "0.0000"))
+            dY2 = CDbl(Format(dY2, "0.0000"))
+            dZ2 = CDbl(Format(dZ2, "0.0000"))
             BPTID = Me.UsrctlPointID1.txtPointID.Text
             iResultsPnt = AddPoint(BPTID, "P", dX1, dY1, dZ1, _
             sttFeatureCode, True, "CM:COGO GENERATED POINT - LINEAR SEGMENT CHAIN AT STATION & DIRECTION FROM ALIGN")

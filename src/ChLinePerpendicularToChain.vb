@@ -194,8 +194,8 @@ Public Class ChLinePerpendicularToChain
                 ' becomes 1234.5679.
                 px = Val(UsrctlRefPointXY1.txtEasting.Text)
                 py = Val(UsrctlRefPointXY1.txtNorthing.Text)
-                px = Val(Format(px, "0.0000"))
-                py = Val(Format(py, "0.0000"))
+                px = CDbl(Format(px, "0.0000"))
+                py = CDbl(Format(py, "0.0000"))
             End If
         End If
 
@@ -301,12 +301,12 @@ Public Class ChLinePerpendicularToChain
             End If
 
             ' Round to 4 decimals before storing, the same precision used for the reference point.
-            x1 = Val(Format(x1, "0.0000"))
-            y1 = Val(Format(y1, "0.0000"))
-            z1 = Val(Format(z1, "0.0000"))
-            x2 = Val(Format(x2, "0.0000"))
-            y2 = Val(Format(y2, "0.0000"))
-            z2 = Val(Format(z2, "0.0000"))
+            x1 = CDbl(Format(x1, "0.0000"))
+            y1 = CDbl(Format(y1, "0.0000"))
+            z1 = CDbl(Format(z1, "0.0000"))
+            x2 = CDbl(Format(x2, "0.0000"))
+            y2 = CDbl(Format(y2, "0.0000"))
+            z2 = CDbl(Format(z2, "0.0000"))
             '
             'add the two points to the database
             '

@@ -217,8 +217,8 @@ Public Class ChLineThruPointAtDirection
             ' 1234.567891 becomes 1234.5679. Z1 keeps its default of 0 on this path.
             X1 = Val(UsrctlRefPointXY1.txtEasting.Text)
             Y1 = Val(UsrctlRefPointXY1.txtNorthing.Text)
-            X1 = Val(Format(X1, "0.0000"))
-            Y1 = Val(Format(Y1, "0.0000"))
+            X1 = CDbl(Format(X1, "0.0000"))
+            Y1 = CDbl(Format(Y1, "0.0000"))
         End If
 
         'Begin Point
@@ -333,10 +333,10 @@ Public Class ChLineThruPointAtDirection
 
             ' Computed coordinates are rounded to 4 decimals before being stored, the same as
             ' typed reference coordinates.
-            X2 = Val(Format(X2, "0.0000"))
-            Y2 = Val(Format(Y2, "0.0000"))
-            X4 = Val(Format(X4, "0.0000"))
-            Y4 = Val(Format(Y4, "0.0000"))
+            X2 = CDbl(Format(X2, "0.0000"))
+            Y2 = CDbl(Format(Y2, "0.0000"))
+            X4 = CDbl(Format(X4, "0.0000"))
+            Y4 = CDbl(Format(Y4, "0.0000"))
 
             'Add the first point
             sPID1 = UsrctlPointID1.txtPointID.Text

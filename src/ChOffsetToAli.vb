@@ -289,9 +289,9 @@ Public Class ChOffsetToAli
             ' are rounded to 4 decimals. Any other line is reported and skipped, and reading
             ' continues.
             If UBound(asVal) = 3 Then
-                dX1 = Val(Format(Val(asVal(0)), "0.0000"))
-                dY1 = Val(Format(Val(asVal(1)), "0.0000"))
-                dZ1 = Val(Format(Val(asVal(2)), "0.0000"))
+                dX1 = CDbl(Format(Val(asVal(0)), "0.0000"))
+                dY1 = CDbl(Format(Val(asVal(1)), "0.0000"))
+                dZ1 = CDbl(Format(Val(asVal(2)), "0.0000"))
                 sFCIType = asVal(3)
                 ' This list holds every point added, not only curve points, so that answering No
                 ' can remove all of them.

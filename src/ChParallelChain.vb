@@ -246,9 +246,9 @@ Public Class ChParallelChain
                 dYCoord = Val(Me.UsrctlOffsetGrp1.UsrctlRefPointXY1.txtNorthing.Text)
                 ' Rounds to 4 decimals the same way digitized coordinates are shown: 1234.56789
                 ' becomes 1234.5679.
-                dXCoord = Val(Format(dXCoord, "0.0000"))
-                dYCoord = Val(Format(dYCoord, "0.0000"))
-                dYCoord = Val(Format(dYCoord, "0.0000"))
+                dXCoord = CDbl(Format(dXCoord, "0.0000"))
+                dYCoord = CDbl(Format(dYCoord, "0.0000"))
+                dYCoord = CDbl(Format(dYCoord, "0.0000"))
             End If
 
             Dim dProjXCoord As Double
@@ -333,9 +333,9 @@ Public Class ChParallelChain
                     Continue While
                 End If
 
-                dXCoord = CDbl(Val(Format(CDbl(Val(sElemStr(0))), "0.0000")))
-                dYCoord = CDbl(Val(Format(CDbl(Val(sElemStr(1))), "0.0000")))
-                dZCoord = CDbl(Val(Format(CDbl(Val(sElemStr(2))), "0.0000")))
+                dXCoord = CDbl(Format(CDbl(Val(sElemStr(0))), "0.0000"))
+                dYCoord = CDbl(Format(CDbl(Val(sElemStr(1))), "0.0000"))
+                dZCoord = CDbl(Format(CDbl(Val(sElemStr(2))), "0.0000"))
 
                 ' The first point's rounded coordinates are kept. A later point landing exactly on
                 ' them closes the chain and reuses the first ID instead of adding a point.
