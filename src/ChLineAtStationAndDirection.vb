@@ -242,11 +242,10 @@ Public Class ChLineAtStationAndDirection
             End If
             sBearing = szDrty
         End If
-        ' sendFeatureCode is borrowed only to measure the trimmed bearing. iLenAng must be taken
-        ' here, before the variable is reused for the chain code below.
+        ' The bearing is trimmed, so that iLenAng is the length of the text that is sent.
         szDrty = "LeadTrailing"
-        sendFeatureCode = CWBUtil.EliminateSpaces(sBearing, szDrty)
-        iLenAng = Len(sendFeatureCode)
+        sBearing = CWBUtil.EliminateSpaces(sBearing, szDrty)
+        iLenAng = Len(sBearing)
         sttFeatureCode = ""
         ' UsrctlFeatureCode1 sits on the Points row and feeds the points; UsrctlFeatureCode2 on
         ' the Chains row feeds the chain. Index 0 means no code. Other items need a space after
