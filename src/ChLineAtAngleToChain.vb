@@ -209,7 +209,8 @@ Public Class ChLineAtAngleToChain
             End If
         End If
         sAngle = UsrctlAngle1.txtAngle.Text
-        iLenAng = Len(EliminateSpaces(sAngle, "LeadTrailing"))
+        sAngle = EliminateSpaces(sAngle, "LeadTrailing")
+        iLenAng = Len(sAngle)
         sFCCd = ""
         If UsrctlFeatureCode1.cboFeatureCode.SelectedIndex > 0 Then
             varptnfc = UsrctlFeatureCode1.cboFeatureCode.Items(UsrctlFeatureCode1.cboFeatureCode.SelectedIndex)
