@@ -228,7 +228,8 @@ Public Class PtDistDirection
         End If
 
         ' Obtain length of the direction/azimuth string
-        iLenAng = Len(EliminateSpaces(sDirection, "LeadTrailing"))
+        sDirection = EliminateSpaces(sDirection, "LeadTrailing")
+        iLenAng = Len(sDirection)
         sFeatureCode = ""
         ' Index 0 means no feature code. The code is the text before the first space, e.g. "FH
         ' Hydrant" gives "FH".
