@@ -80,7 +80,7 @@ Module CWBUtil
                 MsgBox("The File " + editfile + " does not exist.", vbExclamation)
             Else
                 Dim frmDisplay As New frmDisplayReport()
-                frmDisplay.Name = "Horizontal Alignment Report For - " + editfile
+                frmDisplay.Text = "Horizontal Alignment Report For - " + editfile
                 i = frmDisplay.ShowDialog()
                 bError = True
             End If
