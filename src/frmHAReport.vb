@@ -51,7 +51,7 @@ Friend Class frmHAReport
 					Exit Sub
 				End If
 				Dim RepForm As New frmDisplayReport
-				RepForm.Name = "Horizontal Alignment Report For - " & editfile
+				RepForm.Text = "Horizontal Alignment Report For - " & editfile
 				Index = RepForm.ShowDialog()
 			End If
 			' Reload and redraw even when compiling set the error flag.
