@@ -249,6 +249,27 @@ Public Class CogoChainsTests
         Assert.Empty(Messages)
     End Sub
 
+    ' Arc by centre 4, radius and ends with the start typed in and no elevation: the start and
+    ' the middle get no elevation (-99999), not 0 and the mean of 0 and 100.
+    <Fact>
+    Public Sub ArcFromTypedStartWithoutElevation()
+        Dim tb = OpenToolbox("CE", Square, {"1:1,2,3"})
+        Dim a = Tool(Of ChArcCenterRadPts)(tb.tbrChArcCenterRadPts)
+        a.UsrctlRefPointXY1.UsrctlSelectPointID1.txtPointID.Text = "4"
+        a.UsrctlRadiusGrp1.txtRadiusValue.Text = "100"
+        a.UsrctlRefPointXYZ1.rdoDigitizeCoords.Checked = True
+        a.UsrctlRefPointXYZ1.txtEasting.Text = "1000"
+        a.UsrctlRefPointXYZ1.txtNorthing.Text = "1000"
+        a.UsrctlRefPointXYZ1.txtElevation.Text = ""
+        a.UsrctlRefPointXYZ2.UsrctlSelectPointID1.txtPointID.Text = "3"
+        a.rbCounterClockwise.Checked = True
+        Dim id = a.UsrctlChainID1.txtChainID.Text
+        a.btnApply.PerformClick()
+        Assert.Equal("1000,1000 1070.7107,1029.2893 1100,1100", Chain(id))
+        Dim names = Chain(id, True).Split(" "c)
+        Assert.Equal({-99999.0, -99999.0, 100.0}, names.Select(Function(n) CDbl(gfXYZElevation(FindPointIndex(n)))))
+    End Sub
+
     ' Arc Between Two Lines of radius 30 in the south-east corner of a 200 by 150 rectangle: the
     ' quarter circle about (5170,5030) from (5170,5000), below its centre, to (5200,5030). View 1
     ' draws it as the short arc, inside the corner.
@@ -325,6 +346,17 @@ Public Class CogoChainsTests
         Assert.Equal("999.95,1200.5 1030.05,1200.5", Chain(id))
         Assert.Equal({"0.500", "-0.500", "-0.500", "0.500"}, b.dgvChain.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("Residual").Value)))
         Assert.Matches("4\s+Tangent Point\s+9\s+30\.05\d*\s+0\.500", File.ReadAllText(gsJobPath & "Residual.rpt"))
+    End Sub
+
+    ' A chain whose points are P, C, P: the curve point's neighbours are both Tangent/Curve in the
+    ' alignment tool's list.
+    <Fact>
+    Public Sub AlignmentListMarksBothEndsOfACurve()
+        Dim tb = OpenToolbox("CT", Square, {"1:1,5,3"})
+        gsXYZGM(FindPointIndex("5")) = "C"
+        Dim a = Tool(Of ChAlignFromChain)(tb.tbrChAlignFromChain)
+        PickSeg(a, a.UsrctlSelectChainID1.chkEnterActive, "1", 1000, 1000, 1050, 1050)
+        Assert.Equal({"Tangent/Curve", "Curve Point", "Tangent/Curve"}, a.dgvChain.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("PointOption").Value)))
     End Sub
 
     ' Job 7: reverse, copy, close, break, gap and connect through picks, each undone in turn by
