@@ -338,8 +338,9 @@ Public Class usrctlDirection
             ' no period or space, so neither branch runs again.
             If NoPeriodDMS > 0 And DEGDMS = 6 And IsNumeric(Me.txtDegree.Text) Then
                 DEG = Int(sDMS)
-                MNT = Int((Val(sDMS) - DEG) * 100)
-                NSEC = Int(((Val(sDMS) - DEG) * 100 - MNT) * 10000# + 0.5)
+                NSEC = Int((Val(sDMS) - DEG) * 1000000# + 0.5)
+                MNT = NSEC \ 10000
+                NSEC = NSEC Mod 10000
                 SECDMS = NSEC / 100
                 Me.txtDegree.Text = Format(DEG, "0")
                 Me.txtMinute.Text = Format(MNT, "0")
