@@ -12,8 +12,8 @@ Public Class usrctlAlignSta
         cboAlignment.Items.Clear()
 
         For n = 1 To nNumHA
-            ' Only alignments whose file exists and that are displayed are listed.
-            If Dir(gsHAPath(n) & gsHAName(n), FileAttribute.Normal) <> "" And gnHADisplay(n) > 0 Then
+            ' Only alignments whose file exists in the job path and that are displayed are listed.
+            If Dir(gsJobPath & gsHAName(n), FileAttribute.Normal) <> "" And gnHADisplay(n) > 0 Then
                 cboAlignment.Items.Add(gsHAName(n))
             End If
         Next
