@@ -249,6 +249,7 @@ exit1:
         If lStat = DialogResult.OK Then
             strTagValue = dlg.TagValue
         End If
+        dlg.Dispose()
 
 
     End Sub
