@@ -423,6 +423,7 @@ Partial Public Class PtTangOnArc
         If nRetVal = vbOK Then
             strTagValue = frmEditTag.TagValue
         End If
+        frmEditTag.Dispose()
 
     End Sub
 
