@@ -278,6 +278,7 @@ Public Class PtInsectChainAli
         If ReturnValue = System.Windows.Forms.DialogResult.OK Then
             strTagValue = dlgEditTag.TagValue
         End If
+        dlgEditTag.Dispose()
     End Sub
 
     ''' <summary>
