@@ -381,6 +381,7 @@ Public Class PtTangOffArc
         If rslt = System.Windows.Forms.DialogResult.OK Then
             strTagValue = frmEditTag.TagValue
         End If
+        frmEditTag.Dispose()
     End Sub
 
     Private Sub btnPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPreview.Click
