@@ -341,6 +341,7 @@ Public Class PtsFromChain
         If iRet = DialogResult.OK Then
             strTagValue = frmtg.TagValue
         End If
+        frmtg.Dispose()
     End Sub
 
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
