@@ -105,6 +105,17 @@ Public Class CogoPointsTests
         Dim sId = dd.UsrctlPointID1.txtPointID.Text
         dd.btnApply.PerformClick()
         AssertPoint(sId, 1050, 2086.6025, 10)
+        ' A packed DDD.MMSSss entry splits into exact minutes and seconds (45.300000: 30' 0.00").
+        dd.UsrctlDirection1.txtDegree.Text = "45.300000"
+        Assert.Equal({"45", "30", "0.00"}, {dd.UsrctlDirection1.txtDegree.Text, dd.UsrctlDirection1.txtMinute.Text, dd.UsrctlDirection1.txtSecond.Text})
+        ' Select 2 Points: the bearing from point 2 to point 3 (due north) ends with its E/W letter.
+        dd.UsrctlDirection1.cboDirectionType.SelectedIndex = 2
+        dd.UsrctlDirection1.UsrctlSelectPointID1.txtPointID.Text = "2"
+        dd.UsrctlDistance1.txtDistance.Focus()
+        dd.UsrctlDirection1.UsrctlSelectPointID1.txtPointID.Focus()
+        dd.UsrctlDirection1.UsrctlSelectPointID1.txtPointID.Text = "3"
+        dd.UsrctlDistance1.txtDistance.Focus()
+        Assert.Equal("N0" & ChrW(176) & "00'00.00""E", dd.UsrctlDirection1.txtDirection.Text)
 
         Dim da = Tool(Of PtDistAngle)("tbrPtDistanceAngle")
         da.UsrctlRefPointXY1.rdoEnterPoint.Checked = True
@@ -116,6 +127,8 @@ Public Class CogoPointsTests
         sId = da.UsrctlPointID1.txtPointID.Text
         da.btnApply.PerformClick()
         AssertPoint(sId, 1100, 2050, 20)
+        da.UsrctlAngle1.txtDegree.Text = "45.300000"
+        Assert.Equal({"45", "30", "0.00"}, {da.UsrctlAngle1.txtDegree.Text, da.UsrctlAngle1.txtMinute.Text, da.UsrctlAngle1.txtSecond.Text})
     End Sub
 
     ' Job 3: N45E from point 1 and N45W from point 2 meet at (1050, 2050). Distances 60 from
@@ -194,6 +207,16 @@ Public Class CogoPointsTests
         Assert.Equal(n + 3, nXYZ)
         AssertPoint(sId, 1050, 2000, -99999)
         AssertPoint(CStr(Val(sId) + 2), 1050, 2100, -99999)
+        ' A new ID that exists (the projected point, off chain 2), answered OK to overwrite, still
+        ' divides chain 2 from its start: 1/8 of its 200 is (1050, 1975).
+        sId = gsXYZName(n)
+        dv.UsrctlPointID1.txtPointID.Focus()
+        dv.UsrctlPointID1.txtPointID.Text = sId
+        dv.txtNumberOfPts.Focus()
+        dv.txtNumberOfPts.Text = "8"
+        Answer("OK")
+        dv.btnApply.PerformClick()
+        AssertPoint(sId, 1050, 1975, -99999)
     End Sub
 
     ' Job 5: chains 1 and 2 cross at (1050, 2000), elevation 15 from chain 1; ROAD2 crosses chain 1
@@ -407,6 +430,11 @@ Public Class CogoPointsTests
         Assert.Equal(nPoints + 1, nXYZ)
         Assert.NotEqual("2", gsXYZName(nXYZ))
         AssertPoint(gsXYZName(nXYZ), 1500, 2500, -99999)
+        ' A lettered ID typed whole keeps its letters when the box is left.
+        t.UsrctlPointID1.txtPointID.Focus()
+        t.UsrctlPointID1.txtPointID.Text = "AB7"
+        t.UsrctlCoordinates1.txtNorthing.Focus()
+        Assert.Equal("AB7", t.UsrctlPointID1.txtPointID.Text)
     End Sub
 
 End Class
