@@ -89,9 +89,11 @@ Public Class usrctlRefPointXY
     End Sub
     Private Sub txtNorthing_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtNorthing.Leave
 
-        ' An empty box returns before digitizing is turned off, so the chart stays in digitize
-        ' mode and the box stays marked active.
+        ' An empty box skips the check but still turns digitizing off.
         If Len(txtNorthing.Text) <= 0 Then
+            chkDigitizeActive.Checked = False
+            View.ClearStatusBar()
+            View.DeactivateDigitize()
             Exit Sub
         End If
 
@@ -132,6 +134,9 @@ Public Class usrctlRefPointXY
 
     Private Sub txtEasting_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtEasting.Leave
         If Len(txtEasting.Text) <= 0 Then
+            chkDigitizeActive.Checked = False
+            View.ClearStatusBar()
+            View.DeactivateDigitize()
             Exit Sub
         End If
 
