@@ -92,6 +92,24 @@ Public Class CogoPointsTests
         Assert.False(Checked("tbrPtLocation"))
     End Sub
 
+    ' The point tools' feature list from a feature file whose last section and a section before a
+    ' chain section have no LongDescription: each point feature is listed once, with its own text.
+    <Fact>
+    Public Sub FeatureListKeepsSectionsWithoutDescription()
+        OpenJob("FL")
+        Dim sOld = sSDMSFileName
+        Try
+            sSDMSFileName = Path.Combine(gsJobPath.TrimEnd("\"c), "feat.ini")
+            File.WriteAllLines(sSDMSFileName, {"[ROAD P]", "LongDescription=Road", "[KEEP P]", "[CURB C]", "LongDescription=Curb", "[POLE P]"})
+            ' A location tool left open by an earlier test would keep the list it loaded then.
+            For Each f In Application.OpenForms.OfType(Of PtLocation)().ToArray() : f.Close() : Next
+            Dim t = Tool(Of PtLocation)("tbrPtLocation")
+            Assert.Equal({"NONE", "KEEP P", "POLE P", "ROAD P - Road"}, t.UsrctlFeatureCode1.cboFeatureCode.Items.Cast(Of String)())
+        Finally
+            sSDMSFileName = sOld
+        End Try
+    End Sub
+
     ' Job 2: 100 on N30E from point 1 is (1050, 2086.6025) at point 1's elevation; 50 at an angle
     ' right of 90 degrees, occupying point 2 with point 1 as back sight, runs north to (1100, 2050).
     <Fact>
