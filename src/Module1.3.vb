@@ -430,12 +430,11 @@ Partial Module Module1
         End If
 
         ' When the alignment color matches the background, -1 minus the OLE value flips every bit.
-        ' FromArgb then reads the result as fully opaque, with each channel complemented and red
-        ' and blue swapped. A white background (16777215) gives -16777216, opaque black; a black
-        ' background (0) gives -1, opaque white.
+        ' FromOle then reads the result with each channel complemented. A white background
+        ' (16777215) gives -16777216, black; a black background (0) gives -1, white.
         If col = System.Drawing.ColorTranslator.FromOle(CInt(Val(theProcessorSettings.BackColor))) Then  'if  color is the same as background color
             'subtract one from the text color...
-            col = System.Drawing.Color.FromArgb(CInt(-1 - Val(System.Drawing.ColorTranslator.ToOle(col))))
+            col = System.Drawing.ColorTranslator.FromOle(CInt(-1 - Val(System.Drawing.ColorTranslator.ToOle(col))))
         End If
 
         nIndex = FindHAIndex(strFile)
