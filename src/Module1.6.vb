@@ -267,10 +267,10 @@ NoData:
         End If
 
         ' If the chain colour matches the background, the OLE value is complemented (-1 - value)
-        ' so the annotation stays visible. For example, black (OLE 0) gives FromArgb(-1), which is
-        ' opaque white.
+        ' so the annotation stays visible. For example, black (OLE 0) gives FromOle(-1), which is
+        ' white.
         If cc = System.Drawing.ColorTranslator.FromOle(CInt(Val(theProcessorSettings.BackColor))) Then
-            cc = System.Drawing.Color.FromArgb(-1 - Val(System.Drawing.ColorTranslator.ToOle(cc)))
+            cc = System.Drawing.ColorTranslator.FromOle(-1 - Val(System.Drawing.ColorTranslator.ToOle(cc)))
         End If
 
 		'open annotation file
