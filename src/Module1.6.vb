@@ -134,7 +134,7 @@ NextLine:
                 Continue For
             End If
             'Set extent of worldspace (use extents from entire map)
-            View(i).CWBSetRealWorldBounds(minE, minN, minZ, maxE, maxN, minZ)
+            View(i).CWBSetRealWorldBounds(minE, minN, minZ, maxE, maxN, maxZ)
         Next i
         Exit Sub
 
