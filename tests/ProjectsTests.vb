@@ -83,6 +83,32 @@ Public Class ProjectsTests
         Assert.Null(main.Item(1))
     End Sub
 
+    ' An F 02 line ending in a comma (a line break as Leica instruments leave it) just before the next
+    ' chain's F 00 header: opening the project reads both chains, the second with the zone of its own
+    ' header, and links their points.
+    <Fact>
+    Public Sub ChainLineEndingInACommaKeepsTheNextChain()
+        Dim main = StartProgram()
+        NewJobsFolder()
+        Dim sDir = MakeProject("CMA", {"1,1000,2000,10", "2,1100,2000,11", "3,1100,2100,12", "4,1000,2100,13"}, {"1:1,2,3", "2:3,4"})
+        Answer("Yes")
+        main.mnuProjectClose_Click(Nothing, EventArgs.Empty)
+        Dim sObs = Path.Combine(sDir, "CMA.OBS")
+        Dim lines = File.ReadAllLines(sObs)
+        Dim f02 = Array.FindIndex(lines, Function(l) l.StartsWith("F 02"))
+        lines(f02) &= ","
+        Dim f00 = Array.FindIndex(lines, f02, Function(l) l.StartsWith("F 00"))
+        lines(f00) = lines(f00).PadRight(36).Substring(0, 36) & "ROAD"
+        File.WriteAllLines(sObs, lines)
+        OpenProject("CMA")
+        Assert.Equal(3, total_obs_segments)
+        Assert.Equal({"1", "1", "2"}, {OBStag(1, 1), OBStag(2, 1), OBStag(3, 1)})
+        Assert.Equal("ROAD", OBStag(3, 0))
+        Assert.Equal({3, 4}, {OBSint(3, 1), OBSint(3, 2)})
+        Answer("Yes")
+        main.mnuProjectClose.PerformClick()
+    End Sub
+
     ' Archive leaves the backups out when told No, Delete removes the project folder, Unarchive (7Z.EXE)
     ' brings the files back into the jobs folder.
     <Fact>
@@ -244,6 +270,28 @@ Public Class ProjectsTests
         Assert.Equal(1500.25, gfXYZEasting(a1))
         Assert.Equal(1, numasciiover)
         Assert.Equal(1, numprojover)
+        Answer("Yes")
+        main.mnuProjectClose.PerformClick()
+    End Sub
+
+    ' View > Overlay > ASCII: a line with a name and a northing only is read as a point with no easting,
+    ' and the lines after it are read too.
+    <Fact>
+    Public Sub AsciiOverlayLineWithoutEasting()
+        Dim main = OpenNew("OVC")
+        Dim csv = Path.Combine(theProcessorSettings.JobsFolder, "short.txt")
+        File.WriteAllLines(csv, {"Q1,2500.5", "Q2,2600,1600"})
+        WhenShown(Of frmOverlayASCII)(Sub(f)
+                                          ChooseFile(csv)
+                                          f.cmdOverlayASCIIAdd.PerformClick()
+                                          f.cmdOverlayASCIIOK.PerformClick()
+                                      End Sub)
+        main.mnuOverlayASCII.PerformClick()
+        SDMSProcessor.My.MyProject.Forms.frmOverlayASCII = Nothing
+        Assert.Equal(5, nXYZ)
+        Assert.Equal({"Q1", "Q2"}, {gsXYZName(4), gsXYZName(5)})
+        Assert.Equal({2500.5, 0.0}, {gfXYZNorthing(4), gfXYZEasting(4)})
+        Assert.Equal({2600.0, 1600.0}, {gfXYZNorthing(5), gfXYZEasting(5)})
         Answer("Yes")
         main.mnuProjectClose.PerformClick()
     End Sub
