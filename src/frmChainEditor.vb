@@ -484,9 +484,7 @@ EventExitSub:
             End If
         End If
         'Remember Old Value
-        If nOrigClassTag = -99 Then
-            nOrigClassTag = cmbClassTag.SelectedIndex
-        End If
+        nOrigClassTag = cmbClassTag.SelectedIndex
         ' Cleared again after the fields are filled, so loading a chain never counts as a change.
         bChanged = False
 
