@@ -207,6 +207,7 @@ Friend Class frmPointEditor
                 bChanged = True
 
             End If
+            dlgEditTags.Dispose()
         Else
             MsgBox("Unable to find Point to Edit")
         End If
