@@ -167,6 +167,7 @@ EventExitSub:
                 gbSaveOBSFile = True
                 bChanged = True
             End If
+            EditTagsWindow.Dispose()
         Else
             ' error getting point # will not happen
             MsgBox("Unable to find Point to Edit")
