@@ -402,6 +402,23 @@ Public Class CogoChainsTests
         Assert.False(tb.tbrChEdit.Checked)
     End Sub
 
+    ' The chain editor's Edit Point opens the point editor on the chosen row's point; Apply there with
+    ' nothing changed gives the point no class tag.
+    <Fact>
+    Public Sub PointEditedFromChainEditorGetsNoClassTag()
+        Dim tb = OpenToolbox("CP", Square, {"1:1,2,3"})
+        Dim ed = Tool(Of frmChainEditor)(tb.tbrChEdit)
+        Pick(ed, "1")
+        ed.dgvChain.CurrentCell = ed.dgvChain.Rows(1).Cells(0)
+        ed.dgvChain.Rows(1).Selected = True
+        WhenShown(Of frmPointEditor)(Sub(f)
+                                         f.btnApply.PerformClick()
+                                         f.btnClose.PerformClick()
+                                     End Sub)
+        ed.EditPointToolStripMenuItem.PerformClick()
+        Assert.Equal("~CM:COGO EDITED POINT", gsXYZPD(FindPointIndex("2")))
+    End Sub
+
     ' Job 8: the closed square labelled with its sides and its area; the labels stay in the
     ' drawing through the redraw (the .AGE file is found again).
     <Fact>

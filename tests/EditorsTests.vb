@@ -135,6 +135,31 @@ Public Class EditorsTests
         ctlForm.Close()
     End Sub
 
+    ' Edit > EFBP Control File: a lone station is plotted in the middle of the box, and an azimuth deleted
+    ' from its grid's menu is an edit that closing (Yes) saves.
+    <Fact>
+    Public Sub EfbpControlFileDrawsLoneStationAndSavesDeletedAzimuth()
+        Dim main = StartProgram()
+        Dim sFolder = OpenNewProject(main, "CDJOB")
+        Dim sCcc = Path.Combine(sFolder, "CDJOB.CCC")
+        Dim g02 = "G 02 " & "2000.5000".PadLeft(13) & "5000.1234".PadLeft(13) & " " & "100.250".PadLeft(10) & " " & "0.0010".PadLeft(8) & " " & "0.0020".PadLeft(8) & " " & "0.0030".PadLeft(8)
+        File.WriteAllLines(sCcc, {"G 00 CDJOB", "G 01 CP1      REF1".PadRight(61) & "1234 83F88", g02, "G 03 CP2".PadRight(31) & "45.1230".PadLeft(11) & "    1.00  G"})
+        main.mnuEditCTL_Click(Nothing, EventArgs.Empty)
+        Dim bmp As New Bitmap(100, 100)
+        Dim g = Graphics.FromImage(bmp)
+        ctlForm.CTLEdit_DRAW_CTLPoints(g, 100, 100)
+        Assert.Equal(Color.Black.ToArgb(), bmp.GetPixel(50, 50).ToArgb())
+        g.Dispose() : bmp.Dispose()
+
+        ctlForm.tabControlEditor.SelectedIndex = 1
+        ctlForm.dgvCTLAzimuth.Rows(0).Selected = True
+        ctlForm.DeleteAzimuthsToolStripMenuItem.PerformClick()
+        Answer("Yes")
+        ctlForm.Close()
+        Application.DoEvents()
+        Assert.Equal({"G 00 CDJOB", "G 01 CP1      REF1".PadRight(61) & "1234 83F88", g02}, File.ReadAllLines(sCcc))
+    End Sub
+
     ' Find and replace on a column of the control point grid (right-click menu of a column header).
     <Fact>
     Public Sub ControlGridFindAndReplaceAll()
@@ -200,6 +225,20 @@ Public Class EditorsTests
         fe.cmdDeleteFeature.PerformClick()
         Assert.Equal("", CWBUtil.GetIniString(sSDMSFileName, "CURB C", "LongDescription"))
         Assert.DoesNotContain("CURB C - Curb edge", fe.cmbFeature.Items.Cast(Of String)())
+        fe.Close()
+    End Sub
+
+    ' Delete in the feature editor with no feature chosen removes nothing and asks nothing.
+    <Fact>
+    Public Sub FeatureDeleteWithNoFeatureChosenDoesNothing()
+        StartProgram()
+        Dim fe = SDMSProcessor.My.MyProject.Forms.frmFeatureEditor
+        fe.Show()
+        fe.cmbFeature.SelectedIndex = -1
+        Messages.Clear()
+        fe.cmdDeleteFeature.PerformClick()
+        Pump()
+        Assert.Empty(Messages)
         fe.Close()
     End Sub
 
@@ -362,6 +401,25 @@ Public Class EditorsTests
         File.WriteAllText(sPrewash, sText)
         ed.Close()
         fs.cmdOptionsCancel.PerformClick()
+    End Sub
+
+    ' Replace All in the text editor without Match Case also replaces text in another letter case.
+    <Fact>
+    Public Sub TextEditorReplaceAllIgnoresLetterCase()
+        StartProgram()
+        Dim ed As New frmTextEditor
+        ed.Show()
+        ed.rtbTextEditor.Text = "PN:2 pn:2"
+        ed.mnuEditReplace_Click(Nothing, EventArgs.Empty)
+        Dim fr = FindReplaceForm()
+        fr.txtFRFind.Text = "Pn:2"
+        fr.txtFRReplace.Text = "PN:3"
+        Answer()
+        fr.cmdFRReplaceAll.PerformClick()
+        Assert.Equal("PN:3 PN:3", ed.rtbTextEditor.Text)
+        fr.Close()
+        Answer("No")
+        ed.Close()
     End Sub
 
     ' Tools > View Reports shows the job's reports by tab; Tools > View All Project Files lists the job
