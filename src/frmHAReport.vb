@@ -53,6 +53,7 @@ Friend Class frmHAReport
 				Dim RepForm As New frmDisplayReport
 				RepForm.Text = "Horizontal Alignment Report For - " & editfile
 				Index = RepForm.ShowDialog()
+				RepForm.Dispose()
 			End If
 			' Reload and redraw even when compiling set the error flag.
 			ReadHA(gsJobPath)
