@@ -82,6 +82,7 @@ Module CWBUtil
                 Dim frmDisplay As New frmDisplayReport()
                 frmDisplay.Text = "Horizontal Alignment Report For - " + editfile
                 i = frmDisplay.ShowDialog()
+                frmDisplay.Dispose()
                 bError = True
             End If
         Else
