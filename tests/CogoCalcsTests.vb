@@ -192,6 +192,19 @@ Public Class CogoCalcsTests
         Assert.Equal({50.0, 50.0, 50.0, 50.0}, {"1", "2", "3", "4"}.Select(Function(p) gfXYZElevation(FindPointIndex(p))))
     End Sub
 
+    ' Absolute Elevation 50 By Point Name sets only the named points 2 and 3 to 50.
+    <Fact>
+    Public Sub AbsoluteElevationSetsNamedPoints()
+        Dim t = Tool(Of frmTransformPointsAndAlignments)(Calcs().trnfrmPointsAndAlignments)
+        t.cmbPoints.Text = "By Point Name"
+        t.txtPoints.Text = "2,3"
+        t.cmbAlignmentTypes.Text = "None"
+        t.cmbTransformationMethod.Text = "Absolute Elevation"
+        t.txtDeltaElevation.Text = "50"
+        t.btnApply.PerformClick()
+        Assert.Equal({100.0, 50.0, 50.0, 95.0}, {"1", "2", "3", "4"}.Select(Function(p) gfXYZElevation(FindPointIndex(p))))
+    End Sub
+
     ' Custom: origin point 1 onto (1100,2100), turned 90° clockwise, scaled 2: 2 (30,40 from 1)
     ' goes to 1100 + 80, 2100 - 60. ROAD's begin station is a length: 10+00 scales to 20+00, with
     ' no shift or turn.

@@ -127,6 +127,17 @@ Public Class GeomTests
         Assert.Equal("The offset is larger than an arc radius", sMsg)
     End Sub
 
+    ' ComputeCenter's example: (0,0), (2,0), (1,1) lie on radius 1 about (1,0), from angle π at
+    ' (0,0) to π/2 at (1,1), straight above the centre.
+    <Fact>
+    Public Sub CenterAndAnglesOfThreePoints()
+        Dim r, a1, a2, xc, yc As Double, ncw As Integer
+        Assert.True(ComputeCenter(0, 0, 2, 0, 1, 1, r, a1, a2, xc, yc, ncw))
+        Assert.Equal({1.0, 1.0, 0.0}, {Math.Round(r, 6), Math.Round(xc, 6), Math.Round(yc, 6)})
+        Assert.Equal(Math.PI, a1, 6)
+        Assert.Equal(Math.PI / 2, a2, 6)
+    End Sub
+
     ' Chain annotation reads the area back from the reply: a 100 ft square is 10000 sq ft, 0.2296 acres.
     <Fact>
     Public Sub ShapeAreaReplyGivesTheArea()

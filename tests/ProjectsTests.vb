@@ -146,6 +146,52 @@ Public Class ProjectsTests
         Directory.Delete(Path.GetDirectoryName(zip), True)
     End Sub
 
+    ' Backups left out with a TEMP.BAK count of 10 leave out .1 to .10 alike: the archive holds only
+    ' the project file.
+    <Fact>
+    Public Sub ArchiveLeavesOutBackupsOfTenOrMore()
+        StartProgram()
+        Dim sDir = Directory.CreateDirectory(Path.Combine(NewJobsFolder(), "BAK")).FullName
+        File.WriteAllText(Path.Combine(sDir, "TEMP.BAK"), "10" & vbCrLf)
+        For Each f In {"BAK.XYZ", "BAK.XYZ.1", "BAK.XYZ.9", "BAK.XYZ.10"} : File.WriteAllText(Path.Combine(sDir, f), f) : Next
+        Dim sOut = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "arc_" & Guid.NewGuid().ToString("N"))).FullName
+        Dim zip = Path.Combine(sOut, "BAK.ZIP")
+        Dim m = SDMSProcessor.My.MyProject.Forms.frmProjectManager
+        m.Show() : Pump()
+        m.trvProject.SelectedNode = m.trvProject.Nodes("Top").Nodes(0)
+        ChooseFile(zip)
+        Answer("No")
+        m.cmdProjectArchive.PerformClick()
+        Pump()
+        m.Close()
+        UNZIP_ExtractZip(zip, Path.Combine(sOut, "x"))
+        Assert.Equal({"BAK.XYZ"}, Directory.GetFiles(Path.Combine(sOut, "x"), "*", SearchOption.AllDirectories).Select(Function(f) Path.GetFileName(f)))
+        Directory.Delete(sOut, True)
+    End Sub
+
+    ' Add with a segment selected (its project in the box) selects the new segment; deleting that
+    ' segment then selects its project.
+    <Fact>
+    Public Sub ManagerSelectsNewSegmentAndProjectAfterDelete()
+        StartProgram()
+        Dim jobs = NewJobsFolder()
+        Directory.CreateDirectory(Path.Combine(jobs, "PRJ", "S1"))
+        Dim m = SDMSProcessor.My.MyProject.Forms.frmProjectManager
+        m.Show() : Pump()
+        Dim tree = m.trvProject
+        Dim seg = tree.Nodes("Top").Nodes(0).Nodes(0)
+        tree.SelectedNode = seg
+        GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tree, {New TreeNodeMouseClickEventArgs(seg, MouseButtons.Left, 1, 0, 0)})
+        m.txtNewSegment.Text = "S2"
+        m.cmdNewSegment.PerformClick()
+        Assert.Equal("S2", tree.SelectedNode.Text)
+        Answer("Yes")
+        m.cmdProjectDelete.PerformClick()
+        Assert.False(Directory.Exists(Path.Combine(jobs, "PRJ", "S2")))
+        Assert.Equal("PRJ", tree.SelectedNode?.Text)
+        m.Close()
+    End Sub
+
     ' Purge deletes the numbered backups and TEMP.BAK; a second Purge finds none.
     <Fact>
     Public Sub PurgeBackups()
