@@ -163,6 +163,29 @@ Public Class ImportExportTests
         Assert.False(File.Exists(Path.Combine(sJobs, "ALC", "ROAD1.cka")))
     End Sub
 
+    ' The alignment settings for a metric file show the digits of the last metric choice (two here);
+    ' without a metric choice before, the metric default of three.
+    <Fact>
+    Public Sub MetricAlignmentSettingsKeepTheChosenDigits()
+        Dim main = StartProgram()
+        Dim sJobs = NewProject(main, "MET")
+        Dim shown As New List(Of Integer)
+        For Each nBefore In {2, 0}
+            Dim sAli = Path.Combine(sJobs, "ROAD" & nBefore & ".ALI")
+            File.WriteAllLines(sAli, Road.Select(Function(l) If(l = "UL:F", "UL:M", l)))
+            strMetric_Imperial = If(nBefore = 2, "M", "") : nNumOfDec = nBefore : nPlusStationing = nBefore
+            main.mnuFileImportHA.PerformClick()
+            Dim f = SDMSProcessor.My.MyProject.Forms.frmImportALI
+            f.txtImportAlignmentFile.Text = sAli
+            WhenShown(Of frmHASettings)(Sub(h)
+                                            shown.AddRange({h.cmbNumOfDec.SelectedIndex, h.cmbPlusSta.SelectedIndex})
+                                            h.cmdCancel.PerformClick()
+                                        End Sub)
+            f.cmdImportOK.PerformClick()
+        Next
+        Assert.Equal({0, 0, 1, 1}, shown)
+    End Sub
+
     <Fact>
     Public Sub CompileAllAlignmentsShowsCombinedReport()
         Dim main = StartProgram()
