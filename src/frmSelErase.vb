@@ -62,6 +62,7 @@ Friend Class frmSelErase
 			ElseIf Me.rbByFeature.Checked Then 
 				' The feature code is the text before the first space of the selected item.
 				n = InStr(1, cmbFeature.SelectedItem, " ")
+				If n = 0 Then Exit Sub
 				strFeat4 = Mid(cmbFeature.SelectedItem, 1, n - 1)
 			ElseIf Me.rbByGraphic.Checked Then 
 				' The picked element's index was kept in gnCurXYZIndex by WndProc.
