@@ -685,9 +685,11 @@ Partial Public Class View
 		End If
 		If Dir(gsJob & ".XYZ") = "" Then
 			MsgBox("You must process your data to .xyz before exporting an SDMS Control File (.CTL).", MsgBoxStyle.Exclamation)
+			chfrmExportFilters.Dispose()
 		Else
 			chfrmExportFilters.SET_ExportFilterType(modExportFilters.ExportType.CTLFile)
 			chfrmExportFilters.ShowDialog(Me)
+			chfrmExportFilters.Dispose()
 			chfrmExportFilters = Nothing
 		End If
 	End Sub
