@@ -147,6 +147,22 @@ Public Class ViewsTests
         Assert.Contains("/Image", File.ReadAllText(PrintedPdf(since).FullName))
     End Sub
 
+    ' Job 2: a polygon of ten points (a ring round the square) and one of two points are drawn in a view.
+    <Fact>
+    Public Sub PolygonsOfTenAndOfTwoPointsDrawn()
+        Dim main = OpenSquare()
+        Dim w = main.Item(1)
+        Dim before = Pixels(w)
+        Dim x(9), y(9), z(9) As Double
+        For i = 0 To 9
+            x(i) = 1050 + 40 * Math.Cos(i * Math.PI / 5) : y(i) = 2050 + 40 * Math.Sin(i * Math.PI / 5) : z(i) = 10
+        Next
+        w.CWBPolygon(x, y, z, 10, Color.Red, 0, 1)
+        w.CWBPolygon({1000.0, 1100.0}, {2000.0, 2100.0}, {10.0, 12.0}, 2, Color.Blue, 0, 1)
+        w.CWBPaint()
+        Assert.NotEqual(before, Pixels(w))
+    End Sub
+
     ' Job 3: Go To Point (toolbar GotoPt) asks for the name, shows its coordinates and highlights it
     ' (point and label) centred in the active view; a name not in the project is refused and the button unchecked.
     <Fact>
@@ -220,6 +236,28 @@ Public Class ViewsTests
         Assert.NotEmpty(Shown(w, GraphicsElement.grLINE))
         ds.btnClose.PerformClick()
         Assert.False(main.SelDisplay.Checked)
+    End Sub
+
+    ' Job 5: Apply "by feature" with no feature chosen in the selective erase and display forms changes nothing.
+    <Fact>
+    Public Sub SelectiveByFeatureWithNoFeatureChosen()
+        Dim main = OpenSquare()
+        Dim w = main.Item(1)
+        main.SelErase.PerformClick() : Pump()
+        Dim er = SDMSProcessor.My.MyProject.Forms.frmSelErase
+        er.cboElemType.SelectedItem = "Points"
+        er.rbByFeature.Checked = True
+        er.cmbFeature.SelectedIndex = -1
+        er.btnApply.PerformClick()
+        er.Close()
+        main.SelDisplay.PerformClick() : Pump()
+        Dim ds = SDMSProcessor.My.MyProject.Forms.frmSelDisplay
+        ds.cboElemType.SelectedItem = "Points"
+        ds.rbByFeature.Checked = True
+        ds.cmbFeature.SelectedIndex = -1
+        ds.btnApply.PerformClick()
+        ds.btnClose.PerformClick()
+        Assert.Equal({"101", "102", "103", "104"}, Shown(w, GraphicsElement.grPOINT))
     End Sub
 
     ' Job 6: alignment ROAD (PI (1000,1990), PI (1100,1990) R 30, PI (1100,2110)) displayed with annotation
