@@ -164,6 +164,7 @@ Friend Class frmEditTags
     Private Sub dgvTags_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgvTags.EditingControlShowing
         ' Every editing control gets this handler, so letters are upper-cased in the Data column
         ' as well as the Tag column.
+        RemoveHandler e.Control.KeyPress, AddressOf Prefix_KeyPress
         AddHandler e.Control.KeyPress, AddressOf Prefix_KeyPress
     End Sub
 
