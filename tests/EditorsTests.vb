@@ -369,6 +369,53 @@ Public Class EditorsTests
         fs.cmdOptionsCancel.PerformClick()
     End Sub
 
+    ' Options: Defaults shows the Default profile's check boxes, not those of the settings in use, and an
+    ' annotation scale past the 16-bit range goes back to the stored one.
+    <Fact>
+    Public Sub OptionsDefaultsAndAnnotationScaleRange()
+        Dim main = StartProgram()
+        theProcessorSettings.ShowClassTag = True
+        main.mnuOptionsConfigure_Click(Nothing, EventArgs.Empty)
+        Dim fs = Application.OpenForms.OfType(Of frmSettings)().Last()
+        Assert.True(fs.chkShowClassTag.Checked)
+        fs.cmdOptionsDefaults.PerformClick()
+        Assert.False(fs.chkShowClassTag.Checked)
+        fs.txtOptionsHAAnnotationScale.Text = "40000"
+        Assert.Equal(CStr(theProcessorSettings.AlignmentAnnotationScale), fs.txtOptionsHAAnnotationScale.Text)
+        fs.cmdOptionsCancel.PerformClick()
+        theProcessorSettings.ShowClassTag = False
+    End Sub
+
+    ' Options > Point ID profile Edit: Save As under a listed name replaces that profile instead of listing
+    ' it twice.
+    <Fact>
+    Public Sub AlphaProfileSaveAsReplaces()
+        Dim main = StartProgram()
+        If gsJob <> "" Then
+            Answer("Yes")
+            main.mnuProjectClose_Click(Nothing, EventArgs.Empty)
+        End If
+        Dim sProfile = "P" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        main.mnuOptionsConfigure_Click(Nothing, EventArgs.Empty)
+        Dim fs = Application.OpenForms.OfType(Of frmSettings)().Last()
+        fs.tabOptions.SelectedIndex = 5
+        Dim names() As String = Nothing
+        WhenShown(Of AlphaProfiles)(Sub(f)
+                                        f.dgvProfile.Rows.Clear()
+                                        f.dgvProfile.Rows.Add("CP", 5)
+                                        Answer(sProfile)
+                                        f.btnSaveAs.PerformClick()
+                                        Answer(sProfile, "Yes")
+                                        f.btnSaveAs.PerformClick()
+                                        names = f.cboAlphaProfile.Items.Cast(Of String)().ToArray()
+                                        f.btnClose.PerformClick()
+                                    End Sub)
+        fs.cmdOptionsPointIDProfileEdit.PerformClick()
+        fs.cmdOptionsCancel.PerformClick()
+        Assert.Single(names.Where(Function(n) n = sProfile))
+        Assert.Equal(1, theAlphaProfiles.Name.Take(theAlphaProfiles.Count).Count(Function(n) n = sProfile))
+    End Sub
+
     ' Options > Miscellaneous: an EFBP profile saved under a new name in frmEFBPProfileEditor is listed and
     ' then deleted; Files & Folders > Edit opens the prewash file in frmTextEditor, which saves it.
     <Fact>

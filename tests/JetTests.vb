@@ -22,6 +22,25 @@ Public Class JetTests
         Assert.Equal(10, getElevRanges(10).RangeID)
     End Sub
 
+    ' A profile row from before Show Class Tag holds no value there (the start appends the column empty);
+    ' it reads back with the box off.
+    <Fact>
+    Public Sub ProfileFromBeforeShowClassTagReadsBack()
+        If File.Exists(DbFile()) Then File.Delete(DbFile())
+        CreateAndPopulateNewSettingsDatabase()
+        Dim theSettings As ProcessorSettings = getSettingsProfile("Default")
+        theSettings.ProfileName = "SDMS Processor"
+        insertSettingsProfile(theSettings)
+        Dim cat As New ADOX.Catalog
+        cat.ActiveConnection = getDBConnection()
+        cat.Tables("Settings").Columns.Delete("Show Class Tag")
+        cat.Tables("Settings").Columns.Append("Show Class Tag", ADOX.DataTypeEnum.adBoolean)
+        cat.ActiveConnection.Close()
+        theSettings = getSettingsProfile("SDMS Processor")
+        Assert.Equal("SDMS Processor", theSettings.ProfileName)
+        Assert.False(theSettings.ShowClassTag)
+    End Sub
+
     ' An EFBP profile is added, found by a name holding a quote, updated and deleted through the
     ' recordsets of modSettings.
     <Fact>

@@ -376,6 +376,26 @@ Public Class ViewsTests
         Assert.False(main.mnuViewShortcuts.Checked)
     End Sub
 
+    ' The Shortcut Editor opened with no shortcuts stored closes on OK with none added.
+    <Fact>
+    Public Sub ShortcutEditorOkWithNoShortcuts()
+        Dim main = StartProgram()
+        Registry.LocalMachine.DeleteSubKeyTree("Software\SDMS Processor\Shortcuts", False)
+        aSDMSShortcuts = Nothing
+        SDMSProcessor.My.MyProject.Forms.frmShortcutEditor = Nothing
+        main.mnuViewShortcuts.PerformClick() : Pump()
+        Dim bar = Application.OpenForms.OfType(Of frmShortcutToolbar)().Single()
+        Dim ex As Exception = Nothing
+        WhenShown(Of frmShortcutEditor)(Sub(f)
+                                            ex = Record.Exception(Sub() f.cmdSCutEditOK.PerformClick())
+                                            If ex IsNot Nothing Then f.Close()
+                                        End Sub)
+        bar.cmdShortcutEditor.PerformClick() : Pump()
+        Assert.Null(ex)
+        Assert.Empty(aSDMSShortcuts)
+        main.mnuViewShortcuts.PerformClick()
+    End Sub
+
     ' Toolbar view3 without a project is refused and left unchecked.
     <Fact>
     Public Sub ViewButtonWithoutProjectRefused()
