@@ -430,6 +430,7 @@ InsertSettingsProfileErr:
             Catch ex As Exception
 
             End Try
+            If cat.ActiveConnection IsNot Nothing Then cat.ActiveConnection.Close()
             col = Nothing
             cat = Nothing
         End If
