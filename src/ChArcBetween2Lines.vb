@@ -722,6 +722,7 @@ Public Class ChArcBetween2Lines
         If iRetVal = DialogResult.OK Then
             strTagValue = frmMyTags.TagValue
         End If
+        frmMyTags.Dispose()
 
     End Sub
     ''' <summary>
