@@ -2190,6 +2190,7 @@ Public Class ChBestFitLineArc
         If nRespone = Windows.Forms.DialogResult.OK Then
             strTagValue = oForm.TagValue
         End If
+        oForm.Dispose()
 
     End Sub
 
