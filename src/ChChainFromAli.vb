@@ -374,8 +374,8 @@ Public Class ChChainFromAli
         fEditTag.TagValue = strTagValue
         Result = fEditTag.ShowDialog()
         ' 1 is DialogResult.OK. Any other result discards the edits.
-        If Result <> 1 Then Exit Sub
-        strTagValue = fEditTag.TagValue
+        If Result = 1 Then strTagValue = fEditTag.TagValue
+        fEditTag.Dispose()
     End Sub
 
     ''' <summary>
