@@ -220,6 +220,7 @@ AddInsertPointExit:
                 bChanged = True
             End If
         End If
+        frmEditTags.Dispose()
 
     End Sub
     Private Sub btnReset_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnReset.Click
