@@ -324,6 +324,7 @@ Public Class ChLineAtAngleToChain
         ' ShowDialog returns a DialogResult, where 1 is OK. Tags are kept only when the user
         ' confirms.
         If QBret = 1 Then strTagValue = myTag.TagValue
+        myTag.Dispose()
     End Sub
 
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
