@@ -396,6 +396,7 @@ Public Class ChLineThruPointAtDirection
         If ret = MsgBoxResult.Ok Then
             strTagValue = tagDialog.TagValue
         End If
+        tagDialog.Dispose()
     End Sub
 
     ''' <summary>
