@@ -436,6 +436,7 @@ Public Class ChOffsetToAli
         If rtn = DialogResult.OK Then
             strTagValue = NEWDLG.TagValue
         End If
+        NEWDLG.Dispose()
     End Sub
 
     ''' <summary>
