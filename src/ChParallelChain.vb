@@ -530,6 +530,7 @@ SkipToNextArrayElement:
         If nRetVal = DialogResult.OK Then
             strTagValue = myForm.TagValue
         End If
+        myForm.Dispose()
 
     End Sub
 
