@@ -360,6 +360,7 @@ Public Class PtDirTwoPts
         If lRet = vbOK Then
             strTagValue = frmTD.TagValue
         End If
+        frmTD.Dispose()
     End Sub
 
 #Region "View PreviewPath Commands"
