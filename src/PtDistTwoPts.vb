@@ -303,6 +303,7 @@ Public Class PtDistTwoPts
             strTagValue = myTagForm.TagValue
 
         End If
+        myTagForm.Dispose()
     End Sub
 
     Private Sub btnPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPreview.Click
