@@ -115,6 +115,7 @@ Friend Class PtLocation
         If Res = 1 Then
             strTagValue = frmAddTags.TagValue
         End If
+        frmAddTags.Dispose()
     End Sub
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         Dim i As Integer
