@@ -233,6 +233,7 @@ Partial Public Class PtProjChain
         If retDL = DialogResult.OK Then
             strTagValue = frmEditTags.TagValue
         End If
+        frmEditTags.Dispose()
     End Sub
 
     ''' <summary>
