@@ -390,6 +390,7 @@ LeaveAppy:
             strTagValue = frmTags.TagValue
             'Replace the Current Point Tag value with the one from the form
         End If
+        frmTags.Dispose()
     End Sub
 
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
