@@ -247,8 +247,8 @@ Module CWBUtil
         dIntX1 = 0
         dIntY1 = 0
         If nRet >= 0 Then
-            dIntX1 = Val(Format(dX, "0.0000"))
-            dIntY1 = Val(Format(dY, "0.0000"))
+            dIntX1 = CDbl(Format(dX, "0.0000"))
+            dIntY1 = CDbl(Format(dY, "0.0000"))
         End If
 
         ' The temporary file is removed after both success and failure.
@@ -1289,9 +1289,9 @@ SelectOption:
                         ' Only lines with exactly four fields (x, y, length, name) are kept.
                         If UBound(sChain) = 3 Then
                             ReDim Preserve dArcX(nNumPts), dArcY(nNumPts), dArcLen(nNumPts), sArcName(nNumPts)
-                            dArcX(nNumPts) = Val(Format(Val(sChain(0)), "0.0000"))
-                            dArcY(nNumPts) = Val(Format(Val(sChain(1)), "0.0000"))
-                            dArcLen(nNumPts) = Val(Format(Val(sChain(2)), "0.0000"))
+                            dArcX(nNumPts) = CDbl(Format(Val(sChain(0)), "0.0000"))
+                            dArcY(nNumPts) = CDbl(Format(Val(sChain(1)), "0.0000"))
+                            dArcLen(nNumPts) = CDbl(Format(Val(sChain(2)), "0.0000"))
                             sArcName(nNumPts) = sChain(3)
                             nNumPts = nNumPts + 1
                         End If
@@ -1339,7 +1339,7 @@ SelectOption:
 
             dOff3 = dOff3 * dSign
             ' The offset is rounded to four decimals.
-            dOff3 = Val(Format(dOff3, "0.0000"))
+            dOff3 = CDbl(Format(dOff3, "0.0000"))
 
             nRetVal = 0
         Else
@@ -1376,9 +1376,9 @@ SelectOption:
 
         nRet = ptbeardist(dX, dY, dZ, dX1, dY1, dZ1, dOff1, dAz, dDist, nPnt, nFil, nLin, sDMS, nLenFea, sFeat, nLen, szCalled)
         If nRet >= 0 Then
-            dX = Val(Format(dX, "0.0000"))
-            dY = Val(Format(dY, "0.0000"))
-            dZ = Val(Format(dZ1, "0.0000"))
+            dX = CDbl(Format(dX, "0.0000"))
+            dY = CDbl(Format(dY, "0.0000"))
+            dZ = CDbl(Format(dZ1, "0.0000"))
         End If
 
     End Sub
