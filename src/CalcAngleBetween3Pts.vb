@@ -144,8 +144,8 @@ Public Class CalcAngleBetween3Pts
                 ' and get Z of 0.
                 bX = Val(UsrctlRefPointXY1.txtEasting.Text)
                 bY = Val(UsrctlRefPointXY1.txtNorthing.Text)
-                bX = Val(Format(bX, "0.0000"))
-                bY = Val(Format(bY, "0.0000"))
+                bX = CDbl(Format(bX, "0.0000"))
+                bY = CDbl(Format(bY, "0.0000"))
                 bZ = 0
             End If
         End If
@@ -162,8 +162,8 @@ Public Class CalcAngleBetween3Pts
             Else
                 eX = Val(UsrctlRefPointXY2.txtEasting.Text)
                 eY = Val(UsrctlRefPointXY2.txtNorthing.Text)
-                eX = Val(Format(eX, "0.0000"))
-                eY = Val(Format(eY, "0.0000"))
+                eX = CDbl(Format(eX, "0.0000"))
+                eY = CDbl(Format(eY, "0.0000"))
                 eZ = 0
             End If
         End If
@@ -180,8 +180,8 @@ Public Class CalcAngleBetween3Pts
             Else
                 tX = Val(UsrctlRefPointXY3.txtEasting.Text)
                 tY = Val(UsrctlRefPointXY3.txtNorthing.Text)
-                tX = Val(Format(tX, "0.0000"))
-                tY = Val(Format(tY, "0.0000"))
+                tX = CDbl(Format(tX, "0.0000"))
+                tY = CDbl(Format(tY, "0.0000"))
                 tZ = 0
             End If
         End If
