@@ -143,9 +143,9 @@ Public Class CalcBearDist2Pts
                 Elev1 = Val(UsrctlRefPointXYZ1.txtElevation.Text)
                 ' Typed values are rounded to four places, the same format digitized picks are
                 ' written in. Val reads text that is not a number as 0.
-                East1 = Val(Format(East1, "0.0000"))
-                North1 = Val(Format(North1, "0.0000"))
-                Elev1 = Val(Format(Elev1, "0.0000"))
+                East1 = CDbl(Format(East1, "0.0000"))
+                North1 = CDbl(Format(North1, "0.0000"))
+                Elev1 = CDbl(Format(Elev1, "0.0000"))
             End If
         End If
 
@@ -162,9 +162,9 @@ Public Class CalcBearDist2Pts
                 East2 = Val(UsrctlRefPointXYZ2.txtEasting.Text)
                 North2 = Val(UsrctlRefPointXYZ2.txtNorthing.Text)
                 Elev2 = Val(UsrctlRefPointXYZ2.txtElevation.Text)
-                East2 = Val(Format(East2, "0.0000"))
-                North2 = Val(Format(North2, "0.0000"))
-                Elev2 = Val(Format(Elev2, "0.0000"))
+                East2 = CDbl(Format(East2, "0.0000"))
+                North2 = CDbl(Format(North2, "0.0000"))
+                Elev2 = CDbl(Format(Elev2, "0.0000"))
             End If
         End If
 
