@@ -293,8 +293,8 @@ Public Class ChArcBetween2Lines
             dY = val(UsrctlRefPointXY1.txtNorthing.Text)
             ' Keyed coordinates are rounded to four decimals, for example 1234.567891 gives
             ' 1234.5679.
-            dX = Val(Format(dX, "0.0000"))
-            dY = Val(Format(dY, "0.0000"))
+            dX = CDbl(Format(dX, "0.0000"))
+            dY = CDbl(Format(dY, "0.0000"))
         End If
 
         If Len(UsrctlChainSeg1.UsrctlSelectLineID1.txtLineID.Text) <= 0 Then
@@ -591,8 +591,8 @@ Public Class ChArcBetween2Lines
             End If
             dX = val(UsrctlRefPointXY1.txtEasting.Text)
             dY = val(UsrctlRefPointXY1.txtNorthing.Text)
-            dX = Val(Format(dX, "0.0000"))
-            dY = Val(Format(dY, "0.0000"))
+            dX = CDbl(Format(dX, "0.0000"))
+            dY = CDbl(Format(dY, "0.0000"))
         End If
 
         If Len(UsrctlChainSeg1.UsrctlSelectLineID1.txtLineID.Text) <= 0 Then
