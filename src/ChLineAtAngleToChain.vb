@@ -171,8 +171,8 @@ Public Class ChLineAtAngleToChain
             End If
             dXpnt = Val(UsrctlRefPointXY1.txtEasting.Text)
             dYpnt = Val(UsrctlRefPointXY1.txtNorthing.Text)
-            dXpnt = Val(Format(dXpnt, "0.0000"))
-            dYpnt = Val(Format(dYpnt, "0.0000"))
+            dXpnt = CDbl(Format(dXpnt, "0.0000"))
+            dYpnt = CDbl(Format(dYpnt, "0.0000"))
         End If
         If FindPoint(UsrctlPointID1.txtPointID.Text, bRefIsEntered, ndataid, ipx1, ipy1, ipz1) Then
             If MsgBox("Point " + UsrctlPointID1.txtPointID.Text + " has already been defined.  OK to Overwrite?", MsgBoxStyle.OkCancel) = MsgBoxResult.Cancel Then Exit Sub
@@ -276,12 +276,12 @@ Public Class ChLineAtAngleToChain
 
             ' Rounds to four decimals, e.g. 10.123456 becomes 10.1235, so stored coordinates match
             ' the precision compared in WndProc.
-            ipx1 = Val(Format(ipx1, "0.0000"))
-            ipy1 = Val(Format(ipy1, "0.0000"))
-            ipz1 = Val(Format(ipz1, "0.0000"))
-            ipx2 = Val(Format(ipx2, "0.0000"))
-            ipy2 = Val(Format(ipy2, "0.0000"))
-            ipz2 = Val(Format(ipz2, "0.0000"))
+            ipx1 = CDbl(Format(ipx1, "0.0000"))
+            ipy1 = CDbl(Format(ipy1, "0.0000"))
+            ipz1 = CDbl(Format(ipz1, "0.0000"))
+            ipx2 = CDbl(Format(ipx2, "0.0000"))
+            ipy2 = CDbl(Format(ipy2, "0.0000"))
+            ipz2 = CDbl(Format(ipz2, "0.0000"))
             'Add the points
             pid = UsrctlPointID1.txtPointID.Text
             'Add the first point
