@@ -514,7 +514,7 @@ Public Class ChOffsetToAli
                     iRetVal = FindStationAtXY(dX, dY, iLenHA, ksPath, dSta, dOff, iLenMsg, sAliFileName)
                     If iRetVal = 0 Then
                         UsrctlAlignStaRng1.txtBegSta.Text = EliminateSpaces(sAliFileName, "LeadTrailing")
-                        txtBegOff.Text = Val(Format(dOff, "0.0000"))
+                        txtBegOff.Text = CDbl(Format(dOff, "0.0000"))
                     Else
                         UsrctlAlignStaRng1.txtBegSta.Text = ""
                         MsgBox(sAliFileName)
@@ -531,7 +531,7 @@ Public Class ChOffsetToAli
                     iRetVal = FindStationAtXY(dX, dY, iLenHA, ksPath, dSta, dOff, iLenMsg, sAliFileName)
                     If iRetVal = 0 Then
                         UsrctlAlignStaRng1.txtEndSta.Text = EliminateSpaces(sAliFileName, "LeadTrailing")
-                        txtEndOff.Text = Val(Format(dOff, "0.0000"))
+                        txtEndOff.Text = CDbl(Format(dOff, "0.0000"))
                     Else
                         UsrctlAlignStaRng1.txtEndSta.Text = ""
                         MsgBox(sAliFileName)
