@@ -416,7 +416,7 @@ Partial Module Module1
         End If
         ' Rounds to 4 decimals through a string: 102.123456 becomes 102.1235, and NULL_ELEVATION
         ' passes through unchanged.
-        dXElev = Val(Format(dXElev, "0.0000"))
+        dXElev = CDbl(Format(dXElev, "0.0000"))
         DetermineElevation = dXElev
     End Function
 
