@@ -205,9 +205,9 @@ Public Class PtAlongChain
             MsgBox(sRetMsg)
         Else
             ' Rounds to 4 decimals, e.g. 1234.567891 becomes 1234.5679.
-            dX = Val(Format(dX, "0.0000"))
-            dY = Val(Format(dY, "0.0000"))
-            dZ = Val(Format(dZ, "0.0000"))
+            dX = CDbl(Format(dX, "0.0000"))
+            dY = CDbl(Format(dY, "0.0000"))
+            dZ = CDbl(Format(dZ, "0.0000"))
 
             ' Tags are "~"-separated, and the generated-point tag is placed first.
             strTagValue = "CM:COGO GENERATED POINT - POINT ALONG CHAIN~" & strTagValue
