@@ -303,12 +303,12 @@ Public Class PtDirTwoPts
                 z1 = Val(txtElevation.Text)
                 z2 = Val(txtElevation.Text)
             End If
-            ' The Format and Val round trip keeps four decimals, for example 1234.567891 becomes
+            ' The Format and CDbl round trip keeps four decimals, for example 1234.567891 becomes
             ' 1234.5679.
-            x1 = Val(Format(x1, "0.0000"))
-            y1 = Val(Format(y1, "0.0000"))
-            x2 = Val(Format(x2, "0.0000"))
-            y2 = Val(Format(y2, "0.0000"))
+            x1 = CDbl(Format(x1, "0.0000"))
+            y1 = CDbl(Format(y1, "0.0000"))
+            x2 = CDbl(Format(x2, "0.0000"))
+            y2 = CDbl(Format(y2, "0.0000"))
             ' When there are two solutions, the MultSolutions dialog sets lSolution. 0 leaves
             ' without storing, 2 takes the second point, and any other value keeps the first.
             If lLenAngArr > 1 Then
