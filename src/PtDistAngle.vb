@@ -224,9 +224,9 @@ Public Class PtDistAngle
 
             ' Typed coordinates are rounded to four decimals, e.g. 1234.56789 becomes 1234.5679.
             ' Coordinates looked up by ID are not rounded.
-            dOPtX = Val(Format(dOPtX, "0.0000"))
-            dOPtY = Val(Format(dOPtY, "0.0000"))
-            dOPtZ = Val(Format(dOPtZ, "0.0000"))
+            dOPtX = CDbl(Format(dOPtX, "0.0000"))
+            dOPtY = CDbl(Format(dOPtY, "0.0000"))
+            dOPtZ = CDbl(Format(dOPtZ, "0.0000"))
         End If
 
         ' Any ID whose Val is not positive, such as one starting with letters, falls back to 44.
@@ -272,9 +272,9 @@ Public Class PtDistAngle
             dPtZ = DetermineElevation(txtElevation.Text, dPtX, dPtY, dPtZ, UsrctlElevMethod1)
 
             ' round
-            dPtX = Val(Format(dPtX, "0.0000"))
+            dPtX = CDbl(Format(dPtX, "0.0000"))
             ' Only X and Y are rounded here. Z comes from DetermineElevation as is.
-            dPtY = Val(Format(dPtY, "0.0000"))
+            dPtY = CDbl(Format(dPtY, "0.0000"))
 
             ' set tags
             strTagValue = "CM:COGO GENERATED POINT - POINT AT DISTANCE AND ANGLE~" & strTagValue
