@@ -174,9 +174,9 @@ Public Class PtDistDirection
                     dBaseElevation = CDbl(Val(UsrctlRefPointXYZ1.txtElevation.Text))
                 End If
                 ' Rounds to four decimals, e.g. 1234.56789 becomes 1234.5679.
-                dBaseEasting = CDbl(Val(Format(dBaseEasting, "0.0000")))
-                dBaseNorthing = CDbl(Val(Format(dBaseNorthing, "0.0000")))
-                dBaseElevation = CDbl(Val(Format(dBaseElevation, "0.0000")))
+                dBaseEasting = CDbl(Format(dBaseEasting, "0.0000"))
+                dBaseNorthing = CDbl(Format(dBaseNorthing, "0.0000"))
+                dBaseElevation = CDbl(Format(dBaseElevation, "0.0000"))
             End If
         End If
 
@@ -255,8 +255,8 @@ Public Class PtDistDirection
 
             ' Only easting and northing are rounded to four decimals; the elevation is kept as
             ' DetermineElevation returns it.
-            dNewEasting = CDbl(Val(Format(dNewEasting, "0.0000")))
-            dNewNorthing = CDbl(Val(Format(dNewNorthing, "0.0000")))
+            dNewEasting = CDbl(Format(dNewEasting, "0.0000"))
+            dNewNorthing = CDbl(Format(dNewNorthing, "0.0000"))
 
             ' The generated note always comes first, joined by "~". User tags "A:B" give
             ' "CM:...~A:B"; with no user tags the value ends in "~".
