@@ -220,10 +220,10 @@ Public Class PtInsectChainAli
         If lRetVal >= 0 Then
             ' Rounding to four decimals comes before the zero tests below, so a residue such as
             ' 0.00004 becomes 0 and counts as no elevation.
-            dX1 = Val(Format(dX1, "0.0000"))
-            dY1 = Val(Format(dY1, "0.0000"))
-            dZ1 = Val(Format(dZ1, "0.0000"))
-            dZ2 = Val(Format(dZ2, "0.0000"))
+            dX1 = CDbl(Format(dX1, "0.0000"))
+            dY1 = CDbl(Format(dY1, "0.0000"))
+            dZ1 = CDbl(Format(dZ1, "0.0000"))
+            dZ2 = CDbl(Format(dZ2, "0.0000"))
 
             ' Both elevations set means two solutions. lSolution is set by MultSolutions: 0
             ' abandons the point, 2 takes the second elevation, and any other value keeps the
