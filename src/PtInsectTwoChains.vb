@@ -195,10 +195,10 @@ Public Class PtInsectTwoChains
         End If
 
         ' Rounds to four decimals through text, for example 1234.567891 becomes 1234.5679.
-        X = Val(Format(X, "0.0000"))
-        Y = Val(Format(Y, "0.0000"))
-        Z = Val(Format(Z, "0.0000"))
-        Z2 = Val(Format(Z2, "0.0000"))
+        X = CDbl(Format(X, "0.0000"))
+        Y = CDbl(Format(Y, "0.0000"))
+        Z = CDbl(Format(Z, "0.0000"))
+        Z2 = CDbl(Format(Z2, "0.0000"))
         ' Two nonzero elevations mean two solutions. lSolution 0 abandons the point and 2 takes
         ' the second elevation.
         If Z <> 0.0 And Z2 <> 0.0 Then
