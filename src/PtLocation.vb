@@ -79,14 +79,14 @@ Friend Class PtLocation
         End If
 
         'passing coordinates
-        nXCoor = Val(Format(Val(UsrctlCoordinates1.txtEasting.Text), "0.0000"))
-        nYCoor = Val(Format(Val(UsrctlCoordinates1.txtNorthing.Text), "0.0000"))
+        nXCoor = CDbl(Format(Val(UsrctlCoordinates1.txtEasting.Text), "0.0000"))
+        nYCoor = CDbl(Format(Val(UsrctlCoordinates1.txtNorthing.Text), "0.0000"))
         If UsrctlCoordinates1.txtElevation.Text.Length <= 0 Then
             ' A blank elevation is stored as -99999, not 0, so a real zero elevation stays
             ' distinct.
             nZCoor = -99999
         Else
-            nZCoor = Val(Format(Val(UsrctlCoordinates1.txtElevation.Text), "0.0000"))
+            nZCoor = CDbl(Format(Val(UsrctlCoordinates1.txtElevation.Text), "0.0000"))
         End If
         ' The fixed tag goes first, joined to the user tags by "~".
         strTagValue = ("CM:COGO GENERATED POINT - POINT AT LOCATION" & "~") + strTagValue
