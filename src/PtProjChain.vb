@@ -203,9 +203,9 @@ Partial Public Class PtProjChain
         '************************************************************************************************
 
         'Format the values
-        dEast = Val(Format(dEast, "0.0000"))
-        dNorth = Val(Format(dNorth, "0.0000"))
-        dZ = Val(Format(dZ, "0.0000"))
+        dEast = CDbl(Format(dEast, "0.0000"))
+        dNorth = CDbl(Format(dNorth, "0.0000"))
+        dZ = CDbl(Format(dZ, "0.0000"))
 
         'Set tag value
         strTagValue = "CM:COGO GENERATED POINT - POINT PROJECTED TO CHAIN~" & strTagValue
