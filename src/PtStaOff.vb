@@ -192,9 +192,9 @@ Public Class PtStaOff
             End If
 
             ' Rounds to four decimals. For example, 1234.567891 becomes 1234.5679.
-            pX = Val(Format(pX, "0.0000"))
-            pY = Val(Format(pY, "0.0000"))
-            pZ = Val(Format(pZ, "0.0000"))
+            pX = CDbl(Format(pX, "0.0000"))
+            pY = CDbl(Format(pY, "0.0000"))
+            pZ = CDbl(Format(pZ, "0.0000"))
 
             ' Tags are joined with "~", and the comment tag always comes first.
             strTagValue = "CM:COGO GENERATED POINT - POINT AT STATION AND OFFSET FROM ALIGNMENT" & "~" & strTagValue
@@ -297,7 +297,7 @@ Public Class PtStaOff
                         ' shows the library's message.
                         If FindStationAtXY(xStation, yStation, lAlignmentFileNameLength, sAlignmentFileName, lStation, lOffset, lTmpMsgLen, sTmpMsg) = 0 Then
                             UsrctlAlignSta1.txtStation.Text = EliminateSpaces(sTmpMsg, "LeadTrailing")
-                            txtOffset.Text = Val(Format(lOffset, "0.0000"))
+                            txtOffset.Text = CDbl(Format(lOffset, "0.0000"))
                         Else
                             UsrctlAlignSta1.txtStation.Text = ""
                             MsgBox(sTmpMsg)
