@@ -304,9 +304,9 @@ Public Class PtTangOffArc
             dY1 = Val(UsrctlRefPointXYZ1.txtNorthing.Text)
             dZ1 = Val(UsrctlRefPointXYZ1.txtElevation.Text)
             ' Rounds to four decimals before the call; for example 12.345678 becomes 12.3457.
-            dX1 = Val(Format(dX1, "0.0000"))
-            dY1 = Val(Format(dY1, "0.0000"))
-            dZ1 = Val(Format(dZ1, "0.0000"))
+            dX1 = CDbl(Format(dX1, "0.0000"))
+            dY1 = CDbl(Format(dY1, "0.0000"))
+            dZ1 = CDbl(Format(dZ1, "0.0000"))
         End If
 
         ' The segment file must already be written, because its name and length are passed here.
@@ -316,12 +316,12 @@ Public Class PtTangOffArc
         retval = ptchnTangentOffArc(dPx, dPy, dPz, dX1, dY1, dZ1, gmType, iID1, dOff1, fcType, iID2, dOff2, iPnt, tangOpt, iLnFilNum, sLnStr, iMsgLen, sGMCode)
         If retval >= 0 Then
             dPz = CDbl(DetermineElevation(txtElevation.Text, dPx, dPy, dPz, UsrctlElevMethod1))
-            dPx = Val(Format(dPx, "0.0000"))
-            dPy = Val(Format(dPy, "0.0000"))
-            dPz = Val(Format(dPz, "0.0000"))
-            dX1 = Val(Format(dX1, "0.0000"))
-            dY1 = Val(Format(dY1, "0.0000"))
-            dZ1 = Val(Format(dZ1, "0.0000"))
+            dPx = CDbl(Format(dPx, "0.0000"))
+            dPy = CDbl(Format(dPy, "0.0000"))
+            dPz = CDbl(Format(dPz, "0.0000"))
+            dX1 = CDbl(Format(dX1, "0.0000"))
+            dY1 = CDbl(Format(dY1, "0.0000"))
+            dZ1 = CDbl(Format(dZ1, "0.0000"))
             ' "~" joins the generated comment to any tags the user entered through Edit Tags.
             strTagValue = "CM:COGO GENERATED POINT - POINT/CHAIN TANGENT TO POINT OFF ARC~" & strTagValue
             lPtNdx = AddPoint(UsrctlPointID1.txtPointID.Text, UsrctlGMCode1.lblGMCode.Text, dPx, dPy, dPz, _
@@ -492,9 +492,9 @@ Public Class PtTangOffArc
             dPx = Val(UsrctlRefPointXYZ1.txtEasting.Text)
             dPy = Val(UsrctlRefPointXYZ1.txtNorthing.Text)
             dPz = Val(UsrctlRefPointXYZ1.txtElevation.Text)
-            dPx = Val(Format(dPx, "0.0000"))
-            dPy = Val(Format(dPy, "0.0000"))
-            dPz = Val(Format(dPz, "0.0000"))
+            dPx = CDbl(Format(dPx, "0.0000"))
+            dPy = CDbl(Format(dPy, "0.0000"))
+            dPz = CDbl(Format(dPz, "0.0000"))
         End If
 
         ' Argument roles match Apply, but the names are swapped: here dX1/dY1/dZ1 receive the
@@ -502,12 +502,12 @@ Public Class PtTangOffArc
         retval = ptchnTangentOffArc(dX1, dY1, dZ1, dPx, dPy, dPz, gmType, iID1, dOff1, fcType, iID2, dOff2, iPnt, tangOpt, iLnFilNum, sLnStr, iMsgLen, sGMCode)
         If retval >= 0 Then
             dZ1 = CDbl(DetermineElevation(txtElevation.Text, dX1, dY1, dZ1, UsrctlElevMethod1))
-            dX1 = Val(Format(dX1, "0.0000"))
-            dY1 = Val(Format(dY1, "0.0000"))
-            dZ1 = Val(Format(dZ1, "0.0000"))
-            dPx = Val(Format(dPx, "0.0000"))
-            dPy = Val(Format(dPy, "0.0000"))
-            dPz = Val(Format(dPz, "0.0000"))
+            dX1 = CDbl(Format(dX1, "0.0000"))
+            dY1 = CDbl(Format(dY1, "0.0000"))
+            dZ1 = CDbl(Format(dZ1, "0.0000"))
+            dPx = CDbl(Format(dPx, "0.0000"))
+            dPy = CDbl(Format(dPy, "0.0000"))
+            dPz = CDbl(Format(dPz, "0.0000"))
             Dim ivwin As Integer
             'Ok, always display the start point
             For ivwin = 1 To View.MaxDrawWin
