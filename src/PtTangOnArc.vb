@@ -575,10 +575,10 @@ Partial Public Class PtTangOnArc
                 dFrom2 = dZ
             End If
 
-            dbX = Val(Format(dbX, "0.0000"))
-            dbY = Val(Format(dbY, "0.0000"))
-            dX1 = Val(Format(dX1, "0.0000"))
-            dFrom1 = Val(Format(dFrom1, "0.0000"))
+            dbX = CDbl(Format(dbX, "0.0000"))
+            dbY = CDbl(Format(dbY, "0.0000"))
+            dX1 = CDbl(Format(dX1, "0.0000"))
+            dFrom1 = CDbl(Format(dFrom1, "0.0000"))
 
             ' Views are indexed from 1 to MaxDrawWin, and empty slots are skipped.
             For nRet = 1 To View.MaxDrawWin
