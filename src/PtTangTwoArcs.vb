@@ -335,10 +335,10 @@ Public Class PtTangTwoArcs
             dZ1 = DetermineElevation(txtElevation2.Text, dX1, dY1, dZ1, UsrctlElevMethod2)
             ' Only X and Y are rounded to four decimals, for example 1234.567891 becomes
             ' 1234.5679. Z comes from DetermineElevation unrounded.
-            dSDX = Val(Format(dSDX, "0.0000"))
-            dSDY = Val(Format(dSDY, "0.0000"))
-            dX1 = Val(Format(dX1, "0.0000"))
-            dY1 = Val(Format(dY1, "0.0000"))
+            dSDX = CDbl(Format(dSDX, "0.0000"))
+            dSDY = CDbl(Format(dSDY, "0.0000"))
+            dX1 = CDbl(Format(dX1, "0.0000"))
+            dY1 = CDbl(Format(dY1, "0.0000"))
             ' The fixed comment tag comes first, joined to any user tags by "~". Both points get
             ' the same tag string, and it is cleared after the pair is stored.
             strTagValue = "CM:COGO GENERATED POINT - POINTS/CHAIN TANGENT TO TWO ARC SEGMENTS" & "~" & strTagValue
@@ -537,10 +537,10 @@ LeaveAppy:
         If iRetVal >= 0 Then
             dSDZ = DetermineElevation(txtElevation1.Text, dSDX, dSDY, dSDZ, UsrctlElevMethod1)
             dZ1 = DetermineElevation(txtElevation2.Text, dX1, dY1, dZ1, UsrctlElevMethod2)
-            dSDX = Val(Format(dSDX, "0.0000"))
-            dSDY = Val(Format(dSDY, "0.0000"))
-            dX1 = Val(Format(dX1, "0.0000"))
-            dY1 = Val(Format(dY1, "0.0000"))
+            dSDX = CDbl(Format(dSDX, "0.0000"))
+            dSDY = CDbl(Format(dSDY, "0.0000"))
+            dX1 = CDbl(Format(dX1, "0.0000"))
+            dY1 = CDbl(Format(dY1, "0.0000"))
             ' Views are numbered from 1; empty slots are skipped.
             For iVw = 1 To View.MaxDrawWin
                 If View.Item(iVw) Is Nothing = False Then
