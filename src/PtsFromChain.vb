@@ -295,9 +295,9 @@ Public Class PtsFromChain
                 If UBound(aOut) = 2 Then
                     ' Coordinates are rounded to 4 decimals before the duplicate check, e.g.
                     ' "12.345678" becomes 12.3457.
-                    dXs = Val(Format(Val(aOut(0)), "0.0000"))
-                    dYs = Val(Format(Val(aOut(1)), "0.0000"))
-                    dZs = Val(Format(Val(aOut(2)), "0.0000"))
+                    dXs = CDbl(Format(Val(aOut(0)), "0.0000"))
+                    dYs = CDbl(Format(Val(aOut(1)), "0.0000"))
+                    dZs = CDbl(Format(Val(aOut(2)), "0.0000"))
                     asPtName = Nothing
                     adPtPos = Nothing
                     ' A point is added only if none already exists at this X,Y; existing points
