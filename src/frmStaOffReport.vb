@@ -780,10 +780,10 @@ Public Class frmStaOffReport
                 dStation = Val(sStation)
             End If
 
-            dStation = Val(Format(dStation, "0.00"))
+            dStation = CDbl(Format(dStation, "0.00"))
 
-            dBegSta = Val(Format(dBegSta, "0.00"))
-            dEndSta = Val(Format(dEndSta, "0.00"))
+            dBegSta = CDbl(Format(dBegSta, "0.00"))
+            dEndSta = CDbl(Format(dEndSta, "0.00"))
             If (dBegSta <= dStation And dStation <= dEndSta) _
                Or (dEndSta <= dStation And dStation <= dBegSta) Then
                 ret = True
@@ -1402,9 +1402,9 @@ Public Class frmStaOffReport
                         ReDim Preserve dChainY(nChainPts)
                         ReDim Preserve dChainZ(nChainPts)
                         ReDim Preserve sChainTyp(nChainPts)
-                        dChainX(nChainPts) = Val(Format(Val(tmtm(0)), "0.0000"))
-                        dChainY(nChainPts) = Val(Format(Val(tmtm(1)), "0.0000"))
-                        dChainZ(nChainPts) = Val(Format(Val(tmtm(2)), "0.0000"))
+                        dChainX(nChainPts) = CDbl(Format(Val(tmtm(0)), "0.0000"))
+                        dChainY(nChainPts) = CDbl(Format(Val(tmtm(1)), "0.0000"))
+                        dChainZ(nChainPts) = CDbl(Format(Val(tmtm(2)), "0.0000"))
                         sChainTyp(nChainPts) = tmtm(3)
                     Else
                         MsgBox("Error Reading Point Data - the following line should have X,Y,Z Coordinates:" & vbCrLf & szLinbufin)
@@ -1543,9 +1543,9 @@ Public Class frmStaOffReport
                     ReDim Preserve dAlignY(nAlignPts)
                     ReDim Preserve dAlignZ(nAlignPts)
                     ReDim Preserve sAlignTyp(nAlignPts)
-                    dAlignX(nAlignPts) = Val(Format(Val(tmtm(0)), "0.0000"))
-                    dAlignY(nAlignPts) = Val(Format(Val(tmtm(1)), "0.0000"))
-                    dAlignZ(nAlignPts) = Val(Format(Val(tmtm(2)), "0.0000"))
+                    dAlignX(nAlignPts) = CDbl(Format(Val(tmtm(0)), "0.0000"))
+                    dAlignY(nAlignPts) = CDbl(Format(Val(tmtm(1)), "0.0000"))
+                    dAlignZ(nAlignPts) = CDbl(Format(Val(tmtm(2)), "0.0000"))
                     sAlignTyp(nAlignPts) = tmtm(3)
                 Else
                     MsgBox("Error Reading Point Data - the following line should have X,Y,Z Coordinates:" & vbCrLf & nLinbufin)
