@@ -123,6 +123,16 @@ Public Class CogoPointsTests
         Dim sId = dd.UsrctlPointID1.txtPointID.Text
         dd.btnApply.PerformClick()
         AssertPoint(sId, 1050, 2086.6025, 10)
+        ' The same under a culture whose decimal separator is a comma: the fraction is kept.
+        Dim oCulture = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            sId = dd.UsrctlPointID1.txtPointID.Text
+            dd.btnApply.PerformClick()
+            AssertPoint(sId, 1050, 2086.6025, 10)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = oCulture
+        End Try
         ' A packed DDD.MMSSss entry splits into exact minutes and seconds (45.300000: 30' 0.00").
         dd.UsrctlDirection1.txtDegree.Text = "45.300000"
         Assert.Equal({"45", "30", "0.00"}, {dd.UsrctlDirection1.txtDegree.Text, dd.UsrctlDirection1.txtMinute.Text, dd.UsrctlDirection1.txtSecond.Text})
