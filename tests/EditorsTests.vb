@@ -54,6 +54,27 @@ Public Class EditorsTests
         Assert.Equal("EDJOB.CTL", File.ReadAllText(Path.Combine(sFolder, "TEMP.DAT")).Trim())
     End Sub
 
+    ' A point list wrapped in the record view, with another tag after it on its last line, goes back to
+    ' the list view as the point list and that tag.
+    <Fact>
+    Public Sub RecordViewOfALongPointListBackToListView()
+        Dim main = StartProgram()
+        Dim sFolder = OpenNewProject(main, "PLJOB")
+        Dim sList = String.Join(",", Enumerable.Range(1001, 20))
+        File.WriteAllLines(Path.Combine(sFolder, "PLJOB.EDI"), {"TK:PLJOB", "AC:CH", "FE:EDGE", "PL:" & sList, "CM:END", "AC:OS", "PN:5"})
+        File.WriteAllLines(Path.Combine(sFolder, "TEMP.JOB"), {"PLJOB", "PLJOB.CTL"})
+        main.mnuEditEDI_Click(Nothing, EventArgs.Empty)
+        Dim ed = SDMSProcessor.My.MyProject.Forms.frmEditor
+        ed.mnuEditorViewReport_Click(Nothing, EventArgs.Empty)
+        ed.mnuEditorViewList_Click(Nothing, EventArgs.Empty)
+        Dim lines = ed.rtbEditor.Lines.Select(Function(l) l.TrimEnd()).Where(Function(l) l <> "").ToArray()
+        Answer()
+        ed.Close()
+        Application.DoEvents()
+        Assert.Equal(sList, String.Join(",", lines.Where(Function(l) l.StartsWith("PL:")).Select(Function(l) l.Substring(3))))
+        Assert.Equal({"CM:END", "AC:OS", "PN:5"}, lines.SkipWhile(Function(l) Not l.StartsWith("CM:")))
+    End Sub
+
     ' Edit > CAL with no CAL file is refused; an alignment file picked in frmEditHA and closed unchanged
     ' leaves neither this session's backups nor its count in TEMP.BAK.
     <Fact>

@@ -91,6 +91,26 @@ Public Class ImportExportTests
         Assert.StartsWith("The files you have imported have been backed up", Messages.Last())
     End Sub
 
+    ' Yes at the project file prompt, then Cancel at the control file prompt: the backups are put back,
+    ' so OK can be pressed again.
+    <Fact>
+    Public Sub ImportCancelledAfterRestoringTheProjectFileRunsAgain()
+        Dim main = StartProgram()
+        Dim sDir = Path.Combine(NewProject(main, "CAN"), "CAN")
+        File.WriteAllLines(Path.Combine(sDir, "CAN.EDI"), {"AC:PR", "PR:CAN", "AC:OS", "PN:1"})
+        File.WriteAllLines(Path.Combine(sDir, "CAN.CTL"), {"AC:PR", "AC:OS", "PN:9"})
+        main.mnuFileImportProjectControl.PerformClick()
+        Dim f = SDMSProcessor.My.MyProject.Forms.frmImport
+        f.txtImportProjectFile.Text = "" : f.txtImportControlFile.Text = ""
+        Answer("Yes", "Cancel", "Cancel")
+        f.cmdImportOK.PerformClick()
+        f.cmdImportOK.PerformClick()
+        f.Close()
+        Assert.Equal(3, Messages.Count)
+        Assert.Equal({"CAN.CTL", "CAN.EDI"}, Directory.GetFiles(sDir, "CAN.*").Select(Function(s) Path.GetFileName(s)).Where(Function(s) s.StartsWith("CAN.EDI") Or s.StartsWith("CAN.CTL")).OrderBy(Function(s) s))
+        Assert.Equal({"AC:PR", "PR:CAN", "AC:OS", "PN:1"}, File.ReadAllLines(Path.Combine(sDir, "CAN.EDI")))
+    End Sub
+
     ' File > SDMS Translator and a foreign project type, both found through HKLM\Software\SDMS Translator.
     <Fact>
     Public Sub TranslatorFromRegistryPath()
@@ -326,6 +346,20 @@ Public Class ImportExportTests
         Assert.True(File.Exists(Path.Combine(sDir, "CAL.dxf")))
     End Sub
 
+    ' Options checked and then unchecked again in the DXF dialog are written to DXFEFBP.job as 0.
+    <Fact>
+    Public Sub ExportDXFWithOptionsTurnedOffAgain()
+        Dim main = StartProgram()
+        Dim sDir = Path.Combine(NewProject(main, "DXO"), "DXO")
+        main.mnuFileExportDXF.PerformClick()
+        Dim f = SDMSProcessor.My.MyProject.Forms.frmDXF
+        For Each chk In {f.chkDXF, f.chkStationHgt, f.chkCircleSymbols}
+            chk.CheckState = CheckState.Checked : chk.CheckState = CheckState.Unchecked
+        Next
+        f.cmdDXFOK.PerformClick()
+        Assert.Equal({"0", "0", "0"}, File.ReadAllLines(Path.Combine(sDir, "DXFEFBP.job")))
+    End Sub
+
     ' EXPORT_WRITE_File is the program's own code. A filter row dropping point 2 is applied to all three.
     <Fact>
     Public Sub ExportCTLPACAndDelimitedWithAFilter()
@@ -393,6 +427,35 @@ Public Class ImportExportTests
         Assert.True(bUsable)
     End Sub
 
+    ' With the filter grid sorted by tag, Remove deletes the filter of the selected row.
+    <Fact>
+    Public Sub ExportFiltersRemoveTheSelectedRowOfASortedGrid()
+        Dim main = StartProgram()
+        NewProject(main, "SRT")
+        Dim sLeft() As String = Nothing
+        WhenShown(Of frmExportFilters)(Sub(x)
+                                           Dim Mine = Function() x.grdExportFilters.Rows.Cast(Of DataGridViewRow)().Where(Function(r) CStr(r.Cells("ResponseColumn").Value) = "SORTED").ToList()
+                                           For Each sTag In {"PN", "FE"}
+                                               x.cmdExportFiltersAdd.PerformClick()
+                                               Dim r = x.grdExportFilters.Rows(x.grdExportFilters.Rows.Count - 1)
+                                               r.Cells("TypeColumn").Value = "Point" : r.Cells("TagColumn").Value = sTag : r.Cells("OperatorColumn").Value = "="
+                                               r.Cells("ResponseColumn").Value = "SORTED" : r.Cells("ApplyColumn").Value = False
+                                           Next
+                                           x.grdExportFilters.Sort(x.grdExportFilters.Columns("TagColumn"), System.ComponentModel.ListSortDirection.Ascending)
+                                           x.grdExportFilters.CurrentCell = Mine().First(Function(r) CStr(r.Cells("TagColumn").Value) = "FE").Cells(1)
+                                           x.cmdExportFiltersRemove.PerformClick()
+                                           sLeft = Mine().Select(Function(r) CStr(r.Cells("TagColumn").Value)).ToArray()
+                                           ' The other row is removed too, so the settings database keeps no row of this test.
+                                           For Each r In Mine()
+                                               x.grdExportFilters.CurrentCell = r.Cells(1)
+                                               x.cmdExportFiltersRemove.PerformClick()
+                                           Next
+                                           x.cmdExportFiltersCancel.PerformClick()
+                                       End Sub)
+        main.mnuFileExportCTL.PerformClick()
+        Assert.Equal({"PN"}, sLeft)
+    End Sub
+
     ' Append is the program's own code; Merge joins through MERGE, whose stand-in only joins the files.
     <Fact>
     Public Sub AppendAndMergeCalculatedFiles()
@@ -449,6 +512,29 @@ Public Class ImportExportTests
         Assert.Equal({"PN:1", "YC:2000.0000", "XC:1000.0200", "ZC:10.0000", "CM:SOURCE - USER - MERGE CONFLICT RESOLUTION"}, ctl.SkipWhile(Function(l) l <> "PN:1").Take(5))
         Assert.Equal({"PN:R1", "YC:2000.0000", "XC:1500.0000", "ZC:11.0000", "CM:SOURCE - B.CTL - AUTO RENAME FROM 2"}, ctl.SkipWhile(Function(l) l <> "PN:R1").Take(5))
         Assert.Equal("Merge Complete.", Messages.Single())
+    End Sub
+
+    ' Description lines kept from both copies of a conflicting point each come out as one PD: line.
+    <Fact>
+    Public Sub MergeConflictKeepsDescriptionLinesOfBothFiles()
+        Dim main = StartProgram()
+        Dim sJobs = NewProject(main, "MPD")
+        Dim a = Path.Combine(sJobs, "A.CTL"), b = Path.Combine(sJobs, "B.CTL"), sOut = Path.Combine(sJobs, "AB.CTL")
+        File.WriteAllLines(a, {"AC:PR", "PR:A", "AC:OS", "PN:1", "XC:1000.00", "YC:2000.00", "ZC:10.00", "PD:OAK", "PD:24 IN"})
+        File.WriteAllLines(b, {"AC:PR", "PR:B", "AC:OS", "PN:1", "XC:1000.02", "YC:2000.00", "ZC:10.00", "PD:ELM"})
+        WhenShown(Of frmMerge)(Sub(m)
+                                   m.dgvFiles.Rows.Add(a, "", "", "X,Y,Z", True)
+                                   m.dgvFiles.Rows.Add(b, "", "", "X,Y,Z", True)
+                                   m.txtOutput.Text = sOut
+                                   m.txtPointRename.Text = "R1" : m.txtChainRename.Text = "C1" : m.txtHorTol.Text = "0.05" : m.txtVertTol.Text = "0.05"
+                                   WhenShown(Of frmMergeConflict)(Sub(c)
+                                                                       CType(c.tlpMergeConflictDesc.GetControlFromPosition(1, 0), CheckBox).Checked = True
+                                                                       c.cmdMergeConflictOK.PerformClick()
+                                                                   End Sub)
+                                   m.cmdOK.PerformClick()
+                               End Sub)
+        main.mnuFileMergeCTL.PerformClick()
+        Assert.Equal({"PD:OAK", "PD:24 IN", "PD:ELM"}, File.ReadAllLines(sOut).SkipWhile(Function(l) l <> "PN:1").Skip(4).Take(3))
     End Sub
 
     ' Headers holding only PR: lines (which the merge drops) left nothing to combine, and the merge threw.
