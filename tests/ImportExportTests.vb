@@ -401,6 +401,32 @@ Public Class ImportExportTests
         Assert.Equal({"1,1000.0000,2000.0000,10.0000,,", "3,1100.0000,2100.0000,12.0000,,"}, File.ReadAllLines(Path.Combine(sJobs, "mnuFileExportDelimited")))
     End Sub
 
+    ' A Tag filter that erases a point's first optional tag leaves no empty line in the PAC file.
+    <Fact>
+    Public Sub ExportPACWithATagFilterOnTheFirstOptionalTag()
+        Dim main = StartProgram()
+        Dim sJobs = NewProject(main, "TGF")
+        File.WriteAllLines(Path.Combine(sJobs, "TGF", "TGF.XYZ"), {Rec("G 01", 6, "1"), Rec("G 02", 6, "1000.000", 19, "2000.000", 33, "10.000"), Rec("G 99", 6, "HG:1"), Rec("G 99", 6, "XT:2")})
+        Dim sOut = Path.Combine(sJobs, "TGF.pac")
+        WhenShown(Of frmExportFilters)(Sub(x)
+                                           x.txtExportFiltersFile.Text = sOut
+                                           x.cmdExportFiltersAdd.PerformClick()
+                                           Dim r = x.grdExportFilters.Rows(x.grdExportFilters.Rows.Count - 1)
+                                           r.Cells("TypeColumn").Value = "Tag" : r.Cells("TagColumn").Value = "HG" : r.Cells("OperatorColumn").Value = "="
+                                           r.Cells("ResponseColumn").Value = "1" : r.Cells("ApplyColumn").Value = True
+                                           x.cmdExportFiltersOK.PerformClick()
+                                       End Sub)
+        main.mnuFileExportPAC.PerformClick()
+        WhenShown(Of frmExportFilters)(Sub(x)
+                                           x.grdExportFilters.CurrentCell = x.grdExportFilters.Rows(x.grdExportFilters.Rows.Count - 1).Cells(1)
+                                           x.cmdExportFiltersRemove.PerformClick()
+                                           x.cmdExportFiltersCancel.PerformClick()
+                                       End Sub)
+        main.mnuFileExportPAC.PerformClick()
+        Dim pac = File.ReadAllLines(sOut)
+        Assert.Equal({"ZZ:10.0000", "GM: ", "XT:2"}, pac.SkipWhile(Function(l) l <> "PN:1").Skip(3).Take(3))
+    End Sub
+
     ' The tag chosen in the Select Tag dialog fills the filter row, and the filters window is usable again.
     <Fact>
     Public Sub ExportFiltersUsableAfterChoosingATag()
