@@ -80,8 +80,9 @@ Module CWBUtil
                 MsgBox("The File " + editfile + " does not exist.", vbExclamation)
             Else
                 Dim frmDisplay As New frmDisplayReport()
-                frmDisplay.Name = "Horizontal Alignment Report For - " + editfile
+                frmDisplay.Text = "Horizontal Alignment Report For - " + editfile
                 i = frmDisplay.ShowDialog()
+                frmDisplay.Dispose()
                 bError = True
             End If
         Else
@@ -246,8 +247,8 @@ Module CWBUtil
         dIntX1 = 0
         dIntY1 = 0
         If nRet >= 0 Then
-            dIntX1 = Val(Format(dX, "0.0000"))
-            dIntY1 = Val(Format(dY, "0.0000"))
+            dIntX1 = CDbl(Format(dX, "0.0000"))
+            dIntY1 = CDbl(Format(dY, "0.0000"))
         End If
 
         ' The temporary file is removed after both success and failure.
@@ -307,7 +308,8 @@ Module CWBUtil
             If nUnit = 2 Or nUnit = 4 Then
                 n3 = InStr(szCalledFrom, "=", CompareMethod.Binary) + 1
             Else
-                n3 = InStr(szCalledFrom, "SQ", CompareMethod.Binary) + 4
+                n3 = InStr(szCalledFrom, "SQ", CompareMethod.Binary)
+                If n3 > 0 Then n3 = n3 + 4
             End If
             If n3 > 1 Then
                 s1 = Trim(Mid(szCalledFrom, n3, 99))
@@ -992,7 +994,9 @@ SelectOption:
                 If Len(sDMS) > 0 Then
                     sDMS = UCase(sDMS)
                     sNS = "" : sEW = ""
-                    BRNG(1 - 1) = BRNG(2 - 1) = BRNG(3 - 1) = 0.0#
+                    BRNG(1 - 1) = 0.0#
+                    BRNG(2 - 1) = 0.0#
+                    BRNG(3 - 1) = 0.0#
                     nLast = 1
                     ' "^" or "°" closes the degrees, "'" the minutes, and a double quote the
                     ' seconds. Each value is the text since the previous marker or N/S letter.
@@ -1156,6 +1160,7 @@ SelectOption:
         nType = 12
         nElem1 = 1
         nPoint = 44
+        nLenFil = Len(strFileName)
         t_dXpt = t_dYpt = dZ = 0
         nRet = ptatproject(t_dXpt, t_dYpt, dZ, dXref, dYref, dZ2, nType, nElem1, dOff3, nPoint, nLenFil, strFileName, _
                             nLen, sMsg)
@@ -1262,7 +1267,7 @@ SelectOption:
                 szAliFile = gsJobPath + "TempChn.~hn"
                 sAliFileTemp = "Output"
                 strFileName = gsJob + ".~gm"
-                nLenFil = Len(strFileName)
+                nLenFil = Len(szAliFile)
                 nRet = WriteChainSegmentGeoFile(szAliFile, strChain, sAliFileTemp, 1, dX1, dY1, dZ1, dX4, dY4, dZ3)
 
                 szAliFileName = gsJobPath + "TempArc.~rc"
@@ -1284,9 +1289,9 @@ SelectOption:
                         ' Only lines with exactly four fields (x, y, length, name) are kept.
                         If UBound(sChain) = 3 Then
                             ReDim Preserve dArcX(nNumPts), dArcY(nNumPts), dArcLen(nNumPts), sArcName(nNumPts)
-                            dArcX(nNumPts) = Val(Format(Val(sChain(0)), "0.0000"))
-                            dArcY(nNumPts) = Val(Format(Val(sChain(1)), "0.0000"))
-                            dArcLen(nNumPts) = Val(Format(Val(sChain(2)), "0.0000"))
+                            dArcX(nNumPts) = CDbl(Format(Val(sChain(0)), "0.0000"))
+                            dArcY(nNumPts) = CDbl(Format(Val(sChain(1)), "0.0000"))
+                            dArcLen(nNumPts) = CDbl(Format(Val(sChain(2)), "0.0000"))
                             sArcName(nNumPts) = sChain(3)
                             nNumPts = nNumPts + 1
                         End If
@@ -1334,7 +1339,7 @@ SelectOption:
 
             dOff3 = dOff3 * dSign
             ' The offset is rounded to four decimals.
-            dOff3 = Val(Format(dOff3, "0.0000"))
+            dOff3 = CDbl(Format(dOff3, "0.0000"))
 
             nRetVal = 0
         Else
@@ -1371,9 +1376,9 @@ SelectOption:
 
         nRet = ptbeardist(dX, dY, dZ, dX1, dY1, dZ1, dOff1, dAz, dDist, nPnt, nFil, nLin, sDMS, nLenFea, sFeat, nLen, szCalled)
         If nRet >= 0 Then
-            dX = Val(Format(dX, "0.0000"))
-            dY = Val(Format(dY, "0.0000"))
-            dZ = Val(Format(dZ1, "0.0000"))
+            dX = CDbl(Format(dX, "0.0000"))
+            dY = CDbl(Format(dY, "0.0000"))
+            dZ = CDbl(Format(dZ1, "0.0000"))
         End If
 
     End Sub

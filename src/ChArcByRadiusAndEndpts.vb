@@ -190,7 +190,7 @@ Public Class ChArcByRadiusAndEndpts
         If Len(txtRadius.Text) > 0 Then
             ' The radius is rounded to four decimals, e.g. 12.34567 becomes 12.3457. Non-numeric
             ' text gives zero, and so does any value under 0.00005; both are rejected.
-            dRadius = Val(Format(Val(txtRadius.Text), "0.0000"))
+            dRadius = CDbl(Format(Val(txtRadius.Text), "0.0000"))
             If dRadius = 0.0# Then
                 MsgBox("Please enter a valid non-zero Radius value.")
                 Exit Sub
@@ -213,7 +213,7 @@ Public Class ChArcByRadiusAndEndpts
             End If
 
         Else
-            ' Only northing and easting are required. A blank elevation reads as zero.
+            ' Only northing and easting are required. A blank elevation reads as -99999, no elevation.
             If Len(UsrctlRefPointXYZ1.txtNorthing.Text) <= 0 Or _
                 Len(UsrctlRefPointXYZ1.txtEasting.Text) <= 0 Then
 
@@ -223,12 +223,12 @@ Public Class ChArcByRadiusAndEndpts
 
             dQ2E = Val(UsrctlRefPointXYZ1.txtEasting.Text)
             dQ2N = Val(UsrctlRefPointXYZ1.txtNorthing.Text)
-            dQ2EL = Val(UsrctlRefPointXYZ1.txtElevation.Text)
+            If Len(UsrctlRefPointXYZ1.txtElevation.Text) > 0 Then dQ2EL = Val(UsrctlRefPointXYZ1.txtElevation.Text) Else dQ2EL = -99999
             ' Typed coordinates are rounded to four decimals, the same precision used for
             ' digitized coordinates.
-            dQ2E = Val(Format(dQ2E, "0.0000"))
-            dQ2N = Val(Format(dQ2N, "0.0000"))
-            dQ2EL = Val(Format(dQ2EL, "0.0000"))
+            dQ2E = CDbl(Format(dQ2E, "0.0000"))
+            dQ2N = CDbl(Format(dQ2N, "0.0000"))
+            dQ2EL = CDbl(Format(dQ2EL, "0.0000"))
         End If
 
         'Get second point
@@ -253,10 +253,10 @@ Public Class ChArcByRadiusAndEndpts
 
             dQ3E = Val(UsrctlRefPointXYZ2.txtEasting.Text)
             dQ3N = Val(UsrctlRefPointXYZ2.txtNorthing.Text)
-            dQ3EL = Val(UsrctlRefPointXYZ2.txtElevation.Text)
-            dQ3E = Val(Format(dQ3E, "0.0000"))
-            dQ3N = Val(Format(dQ3N, "0.0000"))
-            dQ3EL = Val(Format(dQ3EL, "0.0000"))
+            If Len(UsrctlRefPointXYZ2.txtElevation.Text) > 0 Then dQ3EL = Val(UsrctlRefPointXYZ2.txtElevation.Text) Else dQ3EL = -99999
+            dQ3E = CDbl(Format(dQ3E, "0.0000"))
+            dQ3N = CDbl(Format(dQ3N, "0.0000"))
+            dQ3EL = CDbl(Format(dQ3EL, "0.0000"))
 
         End If
 
@@ -385,6 +385,7 @@ Public Class ChArcByRadiusAndEndpts
         If nReturn = Windows.Forms.DialogResult.OK Then
             strTagValue = frmEditT.TagValue
         End If
+        frmEditT.Dispose()
 
 
     End Sub

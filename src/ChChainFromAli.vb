@@ -268,9 +268,9 @@ Public Class ChChainFromAli
                     MsgBox("Error Reading Point Data - the following line should have X,Y,Z Coordinates:" & vbCrLf & char1)
                 Else
                     ' Rounds to four decimals. Example: 123.456789 becomes 123.4568.
-                    dBuf1 = Val(Format(Val(ptTOLData(0)), "0.0000"))
-                    dBuf2 = Val(Format(Val(ptTOLData(1)), "0.0000"))
-                    dBuf3 = Val(Format(Val(ptTOLData(2)), "0.0000"))
+                    dBuf1 = CDbl(Format(Val(ptTOLData(0)), "0.0000"))
+                    dBuf2 = CDbl(Format(Val(ptTOLData(1)), "0.0000"))
+                    dBuf3 = CDbl(Format(Val(ptTOLData(2)), "0.0000"))
                     sPtCode = ptTOLData(3)
 
                     ' And binds tighter than Or, so this reads as: empty list, Or (P And Not
@@ -374,8 +374,8 @@ Public Class ChChainFromAli
         fEditTag.TagValue = strTagValue
         Result = fEditTag.ShowDialog()
         ' 1 is DialogResult.OK. Any other result discards the edits.
-        If Result <> 1 Then Exit Sub
-        strTagValue = fEditTag.TagValue
+        If Result = 1 Then strTagValue = fEditTag.TagValue
+        fEditTag.Dispose()
     End Sub
 
     ''' <summary>

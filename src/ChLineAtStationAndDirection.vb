@@ -242,11 +242,10 @@ Public Class ChLineAtStationAndDirection
             End If
             sBearing = szDrty
         End If
-        ' sendFeatureCode is borrowed only to measure the trimmed bearing. iLenAng must be taken
-        ' here, before the variable is reused for the chain code below.
+        ' The bearing is trimmed, so that iLenAng is the length of the text that is sent.
         szDrty = "LeadTrailing"
-        sendFeatureCode = CWBUtil.EliminateSpaces(sBearing, szDrty)
-        iLenAng = Len(sendFeatureCode)
+        sBearing = CWBUtil.EliminateSpaces(sBearing, szDrty)
+        iLenAng = Len(sBearing)
         sttFeatureCode = ""
         ' UsrctlFeatureCode1 sits on the Points row and feeds the points; UsrctlFeatureCode2 on
         ' the Chains row feeds the chain. Index 0 means no code. Other items need a space after
@@ -277,11 +276,11 @@ Public Class ChLineAtStationAndDirection
         ' alignment at the given station.
         lRetVal = ptatStationOffset(dXpnt, dYpnt, dZpnt, iSlpRat, madSta, c, iLenFil, szFilename, iLenAliFil, szAliFilename, iLenMsg, szRetMsg)
         If lRetVal >= 0 Then
-            ' Format follows the current culture, but Val reads only a period as the decimal
-            ' point, so this rounding assumes a period separator. 1234.56789 becomes 1234.5679.
-            dXpnt = Val(Format(dXpnt, "0.0000"))
-            dYpnt = Val(Format(dYpnt, "0.0000"))
-            dZpnt = Val(Format(dZpnt, "0.0000"))
+            ' Val reads only a period as the decimal point, so the text is formatted with the
+            ' invariant culture before rounding. 1234.56789 becomes 1234.5679.
+            dXpnt = Val(dXpnt.ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture))
+            dYpnt = Val(dYpnt.ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture))
+            dZpnt = Val(dZpnt.ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture))
             ' The station point is computed and passed on even when this box is clear; the check
             ' only decides whether it is stored.
             If Me.chkPoint.Checked Then
@@ -292,6 +291,9 @@ Public Class ChLineAtStationAndDirection
             End If
         Else
             MsgBox(szRetMsg)
+            If Dir(szFilename, FileAttribute.Normal) <> "" Then
+                Kill(szFilename)
+            End If
             Exit Sub
         End If
         'delete file
@@ -321,12 +323,12 @@ Public Class ChLineAtStationAndDirection
             Else
                 dZ2 = Val(Me.UsrctlPointGrp2.txtElevation.Text)
             End If
-            dX1 = Val(Format(dX1, "0.0000"))
-            dY1 = Val(Format(dY1, "0.0000"))
-            dZ1 = Val(Format(dZ1, "0.0000"))
-            dX2 = Val(Format(dX2, "0.0000"))
-            dY2 = Val(Format(dY2, "0.0000"))
-            dZ2 = Val(Format(dZ2, "0.0000"))
+            dX1 = CDbl(Format(dX1, "0.0000"))
+            dY1 = CDbl(Format(dY1, "0.0000"))
+            dZ1 = CDbl(Format(dZ1, "0.0000"))
+            dX2 = CDbl(Format(dX2, "0.0000"))
+            dY2 = CDbl(Format(dY2, "0.0000"))
+            dZ2 = CDbl(Format(dZ2, "0.0000"))
             BPTID = Me.UsrctlPointID1.txtPointID.Text
             iResultsPnt = AddPoint(BPTID, "P", dX1, dY1, dZ1, _
             sttFeatureCode, True, "CM:COGO GENERATED POINT - LINEAR SEGMENT CHAIN AT STATION & DIRECTION FROM ALIGN")
@@ -370,6 +372,7 @@ Public Class ChLineAtStationAndDirection
         If iResults = Windows.Forms.DialogResult.OK Then
             strTagValue = editTags.TagValue
         End If
+        editTags.Dispose()
     End Sub
     ''' <summary>
     ''' Handles the view's messages 1025 to 1028, which are WM_USER + 1 to + 4.

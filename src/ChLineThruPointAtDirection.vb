@@ -217,8 +217,8 @@ Public Class ChLineThruPointAtDirection
             ' 1234.567891 becomes 1234.5679. Z1 keeps its default of 0 on this path.
             X1 = Val(UsrctlRefPointXY1.txtEasting.Text)
             Y1 = Val(UsrctlRefPointXY1.txtNorthing.Text)
-            X1 = Val(Format(X1, "0.0000"))
-            Y1 = Val(Format(Y1, "0.0000"))
+            X1 = CDbl(Format(X1, "0.0000"))
+            Y1 = CDbl(Format(Y1, "0.0000"))
         End If
 
         'Begin Point
@@ -312,7 +312,7 @@ Public Class ChLineThruPointAtDirection
         iChnID = 0
         iChnElm = 0
 
-        iRes = LineThruPnt(X1, Y1, Z1, X2, Y2, Z2, X4, Y4, Z4, Dist1, Dist2, iOpt1, iOpt2, iLenAng, Direction, iCommand, iChnID, iChnElm, iLenFil, sFilename, iLenMsg, sRetMsg)
+        iRes = LineThruPnt(X1, Y1, Z1, X2, Y2, Z2, X4, Y4, Z4, Dist1, Dist2, iOpt1, iOpt2, iLenAng, sDirection, iCommand, iChnID, iChnElm, iLenFil, sFilename, iLenMsg, sRetMsg)
 
         ' A negative result means LineThruPnt failed; nothing is added, and only its message is
         ' shown.
@@ -333,10 +333,10 @@ Public Class ChLineThruPointAtDirection
 
             ' Computed coordinates are rounded to 4 decimals before being stored, the same as
             ' typed reference coordinates.
-            X2 = Val(Format(X2, "0.0000"))
-            Y2 = Val(Format(Y2, "0.0000"))
-            X4 = Val(Format(X4, "0.0000"))
-            Y4 = Val(Format(Y4, "0.0000"))
+            X2 = CDbl(Format(X2, "0.0000"))
+            Y2 = CDbl(Format(Y2, "0.0000"))
+            X4 = CDbl(Format(X4, "0.0000"))
+            Y4 = CDbl(Format(Y4, "0.0000"))
 
             'Add the first point
             sPID1 = UsrctlPointID1.txtPointID.Text
@@ -396,6 +396,7 @@ Public Class ChLineThruPointAtDirection
         If ret = MsgBoxResult.Ok Then
             strTagValue = tagDialog.TagValue
         End If
+        tagDialog.Dispose()
     End Sub
 
     ''' <summary>

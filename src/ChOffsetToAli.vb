@@ -289,9 +289,9 @@ Public Class ChOffsetToAli
             ' are rounded to 4 decimals. Any other line is reported and skipped, and reading
             ' continues.
             If UBound(asVal) = 3 Then
-                dX1 = Val(Format(Val(asVal(0)), "0.0000"))
-                dY1 = Val(Format(Val(asVal(1)), "0.0000"))
-                dZ1 = Val(Format(Val(asVal(2)), "0.0000"))
+                dX1 = CDbl(Format(Val(asVal(0)), "0.0000"))
+                dY1 = CDbl(Format(Val(asVal(1)), "0.0000"))
+                dZ1 = CDbl(Format(Val(asVal(2)), "0.0000"))
                 sFCIType = asVal(3)
                 ' This list holds every point added, not only curve points, so that answering No
                 ' can remove all of them.
@@ -311,10 +311,11 @@ Public Class ChOffsetToAli
                         dBegElv = dPrevZ1
                         nPrevCurvePntChnNum = -1
                     End If
-                    ' The first "P" after a curve run closes it. Its Z becomes dEndElv and marks
-                    ' the run for the elevation fix below.
+                    ' The first "P" after a curve run closes it. Its Z becomes dEndElv, and the
+                    ' elevation before a next curve, and marks the run for the elevation fix below.
                     If bWasCurve And sFCIType = "P" Then
                         dEndElv = dZ1
+                        dPrevZ1 = dZ1
                         bPrevWasCurve = True
                         bWasCurve = False
                     End If
@@ -392,6 +393,7 @@ Public Class ChOffsetToAli
         Dim kPrefix As String = ""
         ' Point numbering rewinds to the first added point's number so the removed IDs are used
         ' again.
+        If nCurvePntIDs > 0 Then
         GetPrefixAndNumber(asCurvePntIDs(0), kPrefix, lPntNo)
         UsrctlPointID1.txtNumeric.Text = Format(lPntNo)
         If kPrefix = "" Then
@@ -403,6 +405,7 @@ Public Class ChOffsetToAli
                     Exit For
                 End If
             Next nNewChain
+        End If
         End If
         ' The chain number box was only advanced on the Yes path, so its value here is the removed
         ' chain's own number.
@@ -433,6 +436,7 @@ Public Class ChOffsetToAli
         If rtn = DialogResult.OK Then
             strTagValue = NEWDLG.TagValue
         End If
+        NEWDLG.Dispose()
     End Sub
 
     ''' <summary>
@@ -510,7 +514,7 @@ Public Class ChOffsetToAli
                     iRetVal = FindStationAtXY(dX, dY, iLenHA, ksPath, dSta, dOff, iLenMsg, sAliFileName)
                     If iRetVal = 0 Then
                         UsrctlAlignStaRng1.txtBegSta.Text = EliminateSpaces(sAliFileName, "LeadTrailing")
-                        txtBegOff.Text = Val(Format(dOff, "0.0000"))
+                        txtBegOff.Text = CDbl(Format(dOff, "0.0000"))
                     Else
                         UsrctlAlignStaRng1.txtBegSta.Text = ""
                         MsgBox(sAliFileName)
@@ -527,7 +531,7 @@ Public Class ChOffsetToAli
                     iRetVal = FindStationAtXY(dX, dY, iLenHA, ksPath, dSta, dOff, iLenMsg, sAliFileName)
                     If iRetVal = 0 Then
                         UsrctlAlignStaRng1.txtEndSta.Text = EliminateSpaces(sAliFileName, "LeadTrailing")
-                        txtEndOff.Text = Val(Format(dOff, "0.0000"))
+                        txtEndOff.Text = CDbl(Format(dOff, "0.0000"))
                     Else
                         UsrctlAlignStaRng1.txtEndSta.Text = ""
                         MsgBox(sAliFileName)

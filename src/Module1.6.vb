@@ -134,7 +134,7 @@ NextLine:
                 Continue For
             End If
             'Set extent of worldspace (use extents from entire map)
-            View(i).CWBSetRealWorldBounds(minE, minN, minZ, maxE, maxN, minZ)
+            View(i).CWBSetRealWorldBounds(minE, minN, minZ, maxE, maxN, maxZ)
         Next i
         Exit Sub
 
@@ -267,10 +267,10 @@ NoData:
         End If
 
         ' If the chain colour matches the background, the OLE value is complemented (-1 - value)
-        ' so the annotation stays visible. For example, black (OLE 0) gives FromArgb(-1), which is
-        ' opaque white.
+        ' so the annotation stays visible. For example, black (OLE 0) gives FromOle(-1), which is
+        ' white.
         If cc = System.Drawing.ColorTranslator.FromOle(CInt(Val(theProcessorSettings.BackColor))) Then
-            cc = System.Drawing.Color.FromArgb(-1 - Val(System.Drawing.ColorTranslator.ToOle(cc)))
+            cc = System.Drawing.ColorTranslator.FromOle(-1 - Val(System.Drawing.ColorTranslator.ToOle(cc)))
         End If
 
 		'open annotation file
@@ -307,7 +307,7 @@ NoData:
                     ' Symbols are drawn at elevation 0 whatever field 5 holds.
                     win.CWBPoint(x, y, 0, nChainSymbol, 1, cc, 0, nPointWeight, "", "", sAnnFont, nAnnSize, cc, "", 1, True)
                 ElseIf sString(2) = "Line" Then
-                    If str_elements < 6 Then GoTo get_next_line
+                    If str_elements < 8 Then GoTo get_next_line
                     x2 = Val(sString(6))
                     y2 = Val(sString(7))
                     z2 = Val(sString(8))
@@ -367,7 +367,7 @@ get_next_line:
 		
         Exit Sub
 err_:
-        Resume Next
+        FileClose(nAnnotateFID)
     End Sub
 	
     Public Sub ReadJob()

@@ -165,7 +165,8 @@ Public Class PtInsectTwoChains
         ' space, for example "ABC description" gives "ABC".
         If UsrctlFeatureCode1.cboFeatureCode.SelectedIndex > 0 Then
             sText = UsrctlFeatureCode1.cboFeatureCode.Items.Item(UsrctlFeatureCode1.cboFeatureCode.SelectedIndex)
-            sFeatureCode = Mid(sText, 1, InStr(1, sText, " ") - 1)
+            sFeatureCode = sText
+            If InStr(1, sText, " ") > 0 Then sFeatureCode = Mid(sText, 1, InStr(1, sText, " ") - 1)
         End If
 
         ' Both chains go into one work file: the first write creates or truncates it, the second
@@ -194,10 +195,10 @@ Public Class PtInsectTwoChains
         End If
 
         ' Rounds to four decimals through text, for example 1234.567891 becomes 1234.5679.
-        X = Val(Format(X, "0.0000"))
-        Y = Val(Format(Y, "0.0000"))
-        Z = Val(Format(Z, "0.0000"))
-        Z2 = Val(Format(Z2, "0.0000"))
+        X = CDbl(Format(X, "0.0000"))
+        Y = CDbl(Format(Y, "0.0000"))
+        Z = CDbl(Format(Z, "0.0000"))
+        Z2 = CDbl(Format(Z2, "0.0000"))
         ' Two nonzero elevations mean two solutions. lSolution 0 abandons the point and 2 takes
         ' the second elevation.
         If Z <> 0.0 And Z2 <> 0.0 Then
@@ -248,6 +249,7 @@ exit1:
         If lStat = DialogResult.OK Then
             strTagValue = dlg.TagValue
         End If
+        dlg.Dispose()
 
 
     End Sub
@@ -309,7 +311,7 @@ exit1:
                 ElseIf UsrctlSelectChainID1.chkEnterActive.Checked Or UsrctlSelectChainID2.chkEnterActive.Checked Then
 
                     k = FindChainIndex(theSelect.ChainID(lNdx))
-                    If k > 0 Then
+                    If k >= 0 Then
                         View.StatusBar1.Items(0).Text = "Accept/Reject:"
                         View.StatusBar1.Items(1).Text = "Chain # " & OBStag(k, 1)
                         View.StatusBar1.Items(2).Text = "Feature =" & OBStag(k, 0)

@@ -210,6 +210,7 @@ Public Class PtsFromChain
                 UsrctlPointID1.txtNumeric.Text = FindNextAlphaNumber("Points", sPtIdName, nCurPt)
             End If
         End If
+        dXs = 0.0 : dYs = 0.0 : dZs = 0.0
         If cboType1.SelectedIndex = 1 Then   'First Point is defined by user
             If Len(UsrctlSelectPointID1.txtPointID.Text) > 0 Then
                 bFound = False
@@ -294,9 +295,9 @@ Public Class PtsFromChain
                 If UBound(aOut) = 2 Then
                     ' Coordinates are rounded to 4 decimals before the duplicate check, e.g.
                     ' "12.345678" becomes 12.3457.
-                    dXs = Val(Format(Val(aOut(0)), "0.0000"))
-                    dYs = Val(Format(Val(aOut(1)), "0.0000"))
-                    dZs = Val(Format(Val(aOut(2)), "0.0000"))
+                    dXs = CDbl(Format(Val(aOut(0)), "0.0000"))
+                    dYs = CDbl(Format(Val(aOut(1)), "0.0000"))
+                    dZs = CDbl(Format(Val(aOut(2)), "0.0000"))
                     asPtName = Nothing
                     adPtPos = Nothing
                     ' A point is added only if none already exists at this X,Y; existing points
@@ -340,6 +341,7 @@ Public Class PtsFromChain
         If iRet = DialogResult.OK Then
             strTagValue = frmtg.TagValue
         End If
+        frmtg.Dispose()
     End Sub
 
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)

@@ -153,10 +153,10 @@ Friend Class frmEditTags
 
     Private Sub RemoveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RemoveToolStripMenuItem.Click
         If dgvTags.SelectedRows.Count = 1 Then
-            dgvTags.Rows.Remove(dgvTags.SelectedRows(0))
+            If Not dgvTags.SelectedRows(0).IsNewRow Then dgvTags.Rows.Remove(dgvTags.SelectedRows(0))
         ElseIf dgvTags.CurrentCell Is Nothing Then
             Exit Sub
-        Else
+        ElseIf Not dgvTags.Rows(dgvTags.CurrentCell.RowIndex).IsNewRow Then
             dgvTags.Rows.Remove(dgvTags.Rows(dgvTags.CurrentCell.RowIndex))
         End If
     End Sub
@@ -164,6 +164,7 @@ Friend Class frmEditTags
     Private Sub dgvTags_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgvTags.EditingControlShowing
         ' Every editing control gets this handler, so letters are upper-cased in the Data column
         ' as well as the Tag column.
+        RemoveHandler e.Control.KeyPress, AddressOf Prefix_KeyPress
         AddHandler e.Control.KeyPress, AddressOf Prefix_KeyPress
     End Sub
 

@@ -62,6 +62,7 @@ Friend Class frmSelErase
 			ElseIf Me.rbByFeature.Checked Then 
 				' The feature code is the text before the first space of the selected item.
 				n = InStr(1, cmbFeature.SelectedItem, " ")
+				If n = 0 Then Exit Sub
 				strFeat4 = Mid(cmbFeature.SelectedItem, 1, n - 1)
 			ElseIf Me.rbByGraphic.Checked Then 
 				' The picked element's index was kept in gnCurXYZIndex by WndProc.
@@ -120,6 +121,12 @@ Friend Class frmSelErase
 			rbAll.Text = "All Point Names"
 			rbByNum.Text = "By Point Number(s):"
 			LoadFeatureCombo(Me, cmbFeature, 1)
+			If rbByGraphic.Checked Then
+				View.StatusBar1.Items(0).text = "Select Point to Erase"
+				View.ActivateSelect(1, 1, Me, True)
+			Else
+				View.DeactivateSelect()
+			End If
 			
 		ElseIf cboElemType.Text = "Chain Annotation" Then 
 			rbAll.Text = "All Chains"

@@ -11,8 +11,8 @@ Partial Friend Class frmSysCorr
     Dim strtemp As String
 
     ''' <summary>
-    ''' Enter and Esc both land here as well, because the designer makes this button both
-    ''' AcceptButton and CancelButton. Only a click on OK applies the corrections.
+    ''' Esc lands here as well, because the designer makes this button CancelButton. Enter
+    ''' goes to OK, the AcceptButton.
     ''' </summary>
     Private Sub cmdSysCorrCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSysCorrCancel.Click
         Me.Close()
@@ -69,8 +69,10 @@ Partial Friend Class frmSysCorr
         thetextbox.ForeColor = System.Drawing.ColorTranslator.FromOle(RGB(0, 0, 0)) 'with black text
         ' Discards the rejected text, so the box shows what it held when it got focus.
         thetextbox.Text = strtemp   'restore original value
-        ' Sends the cursor back to the same box so the number is re-entered there.
-        thetextbox.Focus()
+        ' Sends the cursor back to the same box so the number is re-entered there, once the
+        ' current focus change has finished.
+        Dim box As System.Windows.Forms.TextBox = thetextbox
+        Me.BeginInvoke(New MethodInvoker(AddressOf box.Focus))
 
     End Sub
 

@@ -54,6 +54,27 @@ Public Class EditorsTests
         Assert.Equal("EDJOB.CTL", File.ReadAllText(Path.Combine(sFolder, "TEMP.DAT")).Trim())
     End Sub
 
+    ' A point list wrapped in the record view, with another tag after it on its last line, goes back to
+    ' the list view as the point list and that tag.
+    <Fact>
+    Public Sub RecordViewOfALongPointListBackToListView()
+        Dim main = StartProgram()
+        Dim sFolder = OpenNewProject(main, "PLJOB")
+        Dim sList = String.Join(",", Enumerable.Range(1001, 20))
+        File.WriteAllLines(Path.Combine(sFolder, "PLJOB.EDI"), {"TK:PLJOB", "AC:CH", "FE:EDGE", "PL:" & sList, "CM:END", "AC:OS", "PN:5"})
+        File.WriteAllLines(Path.Combine(sFolder, "TEMP.JOB"), {"PLJOB", "PLJOB.CTL"})
+        main.mnuEditEDI_Click(Nothing, EventArgs.Empty)
+        Dim ed = SDMSProcessor.My.MyProject.Forms.frmEditor
+        ed.mnuEditorViewReport_Click(Nothing, EventArgs.Empty)
+        ed.mnuEditorViewList_Click(Nothing, EventArgs.Empty)
+        Dim lines = ed.rtbEditor.Lines.Select(Function(l) l.TrimEnd()).Where(Function(l) l <> "").ToArray()
+        Answer()
+        ed.Close()
+        Application.DoEvents()
+        Assert.Equal(sList, String.Join(",", lines.Where(Function(l) l.StartsWith("PL:")).Select(Function(l) l.Substring(3))))
+        Assert.Equal({"CM:END", "AC:OS", "PN:5"}, lines.SkipWhile(Function(l) Not l.StartsWith("CM:")))
+    End Sub
+
     ' Edit > CAL with no CAL file is refused; an alignment file picked in frmEditHA and closed unchanged
     ' leaves neither this session's backups nor its count in TEMP.BAK.
     <Fact>
@@ -135,6 +156,31 @@ Public Class EditorsTests
         ctlForm.Close()
     End Sub
 
+    ' Edit > EFBP Control File: a lone station is plotted in the middle of the box, and an azimuth deleted
+    ' from its grid's menu is an edit that closing (Yes) saves.
+    <Fact>
+    Public Sub EfbpControlFileDrawsLoneStationAndSavesDeletedAzimuth()
+        Dim main = StartProgram()
+        Dim sFolder = OpenNewProject(main, "CDJOB")
+        Dim sCcc = Path.Combine(sFolder, "CDJOB.CCC")
+        Dim g02 = "G 02 " & "2000.5000".PadLeft(13) & "5000.1234".PadLeft(13) & " " & "100.250".PadLeft(10) & " " & "0.0010".PadLeft(8) & " " & "0.0020".PadLeft(8) & " " & "0.0030".PadLeft(8)
+        File.WriteAllLines(sCcc, {"G 00 CDJOB", "G 01 CP1      REF1".PadRight(61) & "1234 83F88", g02, "G 03 CP2".PadRight(31) & "45.1230".PadLeft(11) & "    1.00  G"})
+        main.mnuEditCTL_Click(Nothing, EventArgs.Empty)
+        Dim bmp As New Bitmap(100, 100)
+        Dim g = Graphics.FromImage(bmp)
+        ctlForm.CTLEdit_DRAW_CTLPoints(g, 100, 100)
+        Assert.Equal(Color.Black.ToArgb(), bmp.GetPixel(50, 50).ToArgb())
+        g.Dispose() : bmp.Dispose()
+
+        ctlForm.tabControlEditor.SelectedIndex = 1
+        ctlForm.dgvCTLAzimuth.Rows(0).Selected = True
+        ctlForm.DeleteAzimuthsToolStripMenuItem.PerformClick()
+        Answer("Yes")
+        ctlForm.Close()
+        Application.DoEvents()
+        Assert.Equal({"G 00 CDJOB", "G 01 CP1      REF1".PadRight(61) & "1234 83F88", g02}, File.ReadAllLines(sCcc))
+    End Sub
+
     ' Find and replace on a column of the control point grid (right-click menu of a column header).
     <Fact>
     Public Sub ControlGridFindAndReplaceAll()
@@ -200,6 +246,20 @@ Public Class EditorsTests
         fe.cmdDeleteFeature.PerformClick()
         Assert.Equal("", CWBUtil.GetIniString(sSDMSFileName, "CURB C", "LongDescription"))
         Assert.DoesNotContain("CURB C - Curb edge", fe.cmbFeature.Items.Cast(Of String)())
+        fe.Close()
+    End Sub
+
+    ' Delete in the feature editor with no feature chosen removes nothing and asks nothing.
+    <Fact>
+    Public Sub FeatureDeleteWithNoFeatureChosenDoesNothing()
+        StartProgram()
+        Dim fe = SDMSProcessor.My.MyProject.Forms.frmFeatureEditor
+        fe.Show()
+        fe.cmbFeature.SelectedIndex = -1
+        Messages.Clear()
+        fe.cmdDeleteFeature.PerformClick()
+        Pump()
+        Assert.Empty(Messages)
         fe.Close()
     End Sub
 
@@ -330,6 +390,53 @@ Public Class EditorsTests
         fs.cmdOptionsCancel.PerformClick()
     End Sub
 
+    ' Options: Defaults shows the Default profile's check boxes, not those of the settings in use, and an
+    ' annotation scale past the 16-bit range goes back to the stored one.
+    <Fact>
+    Public Sub OptionsDefaultsAndAnnotationScaleRange()
+        Dim main = StartProgram()
+        theProcessorSettings.ShowClassTag = True
+        main.mnuOptionsConfigure_Click(Nothing, EventArgs.Empty)
+        Dim fs = Application.OpenForms.OfType(Of frmSettings)().Last()
+        Assert.True(fs.chkShowClassTag.Checked)
+        fs.cmdOptionsDefaults.PerformClick()
+        Assert.False(fs.chkShowClassTag.Checked)
+        fs.txtOptionsHAAnnotationScale.Text = "40000"
+        Assert.Equal(CStr(theProcessorSettings.AlignmentAnnotationScale), fs.txtOptionsHAAnnotationScale.Text)
+        fs.cmdOptionsCancel.PerformClick()
+        theProcessorSettings.ShowClassTag = False
+    End Sub
+
+    ' Options > Point ID profile Edit: Save As under a listed name replaces that profile instead of listing
+    ' it twice.
+    <Fact>
+    Public Sub AlphaProfileSaveAsReplaces()
+        Dim main = StartProgram()
+        If gsJob <> "" Then
+            Answer("Yes")
+            main.mnuProjectClose_Click(Nothing, EventArgs.Empty)
+        End If
+        Dim sProfile = "P" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        main.mnuOptionsConfigure_Click(Nothing, EventArgs.Empty)
+        Dim fs = Application.OpenForms.OfType(Of frmSettings)().Last()
+        fs.tabOptions.SelectedIndex = 5
+        Dim names() As String = Nothing
+        WhenShown(Of AlphaProfiles)(Sub(f)
+                                        f.dgvProfile.Rows.Clear()
+                                        f.dgvProfile.Rows.Add("CP", 5)
+                                        Answer(sProfile)
+                                        f.btnSaveAs.PerformClick()
+                                        Answer(sProfile, "Yes")
+                                        f.btnSaveAs.PerformClick()
+                                        names = f.cboAlphaProfile.Items.Cast(Of String)().ToArray()
+                                        f.btnClose.PerformClick()
+                                    End Sub)
+        fs.cmdOptionsPointIDProfileEdit.PerformClick()
+        fs.cmdOptionsCancel.PerformClick()
+        Assert.Single(names.Where(Function(n) n = sProfile))
+        Assert.Equal(1, theAlphaProfiles.Name.Take(theAlphaProfiles.Count).Count(Function(n) n = sProfile))
+    End Sub
+
     ' Options > Miscellaneous: an EFBP profile saved under a new name in frmEFBPProfileEditor is listed and
     ' then deleted; Files & Folders > Edit opens the prewash file in frmTextEditor, which saves it.
     <Fact>
@@ -362,6 +469,25 @@ Public Class EditorsTests
         File.WriteAllText(sPrewash, sText)
         ed.Close()
         fs.cmdOptionsCancel.PerformClick()
+    End Sub
+
+    ' Replace All in the text editor without Match Case also replaces text in another letter case.
+    <Fact>
+    Public Sub TextEditorReplaceAllIgnoresLetterCase()
+        StartProgram()
+        Dim ed As New frmTextEditor
+        ed.Show()
+        ed.rtbTextEditor.Text = "PN:2 pn:2"
+        ed.mnuEditReplace_Click(Nothing, EventArgs.Empty)
+        Dim fr = FindReplaceForm()
+        fr.txtFRFind.Text = "Pn:2"
+        fr.txtFRReplace.Text = "PN:3"
+        Answer()
+        fr.cmdFRReplaceAll.PerformClick()
+        Assert.Equal("PN:3 PN:3", ed.rtbTextEditor.Text)
+        fr.Close()
+        Answer("No")
+        ed.Close()
     End Sub
 
     ' Tools > View Reports shows the job's reports by tab; Tools > View All Project Files lists the job
