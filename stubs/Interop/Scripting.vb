@@ -1,5 +1,5 @@
 ' Stands in for the Microsoft Scripting Runtime (COM library Scripting, FileSystemObject): the
-' folder members Module1.5 and frmProjectManager call, over System.IO. As FileSystemObject does,
+' folder members Module1.ReadFiles and frmProjectManager call, over System.IO. As FileSystemObject does,
 ' it takes "\" as a path separator.
 Imports System.IO
 
