@@ -336,7 +336,7 @@ Public Class ChArcTangentToLineAtPoint
             If txtEndElev.Text.Length <= 0 Then
                 Z2 = -99999.0
             Else
-                Z2 = CDbl(Val(txtEndElev.Text))
+                Z2 = Val(txtEndElev.Text)
             End If
             ' The centre elevation is the mean only when both ends have one. For example, Z1 = 100
             ' and Z2 = 104 give Zc = 102; otherwise Zc gets the -99999 marker.
@@ -582,7 +582,7 @@ Public Class ChArcTangentToLineAtPoint
             If txtEndElev.Text.Length <= 0 Then
                 Z2 = -99999.0
             Else
-                Z2 = CDbl(Val(txtEndElev.Text))
+                Z2 = Val(txtEndElev.Text)
             End If
             If Z1 <> -99999.0 And Z2 <> -99999.0 Then
                 Zc = (Z1 + Z2) / 2.0

@@ -333,9 +333,9 @@ Public Class ChParallelChain
                     Continue While
                 End If
 
-                dXCoord = CDbl(Format(CDbl(Val(sElemStr(0))), "0.0000"))
-                dYCoord = CDbl(Format(CDbl(Val(sElemStr(1))), "0.0000"))
-                dZCoord = CDbl(Format(CDbl(Val(sElemStr(2))), "0.0000"))
+                dXCoord = CDbl(Format(Val(sElemStr(0)), "0.0000"))
+                dYCoord = CDbl(Format(Val(sElemStr(1)), "0.0000"))
+                dZCoord = CDbl(Format(Val(sElemStr(2)), "0.0000"))
 
                 ' The first point's rounded coordinates are kept. A later point landing exactly on
                 ' them closes the chain and reuses the first ID instead of adding a point.

@@ -164,14 +164,14 @@ Public Class PtDistDirection
             Else
                 ' Val reads only the leading numeric part, so "12.5m" gives 12.5 and text with no
                 ' leading number gives 0.
-                dBaseEasting = CDbl(Val(UsrctlRefPointXYZ1.txtEasting.Text))
-                dBaseNorthing = CDbl(Val(UsrctlRefPointXYZ1.txtNorthing.Text))
+                dBaseEasting = Val(UsrctlRefPointXYZ1.txtEasting.Text)
+                dBaseNorthing = Val(UsrctlRefPointXYZ1.txtNorthing.Text)
                 If UsrctlRefPointXYZ1.txtElevation.Text.Length <= 0 Then
                     ' A blank elevation becomes -99999, the unknown-elevation value that
                     ' DetermineElevation works from.
                     dBaseElevation = -99999.0#
                 Else
-                    dBaseElevation = CDbl(Val(UsrctlRefPointXYZ1.txtElevation.Text))
+                    dBaseElevation = Val(UsrctlRefPointXYZ1.txtElevation.Text)
                 End If
                 ' Rounds to four decimals, e.g. 1234.56789 becomes 1234.5679.
                 dBaseEasting = CDbl(Format(dBaseEasting, "0.0000"))
@@ -182,7 +182,7 @@ Public Class PtDistDirection
 
         ' Val reads leading digits only, so "12A" gives 12 while "P7", zero or a negative ID gives
         ' 0, which is replaced by 44.
-        iPntNum = CDbl(Val(UsrctlPointID1.txtPointID.Text))
+        iPntNum = Val(UsrctlPointID1.txtPointID.Text)
         If iPntNum <= 0 Then
             iPntNum = 44
         End If
@@ -190,11 +190,11 @@ Public Class PtDistDirection
         ' A blank distance or offset is passed as 0. The vertical angle is always 90.
         dDistance = 0.0#
         If Len(UsrctlDistance1.txtDistance.Text) > 0 Then
-            dDistance = CDbl(Val(UsrctlDistance1.txtDistance.Text))
+            dDistance = Val(UsrctlDistance1.txtDistance.Text)
         End If
         dOffset = 0.0#
         If Len(UsrctlOffset1.txtOffset.Text) > 0 Then
-            dOffset = CDbl(Val(UsrctlOffset1.txtOffset.Text))
+            dOffset = Val(UsrctlOffset1.txtOffset.Text)
         End If
         dVertAngle = 90.0#
 

@@ -1017,17 +1017,17 @@ Module modCTLEditor
             ' them to be numeric.
             If ctlForm.dgvCTLPoints.Rows(iLoopIndex).Cells(ctlForm.dgvCTLPoints.Columns("NorthingErrEst").Index).Value <> "" Then
                 'SY: Northing Error Estimate
-                PrintLine(iCTLFileNum, "SY:" & Format(CDbl(Val(ctlForm.dgvCTLPoints.Rows(iLoopIndex).Cells("NorthingErrEst").Value)), "#######0.0000"))
+                PrintLine(iCTLFileNum, "SY:" & Format(Val(ctlForm.dgvCTLPoints.Rows(iLoopIndex).Cells("NorthingErrEst").Value), "#######0.0000"))
             End If
             If ctlForm.dgvCTLPoints.Rows(iLoopIndex).Cells(ctlForm.dgvCTLPoints.Columns("EastingErrEst").Index).Value <> "" Then
 
                 'SX: Easting Error Estimate
-                PrintLine(iCTLFileNum, "SX:" & Format(CDbl(Val(ctlForm.dgvCTLPoints.Rows(iLoopIndex).Cells("EastingErrEst").Value)), "#######0.0000"))
+                PrintLine(iCTLFileNum, "SX:" & Format(Val(ctlForm.dgvCTLPoints.Rows(iLoopIndex).Cells("EastingErrEst").Value), "#######0.0000"))
             End If
             If ctlForm.dgvCTLPoints.Rows(iLoopIndex).Cells(ctlForm.dgvCTLPoints.Columns("ElevationErrEst").Index).Value <> "" Then
 
                 'SZ: Elevation Error Estimate
-                PrintLine(iCTLFileNum, "SZ:" & Format(CDbl(Val(ctlForm.dgvCTLPoints.Rows(iLoopIndex).Cells("ElevationErrEst").Value)), "#######0.0000"))
+                PrintLine(iCTLFileNum, "SZ:" & Format(Val(ctlForm.dgvCTLPoints.Rows(iLoopIndex).Cells("ElevationErrEst").Value), "#######0.0000"))
             End If
 
             If ctlForm.dgvCTLPoints.Rows(iLoopIndex).Cells(ctlForm.dgvCTLPoints.Columns("PointDescription").Index).Value <> "" Then
