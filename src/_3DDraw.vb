@@ -459,7 +459,7 @@ Public Class _3DDraw
     End Sub
     Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
         If MsgBox("OK to Print", MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
-            objPrinter.Print(CType(Me, Form))
+            objPrinter.Print(Me)
         End If
     End Sub
     ''' <summary>

@@ -503,7 +503,7 @@ Public Class frmExportFilters
                         Exit Sub
                     End If
 
-                    frmSelectTags.ShowDialog(CType(Me, Windows.Forms.IWin32Window))
+                    frmSelectTags.ShowDialog(Me)
                     frmSelectTags = Nothing
 
                     ' The picker's choice is read back from this form's Tag. When Tag is Nothing
