@@ -22,7 +22,7 @@ Partial Module modSettings
 		theSettingsProfile = New ProcessorSettings
 		aConn = getDBConnection()
 		' Cursor type 3 (static) with lock type 1 (read-only), since this recordset is only read.
-		rs.Open("Settings", aConn, 3, 1, CommandTypeEnum.adCmdTable)
+		rs.Open("Settings", aConn, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly, CommandTypeEnum.adCmdTable)
 		Try
 		
 		' Single quotes in the name are doubled so a name such as Main's stays inside the quoted
@@ -202,7 +202,7 @@ Partial Module modSettings
 		oConn = getDBConnection
 		' Cursor type 3 (static) with lock type 4 (batch optimistic) holds the added row locally
 		' until UpdateBatch.
-		rndRecords.Open("AlphaProfiles", oConn, 3, 4, CommandTypeEnum.adCmdTable)
+		rndRecords.Open("AlphaProfiles", oConn, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockBatchOptimistic, CommandTypeEnum.adCmdTable)
 		rndRecords.AddNew()
 		rndRecords.Fields("ProfileID").Value = nID
 		rndRecords.Fields("ProfileType").Value = strType
@@ -234,7 +234,7 @@ DBError:
 		Dim oConn As String
 		On Error GoTo DBError
 		oConn = getDBConnection
-		rndRecords.Open("AlphaRecords", oConn, 3, 4, CommandTypeEnum.adCmdTable)
+		rndRecords.Open("AlphaRecords", oConn, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockBatchOptimistic, CommandTypeEnum.adCmdTable)
 		rndRecords.AddNew()
 		rndRecords.Fields("ProfileID").Value = nID
 		rndRecords.Fields("AlphaPrefix").Value = strPrefix
@@ -260,7 +260,7 @@ DBError:
 		Dim oConn As String
 		On Error GoTo DBError
 		oConn = getDBConnection
-		rndRecords.Open("EFBP", oConn, 3, 4, CommandTypeEnum.adCmdTable)
+		rndRecords.Open("EFBP", oConn, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockBatchOptimistic, CommandTypeEnum.adCmdTable)
 		rndRecords.AddNew()
 		rndRecords.Fields("EFBP Profile Name").Value = theEFBPProfile.ProfileName
 		' CStr formats with the current culture, so 0.5 may be written as "0,5" and True as
@@ -322,7 +322,7 @@ DBError:
 		Dim oConn As String
 		On Error GoTo DBError
 		oConn = getDBConnection
-		rndRecords.Open("ElevRanges", oConn, 3, 4, CommandTypeEnum.adCmdTable)
+		rndRecords.Open("ElevRanges", oConn, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockBatchOptimistic, CommandTypeEnum.adCmdTable)
 		rndRecords.AddNew()
 		rndRecords.Fields("RangeID").Value = theSettingsProfile.RangeID
 		rndRecords.Fields("RangeLow").Value = theSettingsProfile.RangeLow
