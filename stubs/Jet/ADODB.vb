@@ -47,7 +47,7 @@ Namespace ADODB
         adEditAdd = 2
     End Enum
 
-    ' The connection of a catalog (Catalog.Create hands one back, ActiveConnection gives one); each
+    ' The connection of a catalog, which ActiveConnection gives and Catalog.Create hands back; each
     ' statement here opens and closes its own.
     Public Class Connection
         Public ConnectionString As String

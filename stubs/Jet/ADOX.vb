@@ -21,7 +21,6 @@ Namespace ADOX
     End Enum
 
     Public Class Catalog
-        Private m_Connect As String
         Private m_Connection As ADODB.Connection
         Private m_Tables As Tables
 
@@ -32,7 +31,7 @@ Namespace ADOX
                 cn.Open()
             End Using
             ActiveConnection = ConnectString
-            Return New ADODB.Connection With {.ConnectionString = ConnectString}
+            Return m_Connection
         End Function
 
         ' Setting the connection opens the database, so a missing file fails here. Reading it
@@ -43,15 +42,14 @@ Namespace ADOX
             End Get
             Set(ByVal value As Object)
                 JetEngine.Connect(CStr(value)).Dispose()
-                m_Connect = CStr(value)
-                m_Connection = New ADODB.Connection With {.ConnectionString = m_Connect}
+                m_Connection = New ADODB.Connection With {.ConnectionString = CStr(value)}
                 m_Tables = Nothing
             End Set
         End Property
 
         Friend ReadOnly Property ConnectString As String
             Get
-                Return m_Connect
+                Return m_Connection.ConnectionString
             End Get
         End Property
 

@@ -8,13 +8,17 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
 
         ' Stores ItemData with the list entry at Index, which keeps showing its text.
         Public Sub SetItemData(ByVal LstBox As Control, ByVal Index As Integer, ByVal ItemData As Integer)
-            Dim oItems As IList = If(TypeOf LstBox Is ComboBox, DirectCast(LstBox, ComboBox).Items, DirectCast(LstBox, ListBox).Items)
+            Dim oItems As IList = ItemsOf(LstBox)
             oItems(Index) = New ListBoxItem(oItems(Index).ToString(), ItemData)
         End Sub
 
         Public Function GetItemData(ByVal LstBox As Control, ByVal Index As Integer) As Integer
-            Dim oItem As Object = If(TypeOf LstBox Is ComboBox, DirectCast(LstBox, ComboBox).Items, DirectCast(LstBox, ListBox).Items)(Index)
+            Dim oItem As Object = ItemsOf(LstBox)(Index)
             Return If(TypeOf oItem Is ListBoxItem, DirectCast(oItem, ListBoxItem).ItemData, 0)
+        End Function
+
+        Private Function ItemsOf(ByVal LstBox As Control) As IList
+            Return If(TypeOf LstBox Is ComboBox, DirectCast(LstBox, ComboBox).Items, DirectCast(LstBox, ListBox).Items)
         End Function
 
         ' VB6 string formats of "@" placeholders: filled from the right (right-aligned, a longer
