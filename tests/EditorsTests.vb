@@ -269,14 +269,8 @@ Public Class EditorsTests
     <Fact>
     Public Sub AlphanumericPointIdsSetTheNextIdOfTheCogoTools()
         Dim main = StartProgram()
-        If gsJob <> "" Then
-            Answer("Yes")
-            main.mnuProjectClose_Click(Nothing, EventArgs.Empty)
-        End If
         Dim sProfile = "P" & Guid.NewGuid().ToString("N").Substring(0, 6)
-        main.mnuOptionsConfigure_Click(Nothing, EventArgs.Empty)
-        Dim fs = Application.OpenForms.OfType(Of frmSettings)().Last()
-        fs.tabOptions.SelectedIndex = 5
+        Dim fs = PointProfilesTabWithNoProject(main)
         WhenShown(Of AlphaProfiles)(Sub(f)
                                         f.dgvProfile.Rows.Clear()
                                         f.dgvProfile.Rows.Add("CP", 5)
@@ -412,14 +406,8 @@ Public Class EditorsTests
     <Fact>
     Public Sub AlphaProfileSaveAsReplaces()
         Dim main = StartProgram()
-        If gsJob <> "" Then
-            Answer("Yes")
-            main.mnuProjectClose_Click(Nothing, EventArgs.Empty)
-        End If
         Dim sProfile = "P" & Guid.NewGuid().ToString("N").Substring(0, 6)
-        main.mnuOptionsConfigure_Click(Nothing, EventArgs.Empty)
-        Dim fs = Application.OpenForms.OfType(Of frmSettings)().Last()
-        fs.tabOptions.SelectedIndex = 5
+        Dim fs = PointProfilesTabWithNoProject(main)
         Dim names() As String = Nothing
         WhenShown(Of AlphaProfiles)(Sub(f)
                                         f.dgvProfile.Rows.Clear()
@@ -436,6 +424,18 @@ Public Class EditorsTests
         Assert.Single(names.Where(Function(n) n = sProfile))
         Assert.Equal(1, theAlphaProfiles.Name.Take(theAlphaProfiles.Count).Count(Function(n) n = sProfile))
     End Sub
+
+    ' Options opened with no project open, on its Point ID profiles tab.
+    Private Function PointProfilesTabWithNoProject(ByVal main As View) As frmSettings
+        If gsJob <> "" Then
+            Answer("Yes")
+            main.mnuProjectClose_Click(Nothing, EventArgs.Empty)
+        End If
+        main.mnuOptionsConfigure_Click(Nothing, EventArgs.Empty)
+        Dim fs = Application.OpenForms.OfType(Of frmSettings)().Last()
+        fs.tabOptions.SelectedIndex = 5
+        Return fs
+    End Function
 
     ' Options > Miscellaneous: an EFBP profile saved under a new name in frmEFBPProfileEditor is listed and
     ' then deleted; Files & Folders > Edit opens the prewash file in frmTextEditor, which saves it.
