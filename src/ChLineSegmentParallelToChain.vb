@@ -211,9 +211,9 @@ Public Class ChLineSegmentParallelToChain
                         newX = Val(UsrctlOffsetGrp1.UsrctlRefPointXY1.txtNorthing.Text)
                         ' This rounds to four places, so 1234.56789 becomes 1234.5679, matching
                         ' the 4-place precision used for picked coordinates.
-                        newY = Math.Round(newY, 4, MidpointRounding.AwayFromZero)
-                        newX = Math.Round(newX, 4, MidpointRounding.AwayFromZero)
-                        newX = Math.Round(newX, 4, MidpointRounding.AwayFromZero)
+                        newY = CDbl(Format(newY, "0.0000"))
+                        newX = CDbl(Format(newX, "0.0000"))
+                        newX = CDbl(Format(newX, "0.0000"))
                     End If
                 End If
                 'Calculate the offset distance between the two Chain Segments
@@ -274,9 +274,9 @@ Public Class ChLineSegmentParallelToChain
                     ' A line without exactly four fields is reported and skipped. The loop goes on
                     ' with the next line.
                     If UBound(vPnt) = 3 Then
-                        newY = Math.Round(Val(vPnt(0)), 4, MidpointRounding.AwayFromZero)         'String Line Offset
-                        newX = Math.Round(Val(vPnt(1)), 4, MidpointRounding.AwayFromZero)         'String Station Pt 1
-                        dNewZ = Math.Round(Val(vPnt(2)), 4, MidpointRounding.AwayFromZero)
+                        newY = CDbl(Format(Val(vPnt(0)), "0.0000"))         'String Line Offset
+                        newX = CDbl(Format(Val(vPnt(1)), "0.0000"))         'String Station Pt 1
+                        dNewZ = CDbl(Format(Val(vPnt(2)), "0.0000"))
                         sRelDirection = vPnt(3)
                         ' sTemp1 is empty only while the first point is being read.
                         If Len(sTemp1) <= 0 Then

@@ -247,12 +247,12 @@ Public Class PtInsectTwoAlis
             Else
                 ' The elevation is rounded to four decimals, for example 12.345678 becomes
                 ' 12.3457.
-                dElev = Math.Round(Val(txtElevation.Text), 4, MidpointRounding.AwayFromZero)
+                dElev = CDbl(Format(Val(txtElevation.Text), "0.0000"))
             End If
 
             'Format Output of Coords as 4 Digit Decimal
-            dEast = Math.Round(dEast, 4, MidpointRounding.AwayFromZero)
-            dNorth = Math.Round(dNorth, 4, MidpointRounding.AwayFromZero)
+            dEast = CDbl(Format(dEast, "0.0000"))
+            dNorth = CDbl(Format(dNorth, "0.0000"))
 
             'Add point information to tags'
             strTagValue = ("CM:COGO GENERATED POINT - POINT AT INTERSECTION OF TWO ALIGNMENTS" _

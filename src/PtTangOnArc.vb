@@ -341,10 +341,10 @@ Partial Public Class PtTangOnArc
             End If
 
             ' Rounding to four decimals goes through text, e.g. 1234.567891 becomes 1234.5679.
-            dbX = Val(dbX.ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture))
-            dbY = Val(dbY.ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture))
-            dX1 = Val(dX1.ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture))
-            dFrom1 = Val(dFrom1.ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture))
+            dbX = CDbl(Format(dbX, "0.0000"))
+            dbY = CDbl(Format(dbY, "0.0000"))
+            dX1 = CDbl(Format(dX1, "0.0000"))
+            dFrom1 = CDbl(Format(dFrom1, "0.0000"))
 
             ' The generated-point note is put in front of any tags from Edit Tags, separated by
             ' "~". It is cleared after the point is added, so the next Apply starts with no tags.
