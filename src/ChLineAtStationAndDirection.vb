@@ -275,12 +275,15 @@ Public Class ChLineAtStationAndDirection
         ' c is declared but never assigned, so the offset passed is 0 and the point lies on the
         ' alignment at the given station.
         lRetVal = ptatStationOffset(dXpnt, dYpnt, dZpnt, iSlpRat, madSta, c, iLenFil, szFilename, iLenAliFil, szAliFilename, iLenMsg, szRetMsg)
+        'delete file
+        If Dir(szFilename, FileAttribute.Normal) <> "" Then
+            Kill(szFilename)
+        End If
         If lRetVal >= 0 Then
-            ' Val reads only a period as the decimal point, so the text is formatted with the
-            ' invariant culture before rounding. 1234.56789 becomes 1234.5679.
-            dXpnt = Val(dXpnt.ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture))
-            dYpnt = Val(dYpnt.ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture))
-            dZpnt = Val(dZpnt.ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture))
+            ' The coordinates are rounded to four decimals: 1234.56789 becomes 1234.5679.
+            dXpnt = CDbl(Format(dXpnt, "0.0000"))
+            dYpnt = CDbl(Format(dYpnt, "0.0000"))
+            dZpnt = CDbl(Format(dZpnt, "0.0000"))
             ' The station point is computed and passed on even when this box is clear; the check
             ' only decides whether it is stored.
             If Me.chkPoint.Checked Then
@@ -291,14 +294,7 @@ Public Class ChLineAtStationAndDirection
             End If
         Else
             MsgBox(szRetMsg)
-            If Dir(szFilename, FileAttribute.Normal) <> "" Then
-                Kill(szFilename)
-            End If
             Exit Sub
-        End If
-        'delete file
-        If Dir(szFilename, FileAttribute.Normal) <> "" Then
-            Kill(szFilename)
         End If
         szFilename = ""
         iLenFil = 0
