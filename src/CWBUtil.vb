@@ -1266,7 +1266,6 @@ SelectOption:
                 dOff3 = dOff3 * dSign
                 szAliFile = gsJobPath + "TempChn.~hn"
                 sAliFileTemp = "Output"
-                strFileName = gsJob + ".~gm"
                 nLenFil = Len(szAliFile)
                 nRet = WriteChainSegmentGeoFile(szAliFile, strChain, sAliFileTemp, 1, dX1, dY1, dZ1, dX4, dY4, dZ3)
 

@@ -118,11 +118,9 @@ Partial Public Class ChAlignFromChain
                 'print the row
                 PrintLine(lInd, TextLine)
             Next lLoc
-            Catch
+            Finally
                 FileClose(lInd)
-                Throw
             End Try
-            FileClose(lInd)
             MsgBox("Horizontal Alignment from a Chain or Series of Points - Session Saved.     ", vbOKOnly, "Save Session Successful")
             bChanged = False
             bChgResid = False

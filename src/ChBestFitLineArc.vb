@@ -529,12 +529,9 @@ Public Class ChBestFitLineArc
                 PrintLine(nFileNum, sRecord)
 
             Next i
-            Catch
+            Finally
                 FileClose(nFileNum)
-                Throw
             End Try
-
-            FileClose(nFileNum)
 
             MsgBox("Best Fit Line/Arc - Session Saved.     ", _
                     , "Save Session Successful")
@@ -763,7 +760,7 @@ Public Class ChBestFitLineArc
 
             Next i
             FileClose(nFileNum)
-            Catch ex As Exception
+            Catch
                 FileClose(nFileNum)
                 skipMsg = 0
                 Throw
