@@ -542,7 +542,6 @@ Public Class _3DDraw
     ''' buffer.
     ''' </summary>
     Private Sub DrawArea_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles DrawArea.Paint
-        Dim bmpTemp As New Bitmap(1, 1)
         Dim dPointSize As Double
         Dim nFontSize As Integer
         Dim theGraphic As GraphicsElement
@@ -550,7 +549,8 @@ Public Class _3DDraw
         Dim FastMapPix As New FastPixel(gMemBitmap)
 
         ' Guards against a paint before any memory bitmap exists.
-        If gMemBitmap Is Nothing Then bmpTemp.Dispose() : Exit Sub
+        If gMemBitmap Is Nothing Then Exit Sub
+        Dim bmpTemp As New Bitmap(1, 1)
         'Paint the buffer to the screen
         e.Graphics.DrawImageUnscaled(gMemBitmap, 0, 0)
 

@@ -84,10 +84,6 @@ L1:
         localTopMarginHeight = TopMarginHeight
         If Not localFont Is Nothing Then localFont.Dispose()
         localFont = CType(theRichTextBox.Font.Clone(), Font)
-        Dim BackOrientation As Boolean
-        ' The orientation is saved so a landscape request lasts only for this job. An error at
-        ' Print jumps to L1 and skips the restore.
-        BackOrientation = localPrintDialog.PrinterSettings.DefaultPageSettings.Landscape
         ' Uses the printer chosen in ShowPrinterDialog, or the default printer if that was never
         ' shown.
         ThePrintDocument.PrinterSettings = localPrintDialog.PrinterSettings
@@ -97,7 +93,6 @@ L1:
             ThePrintDocument.DefaultPageSettings.Landscape = True
         End If
         ThePrintDocument.Print()
-        localPrintDialog.PrinterSettings.DefaultPageSettings.Landscape = BackOrientation
 L0:
         Exit Sub
 L1:

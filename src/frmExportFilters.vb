@@ -455,15 +455,12 @@ Public Class frmExportFilters
     End Sub
 
     Private Sub grdExportFiltersDelimited_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles grdExportFiltersDelimited.CellPainting
-        Dim brush As New SolidBrush(Color.Black)
-        Dim sf As New StringFormat
-
         ' Only row header cells are drawn here, so that "Write to File" appears centred. Column
         ' headers and the top-left cell keep the default painting.
         If e.ColumnIndex = -1 And e.RowIndex > -1 Then
             e.PaintBackground(e.CellBounds, True)
 
-            Using brush
+            Using brush As New SolidBrush(Color.Black), sf As New StringFormat
                 sf.Alignment = StringAlignment.Center
                 sf.LineAlignment = StringAlignment.Center
 
@@ -472,9 +469,6 @@ Public Class frmExportFilters
 
             e.Handled = True
         End If
-
-        brush.Dispose()
-        sf.Dispose()
 
     End Sub
 
