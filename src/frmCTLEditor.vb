@@ -250,17 +250,6 @@ Friend Class frmCTLEditor
     ''' </summary>
     Private Sub dgvCTLPoints_CellBeginEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellCancelEventArgs) Handles dgvCTLPoints.CellBeginEdit
         
-        Dim GoodVALID_PointID As Boolean
-        GoodVALID_PointID = True
-        Dim lTopRow As Long
-        lTopRow = 0
-        Dim lRow As Long
-        lRow = 0
-
-        ' AllowUserToAddRows is False, so there is no placeholder new row to exclude from this
-        ' count.
-        lTopRow = (Me.dgvCTLPoints.Rows.Count - 1)
-
         Select Case Me.dgvCTLPoints.Columns(e.ColumnIndex).Name
 
             Case "PointID"

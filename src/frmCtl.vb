@@ -225,7 +225,6 @@ Friend Class frmCtl
 
   Private Sub dgvExportCtl_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvExportCtl.CellEndEdit
 
-    Dim i As Short = 0
     Dim sValue As String = Nothing
     Dim prefix As String = Nothing
 
@@ -236,11 +235,8 @@ Friend Class frmCtl
       If Not IsNumeric(sValue) Then
         ' Each pass moves one leading non-digit into prefix.
         Do While Len(sValue) > 0 AndAlso Not IsNumeric(Mid(sValue, 1, 1))
-          If Not IsNumeric(Mid(sValue, 1, 1)) Then
-            prefix = prefix & Mid(sValue, 1, 1)
-            sValue = Mid(sValue, 2)
-          End If
-          i = i + 1
+          prefix = prefix & Mid(sValue, 1, 1)
+          sValue = Mid(sValue, 2)
           If Len(prefix) > 4 Then
             MsgBox("Point ID maximum prefix length is four.", MsgBoxStyle.Exclamation, "Invalid Point ID")
             Me.dgvExportCtl.SelectedCells(0).Value = ""
