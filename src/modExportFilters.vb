@@ -77,8 +77,9 @@ Public Module modExportFilters
             Dim othercomparevalue As EXPORT_Point = CType(obj, EXPORT_Point)
 
             ' See if both are a number
-            If System.Text.RegularExpressions.Regex.Match(strPointID, "^[0-9]{1,}$").Success And _
-                System.Text.RegularExpressions.Regex.Match(othercomparevalue.strPointID, "^[0-9]{1,}$").Success Then
+            Dim bNumeric As Boolean = System.Text.RegularExpressions.Regex.Match(strPointID, "^[0-9]{1,}$").Success
+            Dim bOtherNumeric As Boolean = System.Text.RegularExpressions.Regex.Match(othercomparevalue.strPointID, "^[0-9]{1,}$").Success
+            If bNumeric And bOtherNumeric Then
                 ' Compare both as numbers
                 If CInt(strPointID) < CInt(othercomparevalue.strPointID) Then
                     Return -1
@@ -90,8 +91,8 @@ Public Module modExportFilters
             End If
 
             ' A numeric ID sorts before any other ID
-            If System.Text.RegularExpressions.Regex.Match(strPointID, "^[0-9]{1,}$").Success Then Return -1
-            If System.Text.RegularExpressions.Regex.Match(othercomparevalue.strPointID, "^[0-9]{1,}$").Success Then Return 1
+            If bNumeric Then Return -1
+            If bOtherNumeric Then Return 1
 
             ' Compare both as strings
             If strPointID < othercomparevalue.strPointID Then
@@ -302,15 +303,10 @@ Public Module modExportFilters
                                         Next
 
                                         ' Now reconstruct the OptionalTags if a Tag:
-                                        ' was being excluded from the list.
-                                        aExportPoints(lngPoint).strOptionalTags = Join(Array.FindAll(aTagList, Function(s As String) Not String.IsNullOrEmpty(s)), Environment.NewLine).Replace(Environment.NewLine & Environment.NewLine, Environment.NewLine)
-
-                                        ' Erased entries are left out of the join above, and this
-                                        ' step removes a trailing break. Example: "A:1", Nothing,
-                                        ' "C:3" joins to "A:1" CRLF "C:3".
-                                        If aExportPoints(lngPoint).strOptionalTags.EndsWith(Environment.NewLine) Then
-                                            aExportPoints(lngPoint).strOptionalTags = aExportPoints(lngPoint).strOptionalTags.Substring(0, aExportPoints(lngPoint).strOptionalTags.Length - Environment.NewLine.Length)
-                                        End If
+                                        ' was being excluded from the list. Erased and empty
+                                        ' entries are left out: "A:1", Nothing, "C:3" joins to
+                                        ' "A:1" CRLF "C:3".
+                                        aExportPoints(lngPoint).strOptionalTags = Join(Array.FindAll(aTagList, Function(s As String) Not String.IsNullOrEmpty(s)), Environment.NewLine)
                                     End If
 
                             End Select
