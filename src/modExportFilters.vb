@@ -392,11 +392,7 @@ Public Module modExportFilters
 
                                         ' Now reconstruct the OptionalTags if a Tag:
                                         ' was being excluded from the list.
-                                        aExportChains(lngPoint).strOptionalTags = Join(aTagList, Environment.NewLine).Replace(Environment.NewLine & Environment.NewLine, Environment.NewLine)
-
-                                        If aExportChains(lngPoint).strOptionalTags.EndsWith(Environment.NewLine) Then
-                                            aExportChains(lngPoint).strOptionalTags = aExportChains(lngPoint).strOptionalTags.Substring(0, aExportChains(lngPoint).strOptionalTags.Length - Environment.NewLine.Length)
-                                        End If
+                                        aExportChains(lngPoint).strOptionalTags = Join(Array.FindAll(aTagList, Function(s As String) Not String.IsNullOrEmpty(s)), Environment.NewLine)
                                     End If
                             End Select
                         End If
