@@ -70,10 +70,11 @@ Public Class usrctlAngleDMS
                 ' 45.301530: degrees 45, the fraction rounds to 301530 millionths, giving
                 ' minutes 30 and seconds 1530 / 100 = 15.30.
                 intDegree = Int(strDMS)
-                intMinute = Int(Int((Val(strDMS) - intDegree) * 1000000 + 0.5) / 10000)
+                intSecond = Int((Val(strDMS) - intDegree) * 1000000 + 0.5)
+                intMinute = intSecond \ 10000
 
                 'changed to be exact
-                intSecond = Int((Val(strDMS) - intDegree) * 1000000 + 0.5) - intMinute * 10000
+                intSecond = intSecond Mod 10000
                 sngSecond = intSecond / 100
 
                 ' This re-raises TextChanged, but "45" has no period or space, so the nested call
