@@ -188,10 +188,7 @@ Partial Public Class frmTransformPointsAndAlignments
 			
 			' CDbl raises an error on blank or non-numeric text, so these fields must hold
 			' numbers. Val, used for the elevation shift, returns 0 instead.
-			If Not AllNumeric(txtHorizontalScale.Text, txtVerticalScale.Text) Then
-				MsgBox("Please enter a numeric value.", MsgBoxStyle.OKOnly)
-				Exit Sub
-			End If
+			If Not AllNumeric(txtHorizontalScale.Text, txtVerticalScale.Text) Then Exit Sub
 			dScaleFactor = CDbl(txtHorizontalScale.Text)
 			dVerticalScaleFactor = CDbl(txtVerticalScale.Text)
 			
@@ -212,10 +209,7 @@ Partial Public Class frmTransformPointsAndAlignments
 					Exit Sub
 				End If
 			ElseIf UsrctlRefPointXY1.rdoDigitizeCoords.Checked = True Then 
-				If Not AllNumeric(UsrctlRefPointXY1.txtEasting.Text, UsrctlRefPointXY1.txtNorthing.Text) Then
-					MsgBox("Please enter a numeric value.", MsgBoxStyle.OKOnly)
-					Exit Sub
-				End If
+				If Not AllNumeric(UsrctlRefPointXY1.txtEasting.Text, UsrctlRefPointXY1.txtNorthing.Text) Then Exit Sub
 				dXX(0) = CDbl(UsrctlRefPointXY1.txtEasting.Text)
 				dYY(0) = CDbl(UsrctlRefPointXY1.txtNorthing.Text)
 				dZZ(0) = dDeltaElevation
@@ -238,10 +232,7 @@ Partial Public Class frmTransformPointsAndAlignments
 					Exit Sub
 				End If
 			ElseIf UsrctlRefPointXY2.rdoDigitizeCoords.Checked = True Then 
-				If Not AllNumeric(UsrctlRefPointXY2.txtEasting.Text, UsrctlRefPointXY2.txtNorthing.Text) Then
-					MsgBox("Please enter a numeric value.", MsgBoxStyle.OKOnly)
-					Exit Sub
-				End If
+				If Not AllNumeric(UsrctlRefPointXY2.txtEasting.Text, UsrctlRefPointXY2.txtNorthing.Text) Then Exit Sub
 				dXX(1) = CDbl(UsrctlRefPointXY2.txtEasting.Text)
 				dYY(1) = CDbl(UsrctlRefPointXY2.txtNorthing.Text)
 				dZZ(1) = dDeltaElevation
@@ -257,10 +248,7 @@ Partial Public Class frmTransformPointsAndAlignments
 			If cmbRotationMethod.Text = ROTATION_ANGLE_TEXT Then
 				
 				' Calculate rotation angle.
-				If Not AllNumeric(UsrctlAngleDMS1.txtDegree.Text, UsrctlAngleDMS1.txtMinute.Text, UsrctlAngleDMS1.txtSecond.Text) Then
-					MsgBox("Please enter a numeric value.", MsgBoxStyle.OKOnly)
-					Exit Sub
-				End If
+				If Not AllNumeric(UsrctlAngleDMS1.txtDegree.Text, UsrctlAngleDMS1.txtMinute.Text, UsrctlAngleDMS1.txtSecond.Text) Then Exit Sub
 				daNS = CDbl(UsrctlAngleDMS1.txtDegree.Text)
 				daEW = CDbl(UsrctlAngleDMS1.txtMinute.Text)
 				daNRad = CDbl(UsrctlAngleDMS1.txtSecond.Text)
@@ -276,10 +264,7 @@ Partial Public Class frmTransformPointsAndAlignments
 			ElseIf cmbRotationMethod.Text = ROTATION_DIRECTION_TEXT Then 
 				' Calculate rotation angle.
 				If UsrctlDirection1.cboDirectionType.Text = ROTATION_DIRECTION_BEARING Then
-					If Not AllNumeric(UsrctlDirection1.txtDegree.Text, UsrctlDirection1.txtMinute.Text, UsrctlDirection1.txtSecond.Text) Then
-						MsgBox("Please enter a numeric value.", MsgBoxStyle.OKOnly)
-						Exit Sub
-					End If
+					If Not AllNumeric(UsrctlDirection1.txtDegree.Text, UsrctlDirection1.txtMinute.Text, UsrctlDirection1.txtSecond.Text) Then Exit Sub
 					daNS = CDbl(UsrctlDirection1.txtDegree.Text)
 					daEW = CDbl(UsrctlDirection1.txtMinute.Text)
 					daNRad = CDbl(UsrctlDirection1.txtSecond.Text)
@@ -319,10 +304,7 @@ Partial Public Class frmTransformPointsAndAlignments
 				End If
 				
 				If UsrctlDirection2.cboDirectionType.Text = ROTATION_DIRECTION_BEARING Then
-					If Not AllNumeric(UsrctlDirection2.txtDegree.Text, UsrctlDirection2.txtMinute.Text, UsrctlDirection2.txtSecond.Text) Then
-						MsgBox("Please enter a numeric value.", MsgBoxStyle.OKOnly)
-						Exit Sub
-					End If
+					If Not AllNumeric(UsrctlDirection2.txtDegree.Text, UsrctlDirection2.txtMinute.Text, UsrctlDirection2.txtSecond.Text) Then Exit Sub
 					daNS = CDbl(UsrctlDirection2.txtDegree.Text)
 					daEW = CDbl(UsrctlDirection2.txtMinute.Text)
 					daNRad = CDbl(UsrctlDirection2.txtSecond.Text)
@@ -621,9 +603,13 @@ Partial Public Class frmTransformPointsAndAlignments
 		
 	End Sub
 	
+	' A value that is not a number is refused with a message.
 	Private Function AllNumeric(ByVal ParamArray sValues() As String) As Boolean
 		For Each sValue As String In sValues
-			If Not IsNumeric(sValue) Then Return False
+			If Not IsNumeric(sValue) Then
+				MsgBox("Please enter a numeric value.", MsgBoxStyle.OKOnly)
+				Return False
+			End If
 		Next
 		Return True
 	End Function
