@@ -37,15 +37,11 @@ Partial Module Module1
         ' points are copied from it.
         If iobSearchFile > 0 Then
             sComment = LineInput(iobSearchFile)
-            If Mid(sComment, 1, 4) = "G 00" Then
+            Do Until Mid(sComment, 1, 4) = "G 00" Or EOF(iobSearchFile) = True
                 PrintLine(iComp, sComment)
-            Else
-                Do Until Mid(sComment, 1, 4) = "G 00" Or EOF(iobSearchFile) = True
-                    PrintLine(iComp, sComment)
-                    sComment = LineInput(iobSearchFile)
-                Loop
-                PrintLine(iComp, sComment)
-            End If
+                sComment = LineInput(iobSearchFile)
+            Loop
+            PrintLine(iComp, sComment)
         Else
             ' With no earlier file, a new G 00 header naming gsTempJob is written.
             sComment = "G 00         " + gsTempJob + ".XYZ"
