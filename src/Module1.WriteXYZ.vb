@@ -88,9 +88,9 @@ Partial Module Module1
                 End If
 
 
-                If Val(szEW) = 0 Then szEW = "     "
-                If Val(szNS) = 0 Then szNS = "     "
-                If Val(szEL) = 0 Then szEL = "     "
+                If CDbl(szEW) = 0 Then szEW = "     "
+                If CDbl(szNS) = 0 Then szNS = "     "
+                If CDbl(szEL) = 0 Then szEL = "     "
                 sTemp = "G 02"
                 ' With four decimals the easting field is one character wider (14 against 13) so
                 ' the columns still line up; for example, 11186.7 at three decimals is
