@@ -13,7 +13,7 @@ Partial Public Class View
 	Private Sub SelectWin()
 		
 		Dim maxEast, maxNorth, minEast, minNorth As Double
-		Dim ii, jj, minx, maxx, miny, maxy, i As Integer
+		Dim ii, jj, i As Integer
 		
 		
 		'if you never make a zoom window then multiple pts move dialog is taking those choices
@@ -685,13 +685,11 @@ Partial Public Class View
 		End If
 		If Dir(gsJob & ".XYZ") = "" Then
 			MsgBox("You must process your data to .xyz before exporting an SDMS Control File (.CTL).", MsgBoxStyle.Exclamation)
-			chfrmExportFilters.Dispose()
 		Else
 			chfrmExportFilters.SET_ExportFilterType(modExportFilters.ExportType.CTLFile)
 			chfrmExportFilters.ShowDialog(Me)
-			chfrmExportFilters.Dispose()
-			chfrmExportFilters = Nothing
 		End If
+		chfrmExportFilters.Dispose()
 	End Sub
 	
 	Public Sub mnuFileExportDXF_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuFileExportDXF.Click
