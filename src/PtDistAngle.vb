@@ -163,7 +163,6 @@ Public Class PtDistAngle
         Dim sFeaLen As String
         Dim sAngType As String
         Dim sAlpha As String
-        Dim sMsgTest As String
         Dim sPrefix As String
         Dim lSufix As Integer
         Dim lNextNumber As Integer
@@ -247,10 +246,8 @@ Public Class PtDistAngle
         ' The angle goes to the DLL as text in sAngType. dAng is only the starting value of a
         ' ByRef argument.
         dAng = 90.0#
-        sAngType = UsrctlAngle1.txtAngle.Text
-        sMsgTest = EliminateSpaces(sAngType, "LeadTrailing")
-        lAngLen = Len(sMsgTest)
-        sAngType = sMsgTest
+        sAngType = EliminateSpaces(UsrctlAngle1.txtAngle.Text, "LeadTrailing")
+        lAngLen = Len(sAngType)
 
         sFeaCode = ""
         ' Index 0 means no feature code. Otherwise the code is the item text before the first

@@ -524,11 +524,10 @@ Public Class PtTangOffArc
             ' Marks temporary graphics so that Reset, the next preview or closing the form redraws
             ' them away.
             bTempGraphics = True
-            If Dir(sLnStr) <> "" Then Kill(sLnStr)
         Else
             MsgBox(sGMCode)
-            If Dir(sLnStr) <> "" Then Kill(sLnStr)
         End If
+        If Dir(sLnStr) <> "" Then Kill(sLnStr)
     End Sub
 
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
