@@ -94,7 +94,7 @@ Partial Module Module1
             ' -1 - n is the bitwise NOT of the OLE value, so a point whose colour matches the
             ' background gets a different, fully opaque colour and stays visible. For example, OLE
             ' 0 (black) becomes -1, which FromOle reads as white.
-            clr = ColorTranslator.FromOle(-1 - Val(ColorTranslator.ToOle(clr)))
+            clr = ColorTranslator.FromOle(-1 - ColorTranslator.ToOle(clr))
         End If
         ' Bitwise And of the point's display mask and the status entry for this view. Labels and
         ' text styling are set up only when they share a bit. Otherwise the point is drawn with an
@@ -129,7 +129,7 @@ Partial Module Module1
             End If
 
             If tclr = ColorTranslator.FromOle(Val(theProcessorSettings.BackColor)) Then
-                tclr = ColorTranslator.FromOle(-1 - Val(ColorTranslator.ToOle(tclr)))
+                tclr = ColorTranslator.FromOle(-1 - ColorTranslator.ToOle(tclr))
             End If
             bShowText = True
         End If
@@ -183,7 +183,7 @@ Partial Module Module1
             End If
             nLS = theProcessorSettings.PointSymbol
             If clr = ColorTranslator.FromOle(Val(theProcessorSettings.BackColor)) Then
-                clr = ColorTranslator.FromOle(-1 - Val(ColorTranslator.ToOle(clr)))
+                clr = ColorTranslator.FromOle(-1 - ColorTranslator.ToOle(clr))
             End If
         End If
         If bLabel Then

@@ -89,7 +89,7 @@ Partial Module Module1
                         ' A segment colour equal to the background would not show, so its OLE
                         ' value is inverted. Example: white, OLE 16777215, gives -16777216, which
                         ' FromOle reads as black.
-                        tstacolor = System.Drawing.ColorTranslator.FromOle(CInt(-1 - Val(System.Drawing.ColorTranslator.ToOle(tstacolor))))
+                        tstacolor = System.Drawing.ColorTranslator.FromOle(-1 - System.Drawing.ColorTranslator.ToOle(tstacolor))
                     End If
 
 

@@ -434,7 +434,7 @@ Partial Module Module1
         ' (16777215) gives -16777216, black; a black background (0) gives -1, white.
         If col = System.Drawing.ColorTranslator.FromOle(CInt(Val(theProcessorSettings.BackColor))) Then  'if  color is the same as background color
             'subtract one from the text color...
-            col = System.Drawing.ColorTranslator.FromOle(CInt(-1 - Val(System.Drawing.ColorTranslator.ToOle(col))))
+            col = System.Drawing.ColorTranslator.FromOle(-1 - System.Drawing.ColorTranslator.ToOle(col))
         End If
 
         nIndex = FindHAIndex(strFile)

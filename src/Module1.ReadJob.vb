@@ -270,7 +270,7 @@ NoData:
         ' so the annotation stays visible. For example, black (OLE 0) gives FromOle(-1), which is
         ' white.
         If cc = System.Drawing.ColorTranslator.FromOle(CInt(Val(theProcessorSettings.BackColor))) Then
-            cc = System.Drawing.ColorTranslator.FromOle(-1 - Val(System.Drawing.ColorTranslator.ToOle(cc)))
+            cc = System.Drawing.ColorTranslator.FromOle(-1 - System.Drawing.ColorTranslator.ToOle(cc))
         End If
 
 		'open annotation file
