@@ -89,17 +89,10 @@ Public Class usrctlRefPointXY
     End Sub
     Private Sub txtNorthing_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtNorthing.Leave
 
-        ' An empty box skips the check but still turns digitizing off.
-        If Len(txtNorthing.Text) <= 0 Then
-            chkDigitizeActive.Checked = False
-            View.ClearStatusBar()
-            View.DeactivateDigitize()
-            Exit Sub
-        End If
-
         ' A non-numeric value is cleared and focus goes back to this box; digitizing stays on, so
-        ' the user can still click the chart.
-        If Not IsNumeric(txtNorthing.Text) Then
+        ' the user can still click the chart. An empty box skips the check but still turns
+        ' digitizing off.
+        If Len(txtNorthing.Text) > 0 AndAlso Not IsNumeric(txtNorthing.Text) Then
             MsgBox("Please enter a numeric value")
             txtNorthing.Text = ""
             txtNorthing.Focus()
@@ -133,14 +126,7 @@ Public Class usrctlRefPointXY
     End Sub
 
     Private Sub txtEasting_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtEasting.Leave
-        If Len(txtEasting.Text) <= 0 Then
-            chkDigitizeActive.Checked = False
-            View.ClearStatusBar()
-            View.DeactivateDigitize()
-            Exit Sub
-        End If
-
-        If Not IsNumeric(txtEasting.Text) Then
+        If Len(txtEasting.Text) > 0 AndAlso Not IsNumeric(txtEasting.Text) Then
             MsgBox("Please enter a numeric value")
             txtEasting.Text = ""
             txtEasting.Focus()
