@@ -9,7 +9,7 @@ Public Class ChCreate
     Private strTagValue As String
     Private nTbNdx As Integer
     ''' <summary>
-    ''' Drives the save prompts in Reset and FormClosed.
+    ''' Drives the save prompts in Reset and FormClosing.
     ''' </summary>
     Private bChanged As Boolean
     Private frmMyCaller As frmCogoChains
@@ -105,7 +105,7 @@ AddInsertPointExit:
         End If
         bChanged = True
     End Sub
-    Private Sub ChCreate_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub ChCreate_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Dim sAns As Short
 
         ' Prompts only when there is a chain ID and at least two rows, the minimum that SaveChain
@@ -115,8 +115,9 @@ AddInsertPointExit:
             If sAns = MsgBoxResult.Yes Then
                 btnApply_Click(btnApply, New System.EventArgs())
             ElseIf sAns = MsgBoxResult.Cancel Then
-                ' Cancel only returns before the caller is notified and the views are reset. The
-                ' form is already closed at this point.
+                ' Cancel keeps the form open, so the caller is not notified and the views are not
+                ' reset.
+                e.Cancel = True
                 Exit Sub
             End If
         End If
@@ -174,6 +175,7 @@ AddInsertPointExit:
         ' Save the chain
         If Not SaveChain(sName, sFeature) Then
             MsgBox("Unable to Create chain.")
+            Exit Sub
         Else
             ' see if attributes can be added to the new chain
             If Not UpdateChainAttributes(sName, sFeature) Then
@@ -195,7 +197,7 @@ AddInsertPointExit:
             End If
         End If
 
-        ' Tags are cleared after every Apply, whether or not the save worked.
+        ' Tags are cleared once the chain is made. A failed save keeps them and the changed flag.
         strTagValue = ""
         bChanged = False
     End Sub
@@ -355,6 +357,7 @@ AddInsertPointExit:
                 sPrefix = ""
                 GetPrefixAndNumber(UsrctlChainID1.txtChainID.Text, sPrefix, nNum)
                 UsrctlChainID1.txtChainID.Text = FindNextAlphaNumber("Chains", sPrefix, nNum)
+                sName = UsrctlChainID1.txtChainID.Text
             Else
                 If UsrctlChainID1.txtNumeric.Visible Then
                     UsrctlChainID1.txtChainID.Focus()
@@ -378,7 +381,8 @@ AddInsertPointExit:
             sSep = "~"
         End If
         ' Tags are joined with "~". Empty tags give only the CM tag, and "A:x" gives "A:x~CM:COGO
-        ' GENERATED CHAIN - CREATE CHAIN". This changes strTagValue, which btnApply then clears.
+        ' GENERATED CHAIN - CREATE CHAIN". This changes strTagValue, which btnApply then clears once the
+        ' chain is made.
         strTagValue = strTagValue & sSep & "CM:COGO GENERATED CHAIN - CREATE CHAIN"
 
         ' save the new chain

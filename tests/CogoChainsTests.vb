@@ -135,6 +135,54 @@ Public Class CogoChainsTests
         Assert.Equal(segs, total_obs_segments)
     End Sub
 
+    ' A taken ID "A1" gives "2", taken too, so the save asks again; OK makes chain 3, not a second 2.
+    <Fact>
+    Public Sub TakenChainIDGetsTheNextFreeNumber()
+        Dim tb = OpenToolbox("CC3", Square, {"1:1,2", "2:2,3", "A1:3,4"})
+        Dim f = Tool(Of ChCreate)(tb.tbrChCreate)
+        f.btnAppend.PerformClick()
+        Pick(f, "1", "4")
+        f.UsrctlChainID1.txtChainID.Focus()
+        f.UsrctlChainID1.txtChainID.Text = "A1"
+        f.btnApply.Focus()
+        Answer("OK", "OK")
+        f.btnApply.PerformClick()
+        Assert.Equal("1000,1000 1000,1100", Chain("3"))
+        Assert.Equal(1, Enumerable.Range(1, total_obs_segments).Count(Function(i) OBStag(i, 1) = "2"))
+    End Sub
+
+    ' Cancel at the next-number question leaves the chain unsaved, so Reset still offers to save it.
+    <Fact>
+    Public Sub CancelledSaveStaysUnsaved()
+        Dim tb = OpenToolbox("CC4", Square, {"1:1,2", "2:2,3", "A1:3,4"})
+        Dim f = Tool(Of ChCreate)(tb.tbrChCreate)
+        f.btnAppend.PerformClick()
+        Pick(f, "1", "4")
+        f.UsrctlChainID1.txtChainID.Text = "A1"
+        Answer("OK", "Cancel")
+        f.btnApply.PerformClick()
+        Answer("No")
+        f.btnReset.PerformClick()
+        Assert.Equal("Changes were made to the chain would you like to save?", Messages.Last())
+    End Sub
+
+    ' Cancel at the save question when closing keeps the tool open; No then closes it and frees its button.
+    <Fact>
+    Public Sub CancelKeepsCreateChainOpen()
+        Dim tb = OpenToolbox("CC5", Square, {"1:1,2,3"})
+        Dim f = Tool(Of ChCreate)(tb.tbrChCreate)
+        f.btnAppend.PerformClick()
+        Pick(f, "1", "4")
+        Answer("Cancel")
+        f.btnClose.PerformClick()
+        Application.DoEvents()
+        Assert.True(f.Visible)
+        Answer("No")
+        f.btnClose.PerformClick()
+        Application.DoEvents()
+        Assert.False(tb.tbrChCreate.Checked)
+    End Sub
+
     ' Job 2: a line N45E from point 1, 0 to 50; perpendicular to the south side through point 4,
     ' 0 to 20; 30 degrees (turned right from the back direction, west) at point 2, 0 to 10, so
     ' azimuth 300: (-8.6603, +5); east from station 10+50 of ROAD1, 0 to 30.
