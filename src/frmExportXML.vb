@@ -746,6 +746,7 @@ CatchButton2_Click:
         Dim sAlgnTextAttribs As String
         Dim sFirstPnt, sLastPnt, sPntList As String
         Dim sDirection As String
+        Dim bAlgnOpen As Boolean
 
         'Write beginning Points and chains code
         Print(XMLNum, sSP1 & "<CgPoints desc=" & Chr(34) & "SDMS Survey Points" & Chr(34) & ">")
@@ -774,7 +775,7 @@ CatchButton2_Click:
             If i < NumPACac Then                          'Check to see if i+1 record exists in the PACac array (i.e. there is a next line).
                 iACptrEnd = PACacPtr(i + 1) - 1       'Set iACptrEnd which determines the end of the line to 1 line above the next 'AC:' line.  This is critical for making the hierarchical files.
             Else
-                iACptrEnd = PACacPtr(i) - 1
+                iACptrEnd = lNumPAC
             End If
 
             If InStr(sGeom, "AC:PR") > 0 Then               'Check to see if the current line is a 'Project Information' line.
@@ -993,7 +994,8 @@ CatchButton2_Click:
                     PrintLine(XMLNum, " ")
                 End If
                 'Set the End of CgPoints and the Beginning of Chains
-                If sChnName <> "" Then
+                If sChnName <> "" And Not bAlgnOpen Then
+                    bAlgnOpen = True
                     'End CgPoints and Begin Chains Element
                     Print(XMLNum, sSP1 & "</CgPoints>")
                     If Me.chkWhitespace.CheckState >= CheckState.Checked Then
@@ -1134,7 +1136,8 @@ CatchButton2_Click:
                 ' File > Export > PAC writes BG: after the points' CP: line: it closes CgPoints and
                 ' opens Alignments, as a BG: in a point record does.
                 For j = iACptrBeg To iACptrEnd
-                    If InStr(PACData(j), "BG:") > 0 Then
+                    If InStr(PACData(j), "BG:") > 0 And Not bAlgnOpen Then
+                        bAlgnOpen = True
                         iFieldSize = Len(PACData(j)) - 2
                         sChnName = Mid(PACData(j), 4, iFieldSize)
                         Print(XMLNum, sSP1 & "</CgPoints>")

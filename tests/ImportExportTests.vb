@@ -298,6 +298,30 @@ Public Class ImportExportTests
         Assert.Equal({"7", "1 2"}, {chain.Attribute("name").Value, chain.Descendants(ns + "Chain").Single().Value.Trim()})
     End Sub
 
+    ' A PAC whose BG: sits in a point followed by another point, whose points' CP: line has a BG: too, and
+    ' that ends on its chain with no CP: line after it.
+    <Fact>
+    Public Sub TransXMLExportOfAPACWithBGInAPointAndNoClosingCP()
+        Dim main = StartProgram()
+        Dim sJobs = NewProject(main, "XBG")
+        Dim sPac = Path.Combine(sJobs, "XBG.pac"), sXml = Path.Combine(sJobs, "XBG.xml")
+        File.WriteAllLines(sPac, {"AC:PD", "PN:1", "YY:2000.0000", "XX:1000.0000", "ZZ:10.0000", "BG:BEGIN CHAIN LIST",
+                                  "AC:PD", "PN:2", "YY:2000.0000", "XX:1100.0000", "ZZ:11.0000", "CP:12/14/2026 10:00:00", "BG:BEGIN CHAIN LIST", "AC:CH", "FG:7", "PL:1-2", "EG:END CHAIN LIST"})
+        main.mnuFileExportToXML.PerformClick()
+        Dim f = SDMSProcessor.My.MyProject.Forms.frmExportXML
+        f.chkPAC.Checked = True : f.chkConvertPAC.Checked = False : f.txtPACFile.Text = sPac : f.txtXMLFile.Text = sXml
+        WhenShown(Of frmExportXMLHdrInfo)(Sub(h)
+                                               h.cmbUnits.Text = "Imperial" : h.cmbAngUnit.Text = "Decimal Degrees" : h.cmbDirUnit.Text = "Decimal Degrees"
+                                               h.cmdOK.PerformClick()
+                                           End Sub)
+        f.OK.PerformClick()
+        Dim ns As XNamespace = "http://www.landxml.org/schema/LandXML-1.1"
+        Dim x = XDocument.Load(sXml)
+        Assert.Equal(1, x.Descendants(ns + "Alignments").Count())
+        Dim chain = x.Descendants(ns + "Alignment").Single()
+        Assert.Equal({"7", "1 2"}, {chain.Attribute("name").Value, chain.Descendants(ns + "Chain").Single().Value.Trim()})
+    End Sub
+
     ' OBS2EDI_Convert is the program's own code: each field of the .EDI is checked against the .OBS columns.
     <Fact>
     Public Sub ExportEDIFieldByField()
