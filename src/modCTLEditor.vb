@@ -115,7 +115,7 @@ Module modCTLEditor
 
                     'Previous point is a station
                     'Validate the previous point.
-                    bValidLine = CTLEdit_VALID_CTLPoint(0)
+                    bValidLine = CTLEdit_VALID_CTLPoint(ctlForm.dgvCTLPoints.Rows.Count - 1)
 
                     If Not bValidLine Then
                         MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Invalid Control Point")
@@ -261,7 +261,7 @@ Module modCTLEditor
 
         ' The last station has no following AC: to trigger its check.
         If bStationFlagActive Then
-            bValidLine = CTLEdit_VALID_CTLPoint(0)
+            bValidLine = CTLEdit_VALID_CTLPoint(ctlForm.dgvCTLPoints.Rows.Count - 1)
 
             If Not bValidLine Then
                 MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Invalid Control Point")

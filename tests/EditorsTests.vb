@@ -127,6 +127,22 @@ Public Class EditorsTests
         Assert.Null(ctlForm)
     End Sub
 
+    ' Edit > SDMS Control File: a later station without its easting is refused on opening, whether another
+    ' station follows it or it is the last.
+    <Fact>
+    Public Sub SdmsControlFileRefusesLaterStationWithoutEasting()
+        Dim main = StartProgram()
+        Dim sCtl = Path.Combine(OpenNewProject(main, "CVJOB"), "CVJOB.CTL")
+        Dim cp1 = {"AC:PR", "PR:CVJOB", "AC:SS", "PN:CP1", "YC:1", "XC:1", "ZC:1"}
+        File.WriteAllLines(sCtl, cp1.Concat({"AC:SS", "PN:CP2", "YC:2", "ZC:2", "AC:SS", "PN:CP3", "YC:3", "XC:3", "ZC:3"}))
+        main.mnuEditSdmsCon_Click(Nothing, EventArgs.Empty)
+        Assert.Equal("Control Point 'CP2' requires an Easting coordinate.", Messages.Last())
+        File.WriteAllLines(sCtl, cp1.Concat({"AC:SS", "PN:CP3", "YC:3", "ZC:3"}))
+        main.mnuEditSdmsCon_Click(Nothing, EventArgs.Empty)
+        Assert.Equal("Control Point 'CP3' requires an Easting coordinate.", Messages.Last())
+        Assert.True(main.mnuEdit.Enabled)
+    End Sub
+
     ' Edit > EFBP Control File: stations and azimuths read from the fixed columns are written back with the
     ' one-letter azimuth type; a lone azimuth without its To point is refused.
     <Fact>
