@@ -511,7 +511,7 @@ Module modCTLEditor
                         ctlForm.dgvCTLPoints.Rows(ctlForm.dgvCTLPoints.Rows.Count - 1).Cells(ctlForm.dgvCTLPoints.Columns("ElevationErrEst").Index).Value = Trim(Mid(sLine, 62, 8))
                     End If
 
-                    bValidLine = CTLEdit_VALID_CTLPoint(0)
+                    bValidLine = CTLEdit_VALID_CTLPoint(ctlForm.dgvCTLPoints.Rows.Count - 1)
 
                     If Not bValidLine Then
                         MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Invalid Control Point")

@@ -172,6 +172,18 @@ Public Class EditorsTests
         ctlForm.Close()
     End Sub
 
+    ' Edit > EFBP Control File: a second station whose G 02 gives no easting is refused on opening.
+    <Fact>
+    Public Sub EfbpControlFileRefusesLaterStationWithoutEasting()
+        Dim main = StartProgram()
+        Dim sFolder = OpenNewProject(main, "CEJOB")
+        Dim g02 = "G 02 " & "2000.5000".PadLeft(13) & "5000.1234".PadLeft(13) & " " & "100.250".PadLeft(10)
+        File.WriteAllLines(Path.Combine(sFolder, "CEJOB.CCC"), {"G 00 CEJOB", "G 01 CP1", g02, "G 01 CP2", "G 02 " & Space(13) & "5000.1234".PadLeft(13)})
+        main.mnuEditCTL_Click(Nothing, EventArgs.Empty)
+        Assert.Equal("Control Point 'CP2' requires an Easting coordinate.", Messages.Last())
+        Assert.True(main.mnuEdit.Enabled)
+    End Sub
+
     ' Edit > EFBP Control File: a lone station is plotted in the middle of the box, and an azimuth deleted
     ' from its grid's menu is an edit that closing (Yes) saves.
     <Fact>
