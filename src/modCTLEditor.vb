@@ -1118,12 +1118,12 @@ Module modCTLEditor
 
                 bReadFiles = CTLEdit_READ_SDMSCTL(gsJobPath & gsTempJob & ".CTL")
 
-                ' On failure the Edit menu is turned back on here, just as
-                ' CTLEdit_UNLOAD_CTLEditor does on a normal close. Rows added by the partial read
-                ' remain in the grid.
+                ' On failure CTLEdit_UNLOAD_CTLEditor runs, as on a normal close without changes: the
+                ' Edit menu is turned back on, and the form with the partial read's rows and the
+                ' header read so far are dropped, so the next open starts afresh.
                 If Not bReadFiles Then
                     CTLEdit_SHOW_CTLEditor = False
-                    View.mnuEdit.Enabled = True
+                    CTLEdit_UNLOAD_CTLEditor(False)
 
                     Exit Function
                 End If
@@ -1139,7 +1139,7 @@ Module modCTLEditor
 
                 If Not bReadFiles Then
                     CTLEdit_SHOW_CTLEditor = False
-                    View.mnuEdit.Enabled = True
+                    CTLEdit_UNLOAD_CTLEditor(False)
 
                     Exit Function
                 End If

@@ -143,6 +143,22 @@ Public Class EditorsTests
         Assert.True(main.mnuEdit.Enabled)
     End Sub
 
+    ' Edit > SDMS Control File opened again after a refused file shows only the file now there.
+    <Fact>
+    Public Sub SdmsControlFileOpenedAgainAfterRefusalShowsOnlyTheNewFile()
+        Dim main = StartProgram()
+        Dim sCtl = Path.Combine(OpenNewProject(main, "CRJOB"), "CRJOB.CTL")
+        File.WriteAllLines(sCtl, {"AC:PR", "PR:CRJOB", "AC:SS", "PN:CP1"})
+        main.mnuEditSdmsCon_Click(Nothing, EventArgs.Empty)
+        Assert.Equal("Control Point 'CP1' has no valid coordinates.", Messages.Last())
+        File.WriteAllLines(sCtl, {"AC:PR", "PR:CRJOB", "AC:SS", "PN:CP1", "ZC:1"})
+        main.mnuEditSdmsCon_Click(Nothing, EventArgs.Empty)
+        Assert.Equal(1, ctlForm.dgvCTLPoints.Rows.Count)
+        Assert.Equal("AC:PR" & vbCrLf & "PR:CRJOB", ctlForm.txtCTLEditSDMSHeader.Text)
+        Answer()
+        ctlForm.Close()
+    End Sub
+
     ' Edit > EFBP Control File: stations and azimuths read from the fixed columns are written back with the
     ' one-letter azimuth type; a lone azimuth without its To point is refused.
     <Fact>
