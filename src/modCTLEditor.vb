@@ -959,12 +959,6 @@ Module modCTLEditor
 
             Next iHeaderIndex
 
-        Else
-
-            PrintLine(iCTLFileNum, "AC:PR")
-            PrintLine(iCTLFileNum, "PR:" & gsTempJob)
-
-
         End If
 
         ' Tags missing from the header are appended only when a value was passed in.

@@ -159,6 +159,20 @@ Public Class EditorsTests
         ctlForm.Close()
     End Sub
 
+    ' Edit > SDMS Control File without a project record: the file saved has one project record.
+    <Fact>
+    Public Sub SdmsControlFileWithoutHeaderIsSavedWithOneProjectRecord()
+        Dim main = StartProgram()
+        Dim sCtl = Path.Combine(OpenNewProject(main, "CPJOB"), "CPJOB.CTL")
+        File.WriteAllLines(sCtl, {"AC:SS", "PN:CP1", "YC:1", "XC:1", "ZC:1"})
+        main.mnuEditSdmsCon_Click(Nothing, EventArgs.Empty)
+        Answer()
+        ctlForm.cmdCTLEditOK.PerformClick()
+        Assert.Equal(1, File.ReadAllLines(sCtl).Count(Function(l) l = "AC:PR"))
+        Answer()
+        ctlForm.Close()
+    End Sub
+
     ' Edit > EFBP Control File: stations and azimuths read from the fixed columns are written back with the
     ' one-letter azimuth type; a lone azimuth without its To point is refused.
     <Fact>
