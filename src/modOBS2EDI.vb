@@ -214,10 +214,10 @@ Module modOBS2EDI
                     Case "C"
                         MsgBox("This function does not support calibration records.", vbOKOnly + vbExclamation, "Calibration Unsupported")
                     Case "S"
-                        ' An S record after observations closes the previous setup's inclusive
-                        ' range at the last observation index. Inside an offset chain or taping
-                        ' series bNewRep is False and the range is left open.
-                        If strPrevInputLine = "Observation" And bNewRep = True Then aSetups(lngSetupNum - 1).intObsEnd = lngObsNum - 1
+                        ' Every S record closes the last setup's inclusive range at the last
+                        ' observation index, also after chain records or an empty setup. Inside an
+                        ' offset chain or taping series bNewRep is False and the range is left open.
+                        If lngSetupNum > 0 And bNewRep = True Then aSetups(lngSetupNum - 1).intObsEnd = lngObsNum - 1
                         strSection = "Setup"
                         Select Case VB.Mid(strInputLine, 3, 2)
                             Case "00"
@@ -226,6 +226,7 @@ Module modOBS2EDI
                                     aSetups(lngSetupNum).strStation = Trim(VB.Mid(strInputLine, 6, 8))
                                     aSetups(lngSetupNum).strGeometry = VB.Mid(strInputLine, 32, 1)
                                     aSetups(lngSetupNum).strFeature = Trim(VB.Mid(strInputLine, 37))
+                                    aSetups(lngSetupNum).intObsStart = lngObsNum
                                     ' A "D" in column 2 marks a deleted setup. DL:ST is written
                                     ' after its observations.
                                     If VB.Mid(strInputLine, 2, 1) = "D" Then aSetups(lngSetupNum).bDeleted = True
@@ -261,9 +262,10 @@ Module modOBS2EDI
                         ' taping series. Their O records go into those structures and never become
                         ' observations.
                         If bNewRep = True Then
-                            ' The range starts at the first O record after a setup. A leading O 00
-                            ' or remark does not advance lngObsNum, so this is the index the first
-                            ' measurement gets.
+                            ' The range starts at the new setup's S 00, so a setup with no
+                            ' observations stays empty, and again at the first O record after a
+                            ' setup. A leading O 00 or remark does not advance lngObsNum, so this is
+                            ' the index the first measurement gets.
                             If strSection = "Setup" Then aSetups(lngSetupNum - 1).intObsStart = lngObsNum
                             strSection = "Observation"
                             ReDim Preserve aObservations(lngObsNum)

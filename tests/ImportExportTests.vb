@@ -348,6 +348,23 @@ Public Class ImportExportTests
         Assert.Equal("SDMS Edited Project File (.EDI) '" & sOut & "' created.", Messages.Last())
     End Sub
 
+    ' Each setup gets its own observations only: 200 is followed by a chain, 300 and 500 have none.
+    <Fact>
+    Public Sub ExportEDIKeepsObservationsUnderTheirSetup()
+        Dim main = StartProgram()
+        Dim sJobs = NewProject(main, "EDS")
+        Dim sObs = Rec("O 01", 6, "10:16:00", 15, "1.800", 33, " 1", 36, "D", 38, "123", 42, "04", 45, "05.6", 50, " 90", 54, "10", 57, "20.0", 62, "  150.123", 72, "S")
+        File.WriteAllLines(Path.Combine(sJobs, "EDS", "EDS.OBS"), {"H 00 TEST", Rec("S 00", 6, "100"), Rec("O 00", 6, "101"), sObs,
+            Rec("S 00", 6, "200"), Rec("O 00", 6, "201"), sObs, Rec("F 00", 6, "C1"), Rec("F 01", 6, "100,101"), Rec("F 99", 6, "FIGURE NUMBER 12"),
+            Rec("S 00", 6, "300"), Rec("S 00", 6, "400"), Rec("O 00", 6, "401"), sObs, Rec("S 00", 6, "500")})
+        main.mnuFileExportEDI.PerformClick()
+        Pump(10)
+        Dim f = SDMSProcessor.My.MyProject.Forms.frmExport
+        f.txtFiletoCreateorUpdate.Text = Path.Combine(sJobs, "EDS.EDI")
+        f.cmdExportOK.PerformClick()
+        Assert.Equal({"PN:100", "PN:101", "PN:200", "PN:201", "PN:300", "PN:400", "PN:401", "PN:500"}, File.ReadAllLines(Path.Combine(sJobs, "EDS.EDI")).Where(Function(l) l.StartsWith("PN:")))
+    End Sub
+
     ' CAL and the hidden Points File items (NEZ, NEZ with FE/PD) go through frmExport to SDMSOUT, TONEZ
     ' and TONEZD; DXF writes DXFEFBP.job for DXFEFBP. The stand-ins write empty result files.
     <Fact>
