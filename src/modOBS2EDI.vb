@@ -13,7 +13,7 @@ Module modOBS2EDI
     Private aSetups() As Setup
     Private aObservations() As Observation
     Private aChains() As Chain
-    Private aParallelChains() As ParallelChain
+    Private aParallelChains(0) As ParallelChain
     Private aTapingActivity() As TapingActivity
 
     Private Enum ObservationTypes

@@ -365,6 +365,26 @@ Public Class ImportExportTests
         Assert.Equal({"PN:100", "PN:101", "PN:200", "PN:201", "PN:300", "PN:400", "PN:401", "PN:500"}, File.ReadAllLines(Path.Combine(sJobs, "EDS.EDI")).Where(Function(l) l.StartsWith("PN:")))
     End Sub
 
+    ' A chain comment with OFFSET is checked against the offset chains, which the first conversion
+    ' since the program started has none of yet.
+    <Fact>
+    Public Sub ExportEDIOffsetCommentOnFirstConversion()
+        Dim main = StartProgram()
+        Dim sJobs = NewProject(main, "EDO")
+        File.WriteAllLines(Path.Combine(sJobs, "EDO", "EDO.OBS"), {"H 00 TEST", Rec("S 00", 6, "100"),
+            Rec("F 00", 6, "C1"), Rec("F 01", 6, "100,101"), Rec("F 99", 6, "CURB OFFSET 2"), Rec("F 99", 6, "FIGURE NUMBER 12")})
+        ' The conversion's lists as the program starts them.
+        Dim m = GetType(View).Assembly.GetType("SDMSProcessor.modOBS2EDI")
+        For Each fld In m.GetFields(BindingFlags.NonPublic Or BindingFlags.Static) : fld.SetValue(Nothing, Nothing) : Next
+        m.TypeInitializer?.Invoke(Nothing, Nothing)
+        main.mnuFileExportEDI.PerformClick()
+        Pump(10)
+        Dim f = SDMSProcessor.My.MyProject.Forms.frmExport
+        f.txtFiletoCreateorUpdate.Text = Path.Combine(sJobs, "EDO.EDI")
+        f.cmdExportOK.PerformClick()
+        Assert.Equal({"AC:CH", "CURB OFFSET 2", "FG:12", "PL:100,101"}, File.ReadAllLines(Path.Combine(sJobs, "EDO.EDI")).Skip(7))
+    End Sub
+
     ' CAL and the hidden Points File items (NEZ, NEZ with FE/PD) go through frmExport to SDMSOUT, TONEZ
     ' and TONEZD; DXF writes DXFEFBP.job for DXFEFBP. The stand-ins write empty result files.
     <Fact>
