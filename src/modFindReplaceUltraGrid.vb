@@ -66,6 +66,8 @@ Module modFindReplaceUltraGrid
         ' With bMatchWord the whole cell value must equal the search text. With bMatchCase off,
         ' both sides are upper-cased first.
         If bMatchWord Then
+            ' A hit here is the whole cell, so FRUG_Replace splices from its first character.
+            iPos = 1
             ' The scan resumes at the shared Module1.iRow, which advances once per row checked and
             ' once more past a hit. Starting at 0 with a hit in row 2 leaves it at 3, so the next
             ' call begins after the hit.
