@@ -149,9 +149,10 @@ MakeReplacement_Error:
 
         'Presumably caller has already opened the file.
         'Start search at beginning
+        Module1.iRow = 0
         bHit = True
-        ' Each pass searches from Module1.iRow onward, not from row 0, and the loop stops at the
-        ' first call returning False.
+        ' Each pass searches on from the row after the last hit, and the loop stops at the first
+        ' call returning False.
         While bHit = True
             bHit = FRUG_Replace(sReplaceString, sSearchString, bMatchCase, bMatchWord)
             If bHit = True Then iCount = iCount + 1

@@ -297,6 +297,29 @@ Public Class EditorsTests
         ctlForm.Close()
     End Sub
 
+    ' Replace All after Find Next also replaces in the rows above the one found.
+    <Fact>
+    Public Sub ControlGridReplaceAllAfterFindNextStartsAtFirstRow()
+        Dim main = StartProgram()
+        Dim sFolder = OpenNewProject(main, "FAJOB")
+        File.WriteAllLines(Path.Combine(sFolder, "FAJOB.CTL"), {"AC:PR", "PR:FAJOB", "AC:SS", "PN:CP1", "YC:1", "XC:1", "ZC:1", "AC:SS", "PN:CP2", "YC:2", "XC:2", "ZC:2"})
+        main.mnuEditSdmsCon_Click(Nothing, EventArgs.Empty)
+        Dim grid = ctlForm.dgvCTLPoints
+        GetType(frmCTLEditor).GetMethod("dgvCTLPoints_ColumnHeaderMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctlForm, {grid, New DataGridViewCellMouseEventArgs(0, -1, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))})
+        ctlForm.mnuReplaceFields.PerformClick()
+        Dim fr = FindReplaceForm()
+        fr.txtFRFind.Text = "CP2"
+        fr.txtFRReplace.Text = "BM"
+        fr.cmdFRFind.PerformClick()
+        fr.txtFRFind.Text = "CP"
+        Answer()
+        fr.cmdFRReplaceAll.PerformClick()
+        Assert.Equal({"BM1", "BM2"}, grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)).ToArray())
+        fr.Close()
+        Answer()
+        ctlForm.Close()
+    End Sub
+
     ' Edit > SDMS Feature Table stays behind its password; behind it, frmFeatureEditor adds, edits and
     ' deletes a chain feature in sdmsfeat.ini.
     <Fact>
