@@ -70,7 +70,7 @@ Public Class AlphaEdit
             dgvProfile.Rows(e.RowIndex).Cells(1).Value = nNumber
         End If
 
-        'Check to see if the point ID already exists in the database:
+        'Check to see if the point or chain ID already exists in the database:
         If dgvProfile.SelectedCells(0).ColumnIndex = 1 Then
             ' The prefix and the number together must fit in 8 characters. For example, "AB" with
             ' 123456 gives "AB123456" (8, accepted), but "AB" with 1234567 gives 9 characters, so
@@ -83,8 +83,8 @@ Public Class AlphaEdit
             Else
                 ' An index above zero counts as taken. If the user picks Cancel, the typed number
                 ' stays.
-                If Module1.FindPointIndex(strID) > 0 Then
-                    If MsgBox("Point with this number already exists.  Select OK to Find the next available number.", vbOKCancel) = MsgBoxResult.Ok Then
+                If If(strType = "Chains", Module1.FindChainIndex(strID), Module1.FindPointIndex(strID)) > 0 Then
+                    If MsgBox(If(strType = "Chains", "Chain", "Point") & " with this number already exists.  Select OK to Find the next available number.", vbOKCancel) = MsgBoxResult.Ok Then
                         dgvProfile.Rows(e.RowIndex).Cells(1).Value = modSettings.FindNextAlphaNumber(strType, strPrefix, nNumber)
                     End If
                 End If

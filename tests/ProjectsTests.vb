@@ -380,6 +380,7 @@ Public Class ProjectsTests
 
     ' A chain ID profile with CH from 1 (Tools > Options, no project open), chosen for project ALC, whose
     ' next chain is set to CH4 (Edit > Alphanumeric Chain IDs): closed and opened again, it goes on at CH4.
+    ' CH3, a chain of the project, is taken: typed there, OK moves it on to CH4.
     <Fact>
     Public Sub AlphanumericChainNumberIsKeptWhenReopened()
         Dim main = StartProgram()
@@ -405,14 +406,24 @@ Public Class ProjectsTests
             fs.txtOptionsFolderLocation.Text = theProcessorSettings.JobsFolder
         Next
         fs.cmdOptionsOK.PerformClick()
+        CreateNewChain("CH3", "", "1,2", "", False)
+        Messages.Clear()
+        Dim oMoved As Object = Nothing
         WhenShown(Of AlphaEdit)(Sub(f)
                                     f.dgvProfile.CurrentCell = f.dgvProfile.Rows(0).Cells(1)
+                                    f.dgvProfile.BeginEdit(True)
+                                    f.dgvProfile.EditingControl.Text = "3"
+                                    Answer("OK")
+                                    f.dgvProfile.EndEdit()
+                                    oMoved = f.dgvProfile.Rows(0).Cells(1).Value
                                     f.dgvProfile.BeginEdit(True)
                                     f.dgvProfile.EditingControl.Text = "4"
                                     f.dgvProfile.EndEdit()
                                     f.btnOK.PerformClick()
                                 End Sub)
         main.AlphanumericChainIDsToolStripMenuItem.PerformClick()
+        Assert.Equal({"Chain with this number already exists.  Select OK to Find the next available number."}, Messages)
+        Assert.Equal(4, CInt(oMoved))
         Answer("Yes")
         main.mnuProjectClose.PerformClick()
         OpenProject("ALC")
