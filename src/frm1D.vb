@@ -159,9 +159,12 @@ Friend Class frm1D
 	Private Sub txtStadiaConstant_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtStadiaConstant.Leave
 		If Not IsNumeric(txtStadiaConstant.Text) Then
 			Call msgboxerror(txtStadiaConstant, "Stadia Constant", 0.0010!, 100000!)
+			txtStadiaConstant.Text = CStr(100)
 		ElseIf (CDbl(txtStadiaConstant.Text) < 0.001) Or (CDbl(txtStadiaConstant.Text) > 100000) Then 
 			Call msgboxerror(txtStadiaConstant, "Stadia Constant", 0.0010!, 100000!)
+			txtStadiaConstant.Text = CStr(100)
 		End If
+		' A rejected entry falls back to 100.000 before rounding to 3 decimals.
 		txtStadiaConstant.Text = Format(RoundNumber(txtStadiaConstant.Text, 3), "0.000")
 	End Sub
 	
