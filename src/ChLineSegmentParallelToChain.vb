@@ -455,9 +455,10 @@ Public Class ChLineSegmentParallelToChain
             sel = SelectedElementOf(m)
             For lCtr = 0 To sel.Count - 1
                 If (UsrctlOffsetGrp1.UsrctlRefPointXY1.chkDigitizeActive.Checked = True) Then
-                    ' Y1 fills Northing and X1 fills Easting, each at four decimal places.
-                    UsrctlOffsetGrp1.UsrctlRefPointXY1.txtNorthing.Text = Format(Val(sel.Y1(lCtr)), "0.0000")    'String Line Offset
-                    UsrctlOffsetGrp1.UsrctlRefPointXY1.txtEasting.Text = Format(Val(sel.X1(lCtr)), "0.0000")       'String Station Pt 1
+                    ' Y1 fills Northing and X1 fills Easting, each at four decimal places with a '.', as
+                    ' btnApply reads them with Val.
+                    UsrctlOffsetGrp1.UsrctlRefPointXY1.txtNorthing.Text = Val(sel.Y1(lCtr)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)    'String Line Offset
+                    UsrctlOffsetGrp1.UsrctlRefPointXY1.txtEasting.Text = Val(sel.X1(lCtr)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)       'String Station Pt 1
                 End If
             Next lCtr
         End If
