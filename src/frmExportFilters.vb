@@ -44,7 +44,7 @@ Public Class frmExportFilters
 
             ' The key is opened read-only. If it is missing, the built-in defaults below are used:
             ' a comma delimiter, fields in column order, and all fields written.
-            regKey = Registry.LocalMachine.OpenSubKey("Software\SDMS Processor\Export Delimited", False)
+            regKey = Registry.CurrentUser.OpenSubKey("Software\SDMS Processor\Export Delimited", False)
 
             If regKey Is Nothing Then
                 'Substitute application defaults because defaults were not found in Registry.
@@ -89,12 +89,13 @@ Public Class frmExportFilters
 
             Dim regKey As RegistryKey
 
-            ' Writing under LocalMachine needs write access to that hive. Any exception here
-            ' reaches the OK handler uncaught, so the export does not run.
-            regKey = Registry.LocalMachine.OpenSubKey("Software\SDMS Processor\Export Delimited", True)
+            ' The settings are kept under CurrentUser, which a standard user may write (LocalMachine
+            ' needs an administrator). Any exception here reaches the OK handler uncaught, so the
+            ' export does not run.
+            regKey = Registry.CurrentUser.OpenSubKey("Software\SDMS Processor\Export Delimited", True)
             If regKey Is Nothing Then
                 'If key does not exist, create it.
-                regKey = Registry.LocalMachine.CreateSubKey("Software\SDMS Processor\Export Delimited", RegistryKeyPermissionCheck.ReadWriteSubTree)
+                regKey = Registry.CurrentUser.CreateSubKey("Software\SDMS Processor\Export Delimited", RegistryKeyPermissionCheck.ReadWriteSubTree)
             End If
 
             With regKey

@@ -1661,7 +1661,7 @@ Public Module modExportFilters
         EXPORT_WRITE_Delimited = False
 
         ' Open the Del settings registry key.
-        regkey = Registry.LocalMachine.OpenSubKey("Software\SDMS Processor\Export Delimited", False)
+        regkey = Registry.CurrentUser.OpenSubKey("Software\SDMS Processor\Export Delimited", False)
         If regkey Is Nothing Then
             MessageBox.Show("Delimited file settings could not be retrieved.", "Delimite File Settings Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             EXPORT_WRITE_Delimited = False

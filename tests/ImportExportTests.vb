@@ -462,6 +462,28 @@ Public Class ImportExportTests
         Assert.Equal({"1,1000.0000,2000.0000,10.0000,,", "3,1100.0000,2100.0000,12.0000,,"}, File.ReadAllLines(Path.Combine(sJobs, "mnuFileExportDelimited")))
     End Sub
 
+    ' The delimited settings are kept in the user's own hive, which a standard user may write (the
+    ' machine's he may not, and the export stopped there), and the export reads them back from it.
+    <Fact>
+    Public Sub DelimitedExportKeepsItsSettingsForTheUser()
+        Dim main = StartProgram()
+        Dim sJobs = NewProject(main, "DLU")
+        Dim sOut = Path.Combine(sJobs, "DLU.txt")
+        WhenShown(Of frmExportFilters)(Sub(x)
+                                           x.txtExportFiltersFile.Text = sOut
+                                           x.txtExportFiltersDelimiter.Text = ";"
+                                           x.cmdExportFiltersOK.PerformClick()
+                                       End Sub)
+        Try
+            main.mnuFileExportDelimited.PerformClick()
+            Assert.Equal({"1;1000.0000;2000.0000;10.0000;;"}, File.ReadAllLines(sOut))
+            Assert.Equal(";", Registry.CurrentUser.OpenSubKey("Software\SDMS Processor\Export Delimited").GetValue("Delimiter"))
+        Finally
+            ' The next delimited export starts from the defaults again.
+            Registry.CurrentUser.DeleteSubKeyTree("Software\SDMS Processor\Export Delimited", False)
+        End Try
+    End Sub
+
     ' A Tag filter that erases a point's first optional tag leaves no empty line in the PAC file.
     <Fact>
     Public Sub ExportPACWithATagFilterOnTheFirstOptionalTag()
