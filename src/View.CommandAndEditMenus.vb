@@ -106,10 +106,10 @@ Partial Public Class View
 		'The e (FormClosingEventArgs) parameter exposes the CloseReason enum.
 		
 		'Write the values to the registry.
-		Dim regkey As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\SDMS Processor\Defaults", True)
+		Dim regkey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\SDMS Processor\Defaults", True)
 		If regkey Is Nothing Then
 			' User doesn't have the registry entry, so create it.
-			regkey = Registry.LocalMachine.CreateSubKey("Software\SDMS Processor\Defaults", Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree)
+			regkey = Registry.CurrentUser.CreateSubKey("Software\SDMS Processor\Defaults", Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree)
 		End If
 		regkey.SetValue("ShortcutsVisible", mnuViewShortcuts.Checked.ToString)
 		' Set the position only if the form is visible.
@@ -133,7 +133,7 @@ Partial Public Class View
 		Dim i As Integer
 		
 		'Get the values from the registry.
-		Dim regkey As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\SDMS Processor\Defaults", False)
+		Dim regkey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\SDMS Processor\Defaults", False)
 		
 		If Not regkey Is Nothing Then ' Registry entry exists.
 			' Boolean.ToString writes "True" or "False" in View_FormClosing, so this string

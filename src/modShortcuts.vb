@@ -35,7 +35,7 @@ Module modShortcuts
         Dim hSubkey As RegistryKey
         
         ' get Shortcuts key
-        hKey = Registry.LocalMachine.OpenSubKey("Software\SDMS Processor\Shortcuts", False)
+        hKey = Registry.CurrentUser.OpenSubKey("Software\SDMS Processor\Shortcuts", False)
         
         ' With no stored shortcuts key, aSDMSShortcuts keeps whatever it held before.
         If hKey Is Nothing Then
@@ -80,18 +80,18 @@ Module modShortcuts
         Dim i As Integer
         
         ' get the key
-        hKey = Registry.LocalMachine.OpenSubKey("Software\SDMS Processor\Shortcuts", True)
+        hKey = Registry.CurrentUser.OpenSubKey("Software\SDMS Processor\Shortcuts", True)
         
         If hKey Is Nothing Then
             ' The first save creates the key.
-            hKey = Registry.LocalMachine.CreateSubKey("Software\SDMS Processor\Shortcuts", RegistryKeyPermissionCheck.ReadWriteSubTree)
+            hKey = Registry.CurrentUser.CreateSubKey("Software\SDMS Processor\Shortcuts", RegistryKeyPermissionCheck.ReadWriteSubTree)
         Else
             ' erase old key
             hKey.Close()
-            Registry.LocalMachine.DeleteSubKeyTree("Software\SDMS Processor\Shortcuts")
+            Registry.CurrentUser.DeleteSubKeyTree("Software\SDMS Processor\Shortcuts")
             
             ' and create it again
-            hSubkey = Registry.LocalMachine.OpenSubKey("Software\SDMS Processor\", True)
+            hSubkey = Registry.CurrentUser.OpenSubKey("Software\SDMS Processor\", True)
             hKey = hSubkey.CreateSubKey("Shortcuts")
             hSubkey.Close()
         End If

@@ -13,14 +13,14 @@ Public Class StartTests
         SDMSProcessor.My.MyProject.Forms.View = Nothing
         Dim sDb = Path.Combine(Path.GetDirectoryName(GetType(View).Assembly.Location), "sdmsp.mdb")
         File.Delete(sDb)
-        Registry.LocalMachine.DeleteSubKeyTree("Software\SDMS Processor\Defaults", False)
+        Registry.CurrentUser.DeleteSubKeyTree("Software\SDMS Processor\Defaults", False)
         Dim main = StartProgram()
         Assert.True(File.Exists(sDb))
         Assert.Equal("SDMS Processor", theProcessorSettings.ProfileName)
         Assert.Equal("SDMS Processor", getSettingsProfile("SDMS Processor").ProfileName)
         Assert.False(main.mnuProjectClose.Enabled)
         GetType(Form).GetMethod("OnFormClosing", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(main, {New FormClosingEventArgs(CloseReason.UserClosing, False)})
-        Assert.Equal("False", Registry.LocalMachine.OpenSubKey("Software\SDMS Processor\Defaults").GetValue("ShortcutsVisible"))
+        Assert.Equal("False", Registry.CurrentUser.OpenSubKey("Software\SDMS Processor\Defaults").GetValue("ShortcutsVisible"))
     End Sub
 
 End Class

@@ -352,7 +352,7 @@ Public Class ViewsTests
         Assert.False(main.StatusBar1.Visible)
         main.mnuOptionsStatus.PerformClick()
         Assert.True(main.tbrTool.Visible And main.StatusBar1.Visible)
-        Registry.LocalMachine.DeleteSubKeyTree("Software\SDMS Processor\Shortcuts", False)
+        Registry.CurrentUser.DeleteSubKeyTree("Software\SDMS Processor\Shortcuts", False)
         aSDMSShortcuts = Nothing
         Dim outFile = Path.Combine(theProcessorSettings.JobsFolder, "VW", "shortcut.txt")
         main.mnuViewShortcuts.PerformClick() : Pump()
@@ -365,7 +365,7 @@ Public Class ViewsTests
                                             f.cmdSCutEditOK.PerformClick()
                                         End Sub)
         bar.cmdShortcutEditor.PerformClick() : Pump()
-        Assert.Equal("/bin/sh", Registry.LocalMachine.OpenSubKey("Software\SDMS Processor\Shortcuts\0").GetValue("Program"))
+        Assert.Equal("/bin/sh", Registry.CurrentUser.OpenSubKey("Software\SDMS Processor\Shortcuts\0").GetValue("Program"))
         bar.Controls.OfType(Of Button)().Single(Function(b) b.Text = "Echo").PerformClick()
         For i = 1 To 50
             If File.Exists(outFile) Then Exit For
@@ -380,7 +380,7 @@ Public Class ViewsTests
     <Fact>
     Public Sub ShortcutEditorOkWithNoShortcuts()
         Dim main = StartProgram()
-        Registry.LocalMachine.DeleteSubKeyTree("Software\SDMS Processor\Shortcuts", False)
+        Registry.CurrentUser.DeleteSubKeyTree("Software\SDMS Processor\Shortcuts", False)
         aSDMSShortcuts = Nothing
         SDMSProcessor.My.MyProject.Forms.frmShortcutEditor = Nothing
         main.mnuViewShortcuts.PerformClick() : Pump()
