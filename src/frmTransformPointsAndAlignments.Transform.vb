@@ -592,10 +592,11 @@ Partial Public Class frmTransformPointsAndAlignments
 		' Points already in sPointInput are dropped from the new list before it is checked.
 		Call CheckForDuplicatePoints(PointInputArray, NewPointInputArray)
 		
+		sPointInputOutput = ""
 		For Ndx = 0 To UBound(NewPointInputArray)
 			PointIndex = FindPointIndex(NewPointInputArray(Ndx))
 			If PointIndex > 0 Then
-				If Ndx = 0 Then
+				If sPointInputOutput = "" Then
 					sPointInputOutput = NewPointInputArray(Ndx)
 				Else
 					sPointInputOutput = sPointInputOutput & "," & NewPointInputArray(Ndx)

@@ -205,6 +205,28 @@ Public Class CogoCalcsTests
         Assert.Equal({100.0, 50.0, 50.0, 95.0}, {"1", "2", "3", "4"}.Select(Function(p) gfXYZElevation(FindPointIndex(p))))
     End Sub
 
+    ' By Point Name "9" (no such point), then By Feature DEFAULT and Append: 9 is reported excluded and the
+    ' list holds the feature's points 1 to 4 alone.
+    <Fact>
+    Public Sub AppendByFeatureDropsUnknownFirstPoint()
+        Dim t = Tool(Of frmTransformPointsAndAlignments)(Calcs().trnfrmPointsAndAlignments)
+        Dim sOld = sSDMSFileName
+        Try
+            sSDMSFileName = gsJobPath & "feat.ini"
+            File.WriteAllLines(sSDMSFileName, {"[DEFAULT P]"})
+            t.cmbPoints.Text = "By Point Name"
+            t.txtPoints.Text = "9"
+            t.cmbPoints.Text = "By Feature"
+            t.cmbFeature.SelectedIndex = 1
+            Answer()
+            t.btnAppend.PerformClick()
+            Assert.Equal("Point ID '9' was not found - this point is excluded from the list.    ", Messages.Last())
+            Assert.Equal("1,2,3,4", t.txtPoints.Text)
+        Finally
+            sSDMSFileName = sOld
+        End Try
+    End Sub
+
     ' Custom: origin point 1 onto (1100,2100), turned 90° clockwise, scaled 2: 2 (30,40 from 1)
     ' goes to 1100 + 80, 2100 - 60. ROAD's begin station is a length: 10+00 scales to 20+00, with
     ' no shift or turn.
