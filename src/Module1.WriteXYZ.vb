@@ -65,7 +65,7 @@ Partial Module Module1
                 If Trim(gsXYZFE(Index)).ToUpper = "DEFAULT" Then
                     ' Each Space() width is a column limit: names over 26 characters, GM over 1,
                     ' FE over 8 or a description over 16 give a negative count, which raises an
-                    ' error and ends the write at L0.
+                    ' error that ends the write at L0 and is passed on to the caller.
                     sTemp = "G 01 " & gsXYZName(Index) & Space(26 - Len(gsXYZName(Index))) & Space(1 - Len(gsXYZGM(Index))) & gsXYZGM(Index) & " " & gsXYZAttrib(Index) & gsXYZZone & " " & Space(8) & Space(17 - Len(sProject)) & sProject & gsXYZStatePlane & " " & gsXYZHorzDatum & gsXYZCoordUnits & gsXYZVertDatum
                 Else
                     sTemp = "G 01 " & gsXYZName(Index) & Space(26 - Len(gsXYZName(Index))) & Space(1 - Len(gsXYZGM(Index))) & gsXYZGM(Index) & " " & gsXYZAttrib(Index) & gsXYZZone & " " & gsXYZFE(Index) & Space(8 - Len(gsXYZFE(Index))) & Space(17 - Len(sProject)) & sProject & gsXYZStatePlane & " " & gsXYZHorzDatum & gsXYZCoordUnits & gsXYZVertDatum
@@ -109,11 +109,14 @@ Partial Module Module1
                 PrintLine(iComp, sTemp)
             End If
         Next Index
-' Any error comes here, and both files are closed with whatever lines were already written.
+' Any error comes here, and both files are closed with whatever lines were already written; the
+' error is then passed on to the caller.
 L0:
+        Dim exWrite As Exception = Err.GetException()
         If iComp = 0 Then FileClose(iobTempJobFile)
         If iobSearchFile > 0 Then FileClose(iobSearchFile)
         FileClose(iComp)
+        If exWrite IsNot Nothing Then Throw exWrite
     End Sub
 
 End Module

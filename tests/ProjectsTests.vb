@@ -274,6 +274,21 @@ Public Class ProjectsTests
         main.mnuProjectClose.PerformClick()
     End Sub
 
+    ' File > Save OBS/XYZ of a point whose name is past the 26-character column: the error reaches the save,
+    ' which neither says the files were saved nor drops the pending edit.
+    <Fact>
+    Public Sub SaveOfOverlongPointNameIsNotReportedSaved()
+        Dim main = OpenNew("LNG")
+        AddPoint("NORTHWESTPROPERTYCORNERPIN1", "P", 1200, 2200, 13, "", True, "")
+        Dim nShown = Messages.Count
+        Answer()
+        Assert.ThrowsAny(Of Exception)(Sub() main.mnuFileSaveOBSXYZ.PerformClick())
+        Assert.Equal(nShown, Messages.Count)
+        Assert.True(gbSaveXYZFile)
+        Answer("Yes", "No")
+        main.mnuProjectClose.PerformClick()
+    End Sub
+
     ' Toolbar EditUndo and Edit > Undo take back the last two added points, in turn, and redraw View 1.
     <Fact>
     Public Sub UndoTakesBackLastEdits()
