@@ -241,14 +241,14 @@ Public Class CalcAngleBetween3Pts
                     ' Only the first control in order 1, 2, 3 with digitizing checked is filled;
                     ' with several elements, the last one wins.
                     If UsrctlRefPointXY1.chkDigitizeActive.Checked Then
-                        UsrctlRefPointXY1.txtNorthing.Text = Format((Val(b.Y1(i))), "0.0000")
-                        UsrctlRefPointXY1.txtEasting.Text = Format((Val(b.X1(i))), "0.0000")
+                        UsrctlRefPointXY1.txtNorthing.Text = Val(b.Y1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                        UsrctlRefPointXY1.txtEasting.Text = Val(b.X1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                     ElseIf UsrctlRefPointXY2.chkDigitizeActive.Checked Then
-                        UsrctlRefPointXY2.txtNorthing.Text = Format((Val(b.Y1(i))), "0.0000")
-                        UsrctlRefPointXY2.txtEasting.Text = Format((Val(b.X1(i))), "0.0000")
+                        UsrctlRefPointXY2.txtNorthing.Text = Val(b.Y1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                        UsrctlRefPointXY2.txtEasting.Text = Val(b.X1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                     ElseIf UsrctlRefPointXY3.chkDigitizeActive.Checked Then
-                        UsrctlRefPointXY3.txtNorthing.Text = Format((Val(b.Y1(i))), "0.0000")
-                        UsrctlRefPointXY3.txtEasting.Text = Format((Val(b.X1(i))), "0.0000")
+                        UsrctlRefPointXY3.txtNorthing.Text = Val(b.Y1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                        UsrctlRefPointXY3.txtEasting.Text = Val(b.X1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                     End If
                 Next i
 

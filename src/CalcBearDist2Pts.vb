@@ -251,15 +251,15 @@ Public Class CalcBearDist2Pts
             For i = 0 To ps.Count - 1
                 If UsrctlRefPointXYZ1.chkDigitizeActive.Checked Then
                     '    Point
-                    UsrctlRefPointXYZ1.txtNorthing.Text = Format(Val(ps.Y1(i)), "0.0000")
-                    UsrctlRefPointXYZ1.txtEasting.Text = Format(Val(ps.X1(i)), "0.0000")
+                    UsrctlRefPointXYZ1.txtNorthing.Text = Val(ps.Y1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                    UsrctlRefPointXYZ1.txtEasting.Text = Val(ps.X1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                     ' A digitized pick has no elevation, so the elevation box is cleared.
                     cElev = -99999
                     UsrctlRefPointXYZ1.txtElevation.Text = ""
                 ElseIf UsrctlRefPointXYZ2.chkDigitizeActive.Checked Then
                     '    Point
-                    UsrctlRefPointXYZ2.txtNorthing.Text = Format(Val(ps.Y1(i)), "0.0000")
-                    UsrctlRefPointXYZ2.txtEasting.Text = Format(Val(ps.X1(i)), "0.0000")
+                    UsrctlRefPointXYZ2.txtNorthing.Text = Val(ps.Y1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                    UsrctlRefPointXYZ2.txtEasting.Text = Val(ps.X1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                     cElev = -99999
                     UsrctlRefPointXYZ2.txtElevation.Text = ""
                 End If

@@ -207,8 +207,8 @@ Public Class CalcStationOffset
                     If Me.UsrctlRefPointXYZ1.chkDigitizeActive.Checked = True Then
                         ' Y goes to Northing and X to Easting. Each element overwrites the boxes,
                         ' so the last selected one wins.
-                        Me.UsrctlRefPointXYZ1.txtNorthing.Text = Format$(Val(structSelected.Y1(i)), "0.0000")
-                        Me.UsrctlRefPointXYZ1.txtEasting.Text = Format$(Val(structSelected.X1(i)), "0.0000")
+                        Me.UsrctlRefPointXYZ1.txtNorthing.Text = Val(structSelected.Y1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                        Me.UsrctlRefPointXYZ1.txtEasting.Text = Val(structSelected.X1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                         dElev = -99999.0R
                         Me.UsrctlRefPointXYZ1.txtElevation.Text = ""
                     End If

@@ -785,8 +785,8 @@ Public Class ChArcBetween2Lines
                     ' Every entry overwrites the boxes, so the last digitized position is the one
                     ' kept.
                     If UsrctlRefPointXY1.chkDigitizeActive.Checked Then
-                        UsrctlRefPointXY1.txtNorthing.Text = Format(Val(.Y1(nEnt)), "0.0000")
-                        UsrctlRefPointXY1.txtEasting.Text = Format(Val(.X1(nEnt)), "0.0000")
+                        UsrctlRefPointXY1.txtNorthing.Text = Val(.Y1(nEnt)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                        UsrctlRefPointXY1.txtEasting.Text = Val(.X1(nEnt)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                     End If
 
                 Next nEnt

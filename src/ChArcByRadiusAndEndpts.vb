@@ -424,14 +424,14 @@ Public Class ChArcByRadiusAndEndpts
 
             For iCt = 0 To structElement.Count - 1
                 If (UsrctlRefPointXYZ1.chkDigitizeActive.Checked = True) Then
-                    UsrctlRefPointXYZ1.txtNorthing.Text = Format(Val(structElement.Y1(iCt)), "0.0000")
-                    UsrctlRefPointXYZ1.txtEasting.Text = Format(Val(structElement.X1(iCt)), "0.0000")
+                    UsrctlRefPointXYZ1.txtNorthing.Text = Val(structElement.Y1(iCt)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                    UsrctlRefPointXYZ1.txtEasting.Text = Val(structElement.X1(iCt)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                     dZ = -99999
                     UsrctlRefPointXYZ1.txtElevation.Text = ""
 
                 ElseIf (UsrctlRefPointXYZ2.chkDigitizeActive.Checked = True) Then
-                    UsrctlRefPointXYZ2.txtNorthing.Text = Format(Val(structElement.Y1(iCt)), "0.0000")
-                    UsrctlRefPointXYZ2.txtEasting.Text = Format(Val(structElement.X1(iCt)), "0.0000")
+                    UsrctlRefPointXYZ2.txtNorthing.Text = Val(structElement.Y1(iCt)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                    UsrctlRefPointXYZ2.txtEasting.Text = Val(structElement.X1(iCt)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                     dZ = -99999
                     UsrctlRefPointXYZ2.txtElevation.Text = ""
                 End If

@@ -511,21 +511,21 @@ Public Class ChArcCenterRadPts
             sele = CType(SelectedElementOf(m), SelectedElement)
             For pNdx = 0 To sele.Count - 1
                 If UsrctlRefPointXY1.chkDigitizeActive.Checked Then
-                    UsrctlRefPointXY1.txtNorthing.Text = Format(Val(sele.Y1(pNdx)), "0.0000")
-                    UsrctlRefPointXY1.txtEasting.Text = Format(Val(sele.X1(pNdx)), "0.0000")
+                    UsrctlRefPointXY1.txtNorthing.Text = Val(sele.Y1(pNdx)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                    UsrctlRefPointXY1.txtEasting.Text = Val(sele.X1(pNdx)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                 ElseIf UsrctlRadiusGrp1.UsrctlRefPointXY1.chkDigitizeActive.Checked Then
-                    UsrctlRadiusGrp1.UsrctlRefPointXY1.txtNorthing.Text = Format(Val(sele.Y1(pNdx)), "0.0000")
-                    UsrctlRadiusGrp1.UsrctlRefPointXY1.txtEasting.Text = Format(Val(sele.X1(pNdx)), "0.0000")
+                    UsrctlRadiusGrp1.UsrctlRefPointXY1.txtNorthing.Text = Val(sele.Y1(pNdx)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                    UsrctlRadiusGrp1.UsrctlRefPointXY1.txtEasting.Text = Val(sele.X1(pNdx)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                 ElseIf UsrctlRefPointXYZ1.chkDigitizeActive.Checked Then
-                    UsrctlRefPointXYZ1.txtNorthing.Text = Format(Val(sele.Y1(pNdx)), "0.0000")
-                    UsrctlRefPointXYZ1.txtEasting.Text = Format(Val(sele.X1(pNdx)), "0.0000")
+                    UsrctlRefPointXYZ1.txtNorthing.Text = Val(sele.Y1(pNdx)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                    UsrctlRefPointXYZ1.txtEasting.Text = Val(sele.X1(pNdx)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                     z = -99999
                     ' A digitized start or end point has no elevation, so the box is cleared
                     ' rather than left with a stale value.
                     UsrctlRefPointXYZ1.txtElevation.Text = ""
                 ElseIf UsrctlRefPointXYZ2.chkDigitizeActive.Checked Then
-                    UsrctlRefPointXYZ2.txtNorthing.Text = Format(Val(sele.Y1(pNdx)), "0.0000")
-                    UsrctlRefPointXYZ2.txtEasting.Text = Format(Val(sele.X1(pNdx)), "0.0000")
+                    UsrctlRefPointXYZ2.txtNorthing.Text = Val(sele.Y1(pNdx)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                    UsrctlRefPointXYZ2.txtEasting.Text = Val(sele.X1(pNdx)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                     z = -99999
                     UsrctlRefPointXYZ2.txtElevation.Text = ""
                 End If

@@ -680,11 +680,11 @@ Public Class ChArcTangentToLineAtPoint
             For i = 0 To myDigitize.Count - 1
                 If (UsrctlRefPointXY1.chkDigitizeActive.Checked) Then
                     ' Y goes to Northing and X to Easting, rounded to 4 decimals.
-                    UsrctlRefPointXY1.txtNorthing.Text = Format(Val(myDigitize.Y1(i)), "0.0000")
-                    UsrctlRefPointXY1.txtEasting.Text = Format(Val(myDigitize.X1(i)), "0.0000")
+                    UsrctlRefPointXY1.txtNorthing.Text = Val(myDigitize.Y1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                    UsrctlRefPointXY1.txtEasting.Text = Val(myDigitize.X1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                 ElseIf (UsrctlRefPointXY2.chkDigitizeActive.Checked) Then
-                    UsrctlRefPointXY2.txtNorthing.Text = Format(Val(myDigitize.Y1(i)), "0.0000")
-                    UsrctlRefPointXY2.txtEasting.Text = Format(Val(myDigitize.X1(i)), "0.0000")
+                    UsrctlRefPointXY2.txtNorthing.Text = Val(myDigitize.Y1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                    UsrctlRefPointXY2.txtEasting.Text = Val(myDigitize.X1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                 End If
             Next
         End If

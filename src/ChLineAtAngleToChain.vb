@@ -365,8 +365,8 @@ Public Class ChLineAtAngleToChain
                     ' Only digitized positions fill the typed coordinates, northing from Y and
                     ' easting from X.
                     If UsrctlRefPointXY1.chkDigitizeActive.Checked = True Then
-                        UsrctlRefPointXY1.txtNorthing.Text = Format(Val(.Y1(i)), "0.0000")
-                        UsrctlRefPointXY1.txtEasting.Text = Format(Val(.X1(i)), "0.0000")
+                        UsrctlRefPointXY1.txtNorthing.Text = Val(.Y1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                        UsrctlRefPointXY1.txtEasting.Text = Val(.X1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                     End If
                 Next
             End With

@@ -395,8 +395,8 @@ FinishUp:
             tSelect = SelectedElementOf(m)
             For idx = 0 To tSelect.Count - 1
                 If UsrctlRefPointXY1.chkDigitizeActive.Checked Then
-                    UsrctlRefPointXY1.txtNorthing.Text = Format(Val(tSelect.Y1(idx)), "0.0000")
-                    UsrctlRefPointXY1.txtEasting.Text = Format(Val(tSelect.X1(idx)), "0.0000")
+                    UsrctlRefPointXY1.txtNorthing.Text = Val(tSelect.Y1(idx)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                    UsrctlRefPointXY1.txtEasting.Text = Val(tSelect.X1(idx)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                 End If
             Next idx
         End If

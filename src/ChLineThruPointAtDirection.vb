@@ -594,8 +594,8 @@ Public Class ChLineThruPointAtDirection
                     ' Digitized Y goes to Northing and X goes to Easting, both shown to 4
                     ' decimals.
                     If UsrctlRefPointXY1.chkDigitizeActive.Checked = True Then
-                        UsrctlRefPointXY1.txtNorthing.Text = Format(Val(DigitizedGeometry.Y1(zz)), "0.0000")
-                        UsrctlRefPointXY1.txtEasting.Text = Format(Val(DigitizedGeometry.X1(zz)), "0.0000")
+                        UsrctlRefPointXY1.txtNorthing.Text = Val(DigitizedGeometry.Y1(zz)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                        UsrctlRefPointXY1.txtEasting.Text = Val(DigitizedGeometry.X1(zz)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                     End If
                 Next zz
                 '************************************************************

@@ -560,8 +560,8 @@ SkipToNextArrayElement:
 
             For i = 0 To oData.Count - 1
                 If UsrctlOffsetGrp1.UsrctlRefPointXY1.chkDigitizeActive.Checked = True Then
-                    UsrctlOffsetGrp1.UsrctlRefPointXY1.txtNorthing.Text = Format(Val(oData.Y1(i)), "0.0000")
-                    UsrctlOffsetGrp1.UsrctlRefPointXY1.txtEasting.Text = Format(Val(oData.X1(i)), "0.0000")
+                    UsrctlOffsetGrp1.UsrctlRefPointXY1.txtNorthing.Text = Val(oData.Y1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                    UsrctlOffsetGrp1.UsrctlRefPointXY1.txtEasting.Text = Val(oData.X1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
 
                 End If
             Next i

@@ -268,8 +268,8 @@ Public Class PtAlongChain
                 recvStruct = SelectedElementOf(m)
                 For i = 0 To CInt(recvStruct.Count - 1)
                     If UsrctlRefPointXY1.chkDigitizeActive.Checked Then
-                        UsrctlRefPointXY1.txtNorthing.Text = Format(Val(recvStruct.Y1(i)), "0.0000")
-                        UsrctlRefPointXY1.txtEasting.Text = Format(Val(recvStruct.X1(i)), "0.0000")
+                        UsrctlRefPointXY1.txtNorthing.Text = Val(recvStruct.Y1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                        UsrctlRefPointXY1.txtEasting.Text = Val(recvStruct.X1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                     End If
                 Next i
         End Select

@@ -684,11 +684,11 @@ Public Class PtDirTwoPts
                 If UsrctlRefPointXY1.chkDigitizeActive.Checked = True Then
                     ' Only the first coordinate pair of each element is used, kept to four
                     ' decimals.
-                    UsrctlRefPointXY1.txtNorthing.Text = Format(Val(S.Y1(lCtr)), "0.0000")
-                    UsrctlRefPointXY1.txtEasting.Text = Format(Val(S.X1(lCtr)), "0.0000")
+                    UsrctlRefPointXY1.txtNorthing.Text = Val(S.Y1(lCtr)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                    UsrctlRefPointXY1.txtEasting.Text = Val(S.X1(lCtr)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                 ElseIf UsrctlRefPointXY2.chkDigitizeActive.Checked = True Then
-                    UsrctlRefPointXY2.txtNorthing.Text = Format(Val(S.Y1(lCtr)), "0.0000")
-                    UsrctlRefPointXY2.txtEasting.Text = Format(Val(S.X1(lCtr)), "0.0000")
+                    UsrctlRefPointXY2.txtNorthing.Text = Val(S.Y1(lCtr)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                    UsrctlRefPointXY2.txtEasting.Text = Val(S.X1(lCtr)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                 End If
             Next lCtr
         End If                                              ' else just ignore this message

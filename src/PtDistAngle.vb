@@ -333,11 +333,11 @@ Public Class PtDistAngle
 
             For i = 0 To Element.Count - 1
                 If (Me.UsrctlRefPointXY1.chkDigitizeActive.Checked = True) Then
-                    Me.UsrctlRefPointXY1.txtNorthing.Text = Format(Val(Element.Y1(i)), "0.0000")
-                    Me.UsrctlRefPointXY1.txtEasting.Text = Format(Val(Element.X1(i)), "0.0000")
+                    Me.UsrctlRefPointXY1.txtNorthing.Text = Val(Element.Y1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                    Me.UsrctlRefPointXY1.txtEasting.Text = Val(Element.X1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                 ElseIf (Me.UsrctlRefPointXYZ1.chkDigitizeActive.Checked = True) Then
-                    Me.UsrctlRefPointXYZ1.txtNorthing.Text = Format(Val(Element.Y1(i)), "0.0000")
-                    Me.UsrctlRefPointXYZ1.txtEasting.Text = Format(Val(Element.X1(i)), "0.0000")
+                    Me.UsrctlRefPointXYZ1.txtNorthing.Text = Val(Element.Y1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                    Me.UsrctlRefPointXYZ1.txtEasting.Text = Val(Element.X1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                     ' A digitized location has no elevation, so the occupied elevation box is
                     ' emptied.
                     dZ = -99999

@@ -426,8 +426,8 @@ Public Class PtDistDirection
             For lNdx = 0 To PointSelected.Count - 1
                 If UsrctlRefPointXYZ1.chkDigitizeActive.Checked Then
                     ' Digitization of first reference point
-                    UsrctlRefPointXYZ1.txtNorthing.Text = Format(Val(PointSelected.Y1(lNdx)), "0.0000")
-                    UsrctlRefPointXYZ1.txtEasting.Text = Format(Val(PointSelected.X1(lNdx)), "0.0000")
+                    UsrctlRefPointXYZ1.txtNorthing.Text = Val(PointSelected.Y1(lNdx)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                    UsrctlRefPointXYZ1.txtEasting.Text = Val(PointSelected.X1(lNdx)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                     dElev1 = -99999.0#
                     UsrctlRefPointXYZ1.txtElevation.Text = ""
                 End If

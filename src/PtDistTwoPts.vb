@@ -405,11 +405,11 @@ Public Class PtDistTwoPts
                     'digitizer only sends x,y 
                     For n = 0 To .Count - 1
                         If UsrctlRefPointXY1.chkDigitizeActive.Checked Then
-                            UsrctlRefPointXY1.txtNorthing.Text = Format$(Val(.Y1(n)), "0.0000")
-                            UsrctlRefPointXY1.txtEasting.Text = Format$(Val(.X1(n)), "0.0000")
+                            UsrctlRefPointXY1.txtNorthing.Text = Val(.Y1(n)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                            UsrctlRefPointXY1.txtEasting.Text = Val(.X1(n)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                         ElseIf UsrctlRefPointXY2.chkDigitizeActive.Checked Then
-                            UsrctlRefPointXY2.txtNorthing.Text = Format$(Val(.Y1(n)), "0.0000")
-                            UsrctlRefPointXY2.txtEasting.Text = Format$(Val(.X1(n)), "0.0000")
+                            UsrctlRefPointXY2.txtNorthing.Text = Val(.Y1(n)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                            UsrctlRefPointXY2.txtEasting.Text = Val(.X1(n)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                         End If
                     Next
                 End With

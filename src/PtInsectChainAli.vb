@@ -359,8 +359,8 @@ Public Class PtInsectChainAli
                 s = SelectedElementOf(m)
                 For i = 0 To s.Count - 1
                     If UsrctlRefPointXY1.chkDigitizeActive.Checked Then
-                        UsrctlRefPointXY1.txtNorthing.Text = Format(Val(s.Y1(i)), "0.0000")
-                        UsrctlRefPointXY1.txtEasting.Text = Format(Val(s.X1(i)), "0.0000")
+                        UsrctlRefPointXY1.txtNorthing.Text = Val(s.Y1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                        UsrctlRefPointXY1.txtEasting.Text = Val(s.X1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                     End If
                 Next i
             Case 1028

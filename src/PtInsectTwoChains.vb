@@ -355,8 +355,8 @@ nxt9:
             For lNdx = 0 To theSelect.Count - 1
                 If UsrctlRefPointXY1.chkDigitizeActive.Checked Then
                     ' Digitized Y1 goes to northing and X1 to easting, both at four decimals.
-                    UsrctlRefPointXY1.txtNorthing.Text = Format(Val(theSelect.Y1(lNdx)), "0.0000")
-                    UsrctlRefPointXY1.txtEasting.Text = Format(Val(theSelect.X1(lNdx)), "0.0000")
+                    UsrctlRefPointXY1.txtNorthing.Text = Val(theSelect.Y1(lNdx)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                    UsrctlRefPointXY1.txtEasting.Text = Val(theSelect.X1(lNdx)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                 End If
             Next lNdx
 

@@ -127,8 +127,8 @@ Friend Class PtLocation
             SelectInfo = SelectedElementOf(m)
             With SelectInfo
                 For i = 0 To .Count - 1
-                    UsrctlCoordinates1.txtNorthing.Text = Format(Val(.Y1(i)), "0.0000")
-                    UsrctlCoordinates1.txtEasting.Text = Format(Val(.X1(i)), "0.0000")
+                    UsrctlCoordinates1.txtNorthing.Text = Val(.Y1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                    UsrctlCoordinates1.txtEasting.Text = Val(.X1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                 Next
             End With
 

@@ -268,8 +268,8 @@ Partial Public Class PtProjChain
                 For j = 0 To SelementList.Count - 1
                     If UsrctlRefPointXY1.chkDigitizeActive.Checked Then
                         ' Y maps to northing and X to easting, shown to four decimals.
-                        UsrctlRefPointXY1.txtNorthing.Text = Format(Val(SelementList.Y1(j)), "0.0000")
-                        UsrctlRefPointXY1.txtEasting.Text = Format(Val(SelementList.X1(j)), "0.0000")
+                        UsrctlRefPointXY1.txtNorthing.Text = Val(SelementList.Y1(j)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                        UsrctlRefPointXY1.txtEasting.Text = Val(SelementList.X1(j)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                     End If
                 Next
             Case Else

@@ -563,8 +563,8 @@ Public Class PtTangOffArc
             With theDigitized
                 For iCnt = 0 To .Count - 1
                     If UsrctlRefPointXYZ1.chkDigitizeActive.Checked Then
-                        UsrctlRefPointXYZ1.txtNorthing.Text = Format(Val(.Y1(iCnt)), "0.0000")
-                        UsrctlRefPointXYZ1.txtEasting.Text = Format(Val(.X1(iCnt)), "0.0000")
+                        UsrctlRefPointXYZ1.txtNorthing.Text = Val(.Y1(iCnt)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                        UsrctlRefPointXYZ1.txtEasting.Text = Val(.X1(iCnt)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                         ' The elevation field is filled only for a non-negative Z. With this value
                         ' it is always cleared.
                         dZ1 = -99999

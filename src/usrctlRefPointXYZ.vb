@@ -99,9 +99,9 @@ Public Class usrctlRefPointXYZ
 
         'leave easting, northing, elevation blank unless point was found by user.
         If bSuccess Then
-            txtEasting.Text = Format(dEasting, "")
-            txtNorthing.Text = Format(dNorthing, "")
-            txtElevation.Text = Format(dElevation, "")
+            txtEasting.Text = dEasting.ToString(System.Globalization.CultureInfo.InvariantCulture)
+            txtNorthing.Text = dNorthing.ToString(System.Globalization.CultureInfo.InvariantCulture)
+            txtElevation.Text = dElevation.ToString(System.Globalization.CultureInfo.InvariantCulture)
         End If
 
         ' deactivate entering 

@@ -76,6 +76,19 @@ Public Class CogoCalcsTests
         ClickInView(1000, 2000)
         ClickInView(1030, 2040)
         Assert.Equal("Distance: 50.000, Bearing: N36°52'11.63""E, Slope Dist: 64.031, Vert Angle: 38°39'35.31""", bd.txtOutput.Text)
+        ' A first point digitized at (1030, 2000.5) under a comma-decimal culture keeps its fraction:
+        ' 39.500 north to point 2.
+        bd.UsrctlRefPointXYZ1.rdoDigitizeCoords.Checked = True
+        bd.UsrctlRefPointXYZ1.chkDigitizeActive.Checked = True
+        Dim oCulture = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            SendMessage(bd.Handle, 1026, 0, New SelectedElement With {.Count = 1, .X1 = {1030}, .Y1 = {2000.5}})
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = oCulture
+        End Try
+        bd.btnApply.PerformClick()
+        Assert.StartsWith("Distance: 39.500,", bd.txtOutput.Text)
         bd.btnClose.PerformClick()
         Assert.False(tb.calcBearDistTwoPts.Checked)
 

@@ -88,6 +88,17 @@ Public Class CogoPointsTests
         Assert.Contains(main.Item(1).CWBGetDisplayList().Cast(Of GraphicsElement)(), Function(el) el.GetGEName() = sId)
         main.mnuEditUndo.PerformClick()
         Assert.Equal(-1, CInt(gsXYZDisplay(n)))
+        ' A location digitized at (1050.25, 2050.5) under a comma-decimal culture keeps its fractions.
+        Dim oCulture = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            SendMessage(t.Handle, 1026, 0, New SelectedElement With {.Count = 1, .X1 = {1050.25}, .Y1 = {2050.5}})
+            sId = t.UsrctlPointID1.txtPointID.Text
+            t.btnApply.PerformClick()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = oCulture
+        End Try
+        AssertPoint(sId, 1050.25, 2050.5, 15)
         t.btnClose.PerformClick()
         Assert.False(Checked("tbrPtLocation"))
     End Sub
@@ -225,6 +236,18 @@ Public Class CogoPointsTests
         sId = pc.UsrctlPointID1.txtPointID.Text
         pc.btnApply.PerformClick()
         AssertPoint(sId, 1100, 2060, 26)
+        ' The same point digitized at (1150, 2060.5) under a comma-decimal culture keeps its fraction.
+        pc.UsrctlRefPointXY1.chkDigitizeActive.Checked = True
+        Dim oCulture = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            SendMessage(pc.Handle, 1026, 0, New SelectedElement With {.Count = 1, .X1 = {1150}, .Y1 = {2060.5}})
+            sId = pc.UsrctlPointID1.txtPointID.Text
+            pc.btnApply.PerformClick()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = oCulture
+        End Try
+        AssertPoint(sId, 1100, 2060.5, 26.05)
 
         Dim dv = Tool(Of PtsFromChain)("tbrPtDivisionChain")
         dv.UsrctlSelectChainID1.txtRefChain.Text = "2"
