@@ -479,9 +479,9 @@ Friend Class frmPointEditor
         cmbGMCode.Enabled = True
         prevtxtPointNumber = gsXYZName(nNdx)
         txtPointNumber.Text = gsXYZName(nNdx)
-        txtNorthing.Text = CStr(gfXYZNorthing(nNdx))
-        txtEasting.Text = CStr(gfXYZEasting(nNdx))
-        txtElevation.Text = CStr(gfXYZElevation(nNdx))
+        txtNorthing.Text = gfXYZNorthing(nNdx).ToString(System.Globalization.CultureInfo.InvariantCulture)
+        txtEasting.Text = gfXYZEasting(nNdx).ToString(System.Globalization.CultureInfo.InvariantCulture)
+        txtElevation.Text = gfXYZElevation(nNdx).ToString(System.Globalization.CultureInfo.InvariantCulture)
         If CDbl(txtElevation.Text) = CSng(-99999) Then txtElevation.Text = ""
         If gsXYZGM(nNdx) = "C" Then
             cmbGMCode.SelectedIndex = 1
@@ -579,8 +579,8 @@ Friend Class frmPointEditor
             For i = 0 To selset.Count - 1
                 ' Y1 goes to Northing and X1 to Easting, always with four places; btnApply_Click
                 ' rounds again per profile.
-                txtNorthing.Text = Format(Val(selset.Y1(i)), "0.0000")
-                txtEasting.Text = Format(Val(selset.X1(i)), "0.0000")
+                txtNorthing.Text = Val(selset.Y1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
+                txtEasting.Text = Val(selset.X1(i)).ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
                 bChanged = True
             Next
         ElseIf m.Msg = 1028 Then

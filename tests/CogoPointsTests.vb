@@ -387,6 +387,22 @@ Public Class CogoPointsTests
         Assert.EndsWith("~CM:COGO EDITED POINT", gsXYZPD(n))
         main.mnuEditUndo.PerformClick()
         Assert.Equal(20.0, gfXYZElevation(n), 3)
+        ' Under a comma-decimal culture, point 2 digitized to (1100.25, 2000.5) keeps its fractions,
+        ' and so it does when picked again and applied.
+        Dim oCulture = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            Answer("No")
+            SendMessage(ed.Handle, 1025, 0, New SelectedElement With {.Count = 1, .Name = {"2"}})
+            SendMessage(ed.Handle, 1026, 0, New SelectedElement With {.Count = 1, .X1 = {1100.25}, .Y1 = {2000.5}})
+            ed.btnApply.PerformClick()
+            AssertPoint("2", 1100.25, 2000.5, 20)
+            SendMessage(ed.Handle, 1025, 0, New SelectedElement With {.Count = 1, .Name = {"2"}})
+            ed.btnApply.PerformClick()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = oCulture
+        End Try
+        AssertPoint("2", 1100.25, 2000.5, 20)
         Answer("No")
         ed.btnClose.PerformClick()
         Assert.False(Checked("tbrPtEdit"))
