@@ -9,7 +9,7 @@ pkgs=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
 cp "$pkgs"/xunit.runner.console/2.9.3/tools/net48/* "$out"/
 log=$(mktemp)
 passed=0 failed=0
-for class in $(sed -n 's/^Public Class \([A-Za-z]*Tests\)\b.*/\1/p' tests/*.vb); do
+for class in $(sed -n 's/^Public Class \([A-Za-z0-9]*Tests\)\b.*/\1/p' tests/*.vb); do
   (cd "$out" && MONO_IOMAP=all timeout -k 10 900 mono xunit.console.exe SDMSProcessor.Tests.dll -parallel none -noshadow -noappdomain \
     -class "SDMSProcessor.Tests.$class") >"$log" 2>&1
   grep -E '\[FAIL\]|^\s{6}\S' "$log" | grep -v '^\s*at ' | head -40
