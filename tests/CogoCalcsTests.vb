@@ -80,13 +80,9 @@ Public Class CogoCalcsTests
         ' 39.500 north to point 2.
         bd.UsrctlRefPointXYZ1.rdoDigitizeCoords.Checked = True
         bd.UsrctlRefPointXYZ1.chkDigitizeActive.Checked = True
-        Dim oCulture = Threading.Thread.CurrentThread.CurrentCulture
-        Try
-            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-            SendMessage(bd.Handle, 1026, 0, New SelectedElement With {.Count = 1, .X1 = {1030}, .Y1 = {2000.5}})
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = oCulture
-        End Try
+        UnderCommaCulture(Sub()
+                              SendMessage(bd.Handle, 1026, 0, New SelectedElement With {.Count = 1, .X1 = {1030}, .Y1 = {2000.5}})
+                          End Sub)
         bd.btnApply.PerformClick()
         Assert.StartsWith("Distance: 39.500,", bd.txtOutput.Text)
         bd.btnClose.PerformClick()

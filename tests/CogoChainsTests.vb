@@ -244,16 +244,12 @@ Public Class CogoChainsTests
         a.UsrctlOffsetGrp1.cboOffsetType.SelectedIndex = 1
         a.UsrctlOffsetGrp1.UsrctlRefPointXY1.rdoDigitizeCoords.Checked = True
         a.UsrctlOffsetGrp1.UsrctlRefPointXY1.chkDigitizeActive.Checked = True
-        Dim oCulture = Threading.Thread.CurrentThread.CurrentCulture
-        Try
-            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-            SendMessage(a.Handle, 1026, 0, New SelectedElement With {.Count = 1, .X1 = {1050}, .Y1 = {1002.5}})
-            id = a.UsrctlChainID1.txtChainID.Text
-            Answer("Yes")
-            a.btnApply.PerformClick()
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = oCulture
-        End Try
+        UnderCommaCulture(Sub()
+                              SendMessage(a.Handle, 1026, 0, New SelectedElement With {.Count = 1, .X1 = {1050}, .Y1 = {1002.5}})
+                              id = a.UsrctlChainID1.txtChainID.Text
+                              Answer("Yes")
+                              a.btnApply.PerformClick()
+                          End Sub)
         Assert.Equal("1000,1002.5 1100,1002.5", Chain(id))
 
         Dim b = Tool(Of ChParallelChain)(tb.tbrChParallelChain)

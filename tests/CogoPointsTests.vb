@@ -89,15 +89,11 @@ Public Class CogoPointsTests
         main.mnuEditUndo.PerformClick()
         Assert.Equal(-1, CInt(gsXYZDisplay(n)))
         ' A location digitized at (1050.25, 2050.5) under a comma-decimal culture keeps its fractions.
-        Dim oCulture = Threading.Thread.CurrentThread.CurrentCulture
-        Try
-            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-            SendMessage(t.Handle, 1026, 0, New SelectedElement With {.Count = 1, .X1 = {1050.25}, .Y1 = {2050.5}})
-            sId = t.UsrctlPointID1.txtPointID.Text
-            t.btnApply.PerformClick()
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = oCulture
-        End Try
+        UnderCommaCulture(Sub()
+                              SendMessage(t.Handle, 1026, 0, New SelectedElement With {.Count = 1, .X1 = {1050.25}, .Y1 = {2050.5}})
+                              sId = t.UsrctlPointID1.txtPointID.Text
+                              t.btnApply.PerformClick()
+                          End Sub)
         AssertPoint(sId, 1050.25, 2050.5, 15)
         t.btnClose.PerformClick()
         Assert.False(Checked("tbrPtLocation"))
@@ -135,15 +131,11 @@ Public Class CogoPointsTests
         dd.btnApply.PerformClick()
         AssertPoint(sId, 1050, 2086.6025, 10)
         ' The same under a culture whose decimal separator is a comma: the fraction is kept.
-        Dim oCulture = Threading.Thread.CurrentThread.CurrentCulture
-        Try
-            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-            sId = dd.UsrctlPointID1.txtPointID.Text
-            dd.btnApply.PerformClick()
-            AssertPoint(sId, 1050, 2086.6025, 10)
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = oCulture
-        End Try
+        UnderCommaCulture(Sub()
+                              sId = dd.UsrctlPointID1.txtPointID.Text
+                              dd.btnApply.PerformClick()
+                              AssertPoint(sId, 1050, 2086.6025, 10)
+                          End Sub)
         ' A packed DDD.MMSSss entry splits into exact minutes and seconds (45.300000: 30' 0.00").
         dd.UsrctlDirection1.txtDegree.Text = "45.300000"
         Assert.Equal({"45", "30", "0.00"}, {dd.UsrctlDirection1.txtDegree.Text, dd.UsrctlDirection1.txtMinute.Text, dd.UsrctlDirection1.txtSecond.Text})
@@ -238,15 +230,11 @@ Public Class CogoPointsTests
         AssertPoint(sId, 1100, 2060, 26)
         ' The same point digitized at (1150, 2060.5) under a comma-decimal culture keeps its fraction.
         pc.UsrctlRefPointXY1.chkDigitizeActive.Checked = True
-        Dim oCulture = Threading.Thread.CurrentThread.CurrentCulture
-        Try
-            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-            SendMessage(pc.Handle, 1026, 0, New SelectedElement With {.Count = 1, .X1 = {1150}, .Y1 = {2060.5}})
-            sId = pc.UsrctlPointID1.txtPointID.Text
-            pc.btnApply.PerformClick()
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = oCulture
-        End Try
+        UnderCommaCulture(Sub()
+                              SendMessage(pc.Handle, 1026, 0, New SelectedElement With {.Count = 1, .X1 = {1150}, .Y1 = {2060.5}})
+                              sId = pc.UsrctlPointID1.txtPointID.Text
+                              pc.btnApply.PerformClick()
+                          End Sub)
         AssertPoint(sId, 1100, 2060.5, 26.05)
 
         Dim dv = Tool(Of PtsFromChain)("tbrPtDivisionChain")
@@ -389,19 +377,15 @@ Public Class CogoPointsTests
         Assert.Equal(20.0, gfXYZElevation(n), 3)
         ' Under a comma-decimal culture, point 2 digitized to (1100.25, 2000.5) keeps its fractions,
         ' and so it does when picked again and applied.
-        Dim oCulture = Threading.Thread.CurrentThread.CurrentCulture
-        Try
-            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-            Answer("No")
-            SendMessage(ed.Handle, 1025, 0, New SelectedElement With {.Count = 1, .Name = {"2"}})
-            SendMessage(ed.Handle, 1026, 0, New SelectedElement With {.Count = 1, .X1 = {1100.25}, .Y1 = {2000.5}})
-            ed.btnApply.PerformClick()
-            AssertPoint("2", 1100.25, 2000.5, 20)
-            SendMessage(ed.Handle, 1025, 0, New SelectedElement With {.Count = 1, .Name = {"2"}})
-            ed.btnApply.PerformClick()
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = oCulture
-        End Try
+        UnderCommaCulture(Sub()
+                              Answer("No")
+                              SendMessage(ed.Handle, 1025, 0, New SelectedElement With {.Count = 1, .Name = {"2"}})
+                              SendMessage(ed.Handle, 1026, 0, New SelectedElement With {.Count = 1, .X1 = {1100.25}, .Y1 = {2000.5}})
+                              ed.btnApply.PerformClick()
+                              AssertPoint("2", 1100.25, 2000.5, 20)
+                              SendMessage(ed.Handle, 1025, 0, New SelectedElement With {.Count = 1, .Name = {"2"}})
+                              ed.btnApply.PerformClick()
+                          End Sub)
         AssertPoint("2", 1100.25, 2000.5, 20)
         Answer("No")
         ed.btnClose.PerformClick()

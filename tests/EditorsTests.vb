@@ -14,6 +14,18 @@ Public Class EditorsTests
         Return sFolder
     End Function
 
+    ' Edit > SDMS Control File on a new project's control file holding CP1 and CP2, with a click on the
+    ' first column's header, which picks the column for the popup menu.
+    Private Shared Function OpenControlGrid(ByVal sJob As String) As DataGridView
+        Dim main = StartProgram()
+        Dim sFolder = OpenNewProject(main, sJob)
+        File.WriteAllLines(Path.Combine(sFolder, sJob & ".CTL"), {"AC:PR", "PR:" & sJob, "AC:SS", "PN:CP1", "YC:1", "XC:1", "ZC:1", "AC:SS", "PN:CP2", "YC:2", "XC:2", "ZC:2"})
+        main.mnuEditSdmsCon_Click(Nothing, EventArgs.Empty)
+        Dim grid = ctlForm.dgvCTLPoints
+        GetType(frmCTLEditor).GetMethod("dgvCTLPoints_ColumnHeaderMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctlForm, {grid, New DataGridViewCellMouseEventArgs(0, -1, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))})
+        Return grid
+    End Function
+
     Private Shared Function FindReplaceForm() As frmFindReplace
         Return Application.OpenForms.OfType(Of frmFindReplace)().Last()
     End Function
@@ -242,13 +254,7 @@ Public Class EditorsTests
     ' Find and replace on a column of the control point grid (right-click menu of a column header).
     <Fact>
     Public Sub ControlGridFindAndReplaceAll()
-        Dim main = StartProgram()
-        Dim sFolder = OpenNewProject(main, "FRJOB")
-        File.WriteAllLines(Path.Combine(sFolder, "FRJOB.CTL"), {"AC:PR", "PR:FRJOB", "AC:SS", "PN:CP1", "YC:1", "XC:1", "ZC:1", "AC:SS", "PN:CP2", "YC:2", "XC:2", "ZC:2"})
-        main.mnuEditSdmsCon_Click(Nothing, EventArgs.Empty)
-        Dim grid = ctlForm.dgvCTLPoints
-        ' The column header click that picks the column for the popup menu.
-        GetType(frmCTLEditor).GetMethod("dgvCTLPoints_ColumnHeaderMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctlForm, {grid, New DataGridViewCellMouseEventArgs(0, -1, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))})
+        Dim grid = OpenControlGrid("FRJOB")
         ctlForm.mnuFindFields.PerformClick()
         Dim fr = FindReplaceForm()
         fr.txtFRFind.Text = "cp2"
@@ -272,12 +278,7 @@ Public Class EditorsTests
     ' Replace All with Match Word, after a find of part of a cell, replaces the whole cell.
     <Fact>
     Public Sub ControlGridReplaceAllWholeWordAfterPartFind()
-        Dim main = StartProgram()
-        Dim sFolder = OpenNewProject(main, "FWJOB")
-        File.WriteAllLines(Path.Combine(sFolder, "FWJOB.CTL"), {"AC:PR", "PR:FWJOB", "AC:SS", "PN:CP1", "YC:1", "XC:1", "ZC:1", "AC:SS", "PN:CP2", "YC:2", "XC:2", "ZC:2"})
-        main.mnuEditSdmsCon_Click(Nothing, EventArgs.Empty)
-        Dim grid = ctlForm.dgvCTLPoints
-        GetType(frmCTLEditor).GetMethod("dgvCTLPoints_ColumnHeaderMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctlForm, {grid, New DataGridViewCellMouseEventArgs(0, -1, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))})
+        Dim grid = OpenControlGrid("FWJOB")
         ctlForm.mnuFindFields.PerformClick()
         Dim fr = FindReplaceForm()
         fr.txtFRFind.Text = "2"
@@ -300,12 +301,7 @@ Public Class EditorsTests
     ' Replace All after Find Next also replaces in the rows above the one found.
     <Fact>
     Public Sub ControlGridReplaceAllAfterFindNextStartsAtFirstRow()
-        Dim main = StartProgram()
-        Dim sFolder = OpenNewProject(main, "FAJOB")
-        File.WriteAllLines(Path.Combine(sFolder, "FAJOB.CTL"), {"AC:PR", "PR:FAJOB", "AC:SS", "PN:CP1", "YC:1", "XC:1", "ZC:1", "AC:SS", "PN:CP2", "YC:2", "XC:2", "ZC:2"})
-        main.mnuEditSdmsCon_Click(Nothing, EventArgs.Empty)
-        Dim grid = ctlForm.dgvCTLPoints
-        GetType(frmCTLEditor).GetMethod("dgvCTLPoints_ColumnHeaderMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctlForm, {grid, New DataGridViewCellMouseEventArgs(0, -1, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))})
+        Dim grid = OpenControlGrid("FAJOB")
         ctlForm.mnuReplaceFields.PerformClick()
         Dim fr = FindReplaceForm()
         fr.txtFRFind.Text = "CP2"

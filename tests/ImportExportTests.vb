@@ -36,6 +36,17 @@ Public Class ImportExportTests
         Return sJobs
     End Function
 
+    ' File > Export > EDI of the open project into sOut, as the user names the file and presses OK; gives
+    ' the lines written.
+    Private Shared Function ExportEDI(ByVal main As View, ByVal sOut As String) As String()
+        main.mnuFileExportEDI.PerformClick()
+        Pump(10)
+        Dim f = SDMSProcessor.My.MyProject.Forms.frmExport
+        f.txtFiletoCreateorUpdate.Text = sOut
+        f.cmdExportOK.PerformClick()
+        Return File.ReadAllLines(sOut)
+    End Function
+
     ''' <summary>A fixed-column record: the start, then (column, text) pairs at 1-based columns.</summary>
     Private Shared Function Rec(ByVal sStart As String, ParamArray fields() As Object) As String
         Dim c = (sStart & Space(80)).ToCharArray()
@@ -332,13 +343,8 @@ Public Class ImportExportTests
             Rec("O 00", 6, "101", 32, "M", 37, "CURB"), Rec("O 99", 6, "NEAR DITCH"),
             Rec("O 01", 6, "10:16:00", 15, "1.800", 24, "0.250", 31, "L", 33, " 1", 36, "D", 38, "123", 42, "04", 45, "05.6", 50, " 90", 54, "10", 57, "20.0", 62, "  150.123", 72, "S"),
             Rec("F 00", 6, "C1", 37, "EDGE"), Rec("F 01", 6, "100,101"), Rec("F 99", 6, "FIGURE NUMBER 12")})
-        main.mnuFileExportEDI.PerformClick()
-        Pump(10)
-        Dim f = SDMSProcessor.My.MyProject.Forms.frmExport
         Dim sOut = Path.Combine(sJobs, "OUT.EDI")
-        f.txtFiletoCreateorUpdate.Text = sOut
-        f.cmdExportOK.PerformClick()
-        Dim edi = File.ReadAllLines(sOut)
+        Dim edi = ExportEDI(main, sOut)
         Assert.Equal({"AC:PR", "CM:THIS FILE WAS GENERATED FROM AN EFBP OBSERVATION FILE"}, edi.Take(2))
         Assert.StartsWith("VR:", edi(2))
         Assert.Equal({"PR:ROUTE1", "TK:COM",
@@ -357,12 +363,7 @@ Public Class ImportExportTests
         File.WriteAllLines(Path.Combine(sJobs, "EDS", "EDS.OBS"), {"H 00 TEST", Rec("S 00", 6, "100"), Rec("O 00", 6, "101"), sObs,
             Rec("S 00", 6, "200"), Rec("O 00", 6, "201"), sObs, Rec("F 00", 6, "C1"), Rec("F 01", 6, "100,101"), Rec("F 99", 6, "FIGURE NUMBER 12"),
             Rec("S 00", 6, "300"), Rec("S 00", 6, "400"), Rec("O 00", 6, "401"), sObs, Rec("S 00", 6, "500")})
-        main.mnuFileExportEDI.PerformClick()
-        Pump(10)
-        Dim f = SDMSProcessor.My.MyProject.Forms.frmExport
-        f.txtFiletoCreateorUpdate.Text = Path.Combine(sJobs, "EDS.EDI")
-        f.cmdExportOK.PerformClick()
-        Assert.Equal({"PN:100", "PN:101", "PN:200", "PN:201", "PN:300", "PN:400", "PN:401", "PN:500"}, File.ReadAllLines(Path.Combine(sJobs, "EDS.EDI")).Where(Function(l) l.StartsWith("PN:")))
+        Assert.Equal({"PN:100", "PN:101", "PN:200", "PN:201", "PN:300", "PN:400", "PN:401", "PN:500"}, ExportEDI(main, Path.Combine(sJobs, "EDS.EDI")).Where(Function(l) l.StartsWith("PN:")))
     End Sub
 
     ' A chain comment with OFFSET is checked against the offset chains, which the first conversion
@@ -377,12 +378,7 @@ Public Class ImportExportTests
         Dim m = GetType(View).Assembly.GetType("SDMSProcessor.modOBS2EDI")
         For Each fld In m.GetFields(BindingFlags.NonPublic Or BindingFlags.Static) : fld.SetValue(Nothing, Nothing) : Next
         m.TypeInitializer?.Invoke(Nothing, Nothing)
-        main.mnuFileExportEDI.PerformClick()
-        Pump(10)
-        Dim f = SDMSProcessor.My.MyProject.Forms.frmExport
-        f.txtFiletoCreateorUpdate.Text = Path.Combine(sJobs, "EDO.EDI")
-        f.cmdExportOK.PerformClick()
-        Assert.Equal({"AC:CH", "CURB OFFSET 2", "FG:12", "PL:100,101"}, File.ReadAllLines(Path.Combine(sJobs, "EDO.EDI")).Skip(7))
+        Assert.Equal({"AC:CH", "CURB OFFSET 2", "FG:12", "PL:100,101"}, ExportEDI(main, Path.Combine(sJobs, "EDO.EDI")).Skip(7))
     End Sub
 
     ' CAL and the hidden Points File items (NEZ, NEZ with FE/PD) go through frmExport to SDMSOUT, TONEZ

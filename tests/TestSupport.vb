@@ -43,6 +43,17 @@ Public Module TestSupport
         Next
     End Sub
 
+    ''' <summary>Runs act under de-DE, whose decimal separator is a comma, then puts the thread's culture back.</summary>
+    Public Sub UnderCommaCulture(ByVal act As System.Action)
+        Dim oCulture = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            act()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = oCulture
+        End Try
+    End Sub
+
     ''' <summary>Seconds a window waiter (WhenShown, ChooseFile) waits before it gives up.</summary>
     Private Const WaitSeconds As Integer = 30
     ''' <summary>The running test's waiters whose window has not come yet, and what those that gave up waited for.</summary>
